@@ -1,0 +1,5 @@
+Partial Public Class FrmTuner
+    Inherits System.Windows.Forms.Form
+
+
+End Class

@@ -1,0 +1,6 @@
+Partial Public Class FrmTuner
+    Inherits System.Windows.Forms.Form
+
+
+
+End Class

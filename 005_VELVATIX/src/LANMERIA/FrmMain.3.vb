@@ -1,0 +1,16 @@
+Imports System.Data.OleDb
+Imports CrystalDecisions.CrystalReports.Engine
+Imports CrystalDecisions.ReportSource
+Imports CrystalDecisions.Shared
+
+Namespace LANMERIA
+Partial Public Class FrmMain
+    Inherits System.Windows.Forms.Form
+
+#Region " Windows Form Designer generated code "
+
+
+#End Region
+
+End Class
+End Namespace

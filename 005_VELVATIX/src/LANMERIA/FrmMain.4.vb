@@ -1,0 +1,10 @@
+Namespace LANMERIA
+Partial Public Class FrmMain
+    Inherits System.Windows.Forms.Form
+
+#Region " Windows Form Designer generated code "
+
+#End Region
+
+End Class
+End Namespace

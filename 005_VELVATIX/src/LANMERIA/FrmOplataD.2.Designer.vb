@@ -1,0 +1,6 @@
+Namespace LANMERIA
+Partial Class FrmOplataD
+    Inherits System.Windows.Forms.Form
+
+End Class
+End Namespace

@@ -1,0 +1,428 @@
+Namespace VELVATIX
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class FrmOTCHET_SPR_RUB
+    Inherits System.Windows.Forms.Form
+
+    Public Sub New()
+        MyBase.New()
+        InitializeComponent()
+    End Sub
+
+    'Форма переопределяет dispose для очистки списка компонентов.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents txtNameV As System.Windows.Forms.TextBox
+    Friend WithEvents cmbKVALK As System.Windows.Forms.ComboBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents cmbResidents As System.Windows.Forms.ComboBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents RadioBtnPrint As System.Windows.Forms.RadioButton
+    Friend WithEvents RadioBtnView As System.Windows.Forms.RadioButton
+    Friend WithEvents btnPrint As System.Windows.Forms.Button
+    Friend WithEvents btnClear As System.Windows.Forms.Button
+    Friend WithEvents btnExit As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtDZAP_PO As System.Windows.Forms.TextBox
+    Friend WithEvents txtDZAP_C As System.Windows.Forms.TextBox
+    Friend WithEvents cmbKODOP As System.Windows.Forms.ComboBox
+    Friend WithEvents lbSchetOrPS As System.Windows.Forms.Label
+    Friend WithEvents ToolTipKODOP As System.Windows.Forms.ToolTip
+    Friend WithEvents btnFindResident As System.Windows.Forms.Button
+    Friend WithEvents cmbAccounts As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbPS As System.Windows.Forms.ComboBox
+    Friend WithEvents Label38 As System.Windows.Forms.Label
+    Friend WithEvents cmbBanks As System.Windows.Forms.ComboBox
+    Friend WithEvents btnFindPS As System.Windows.Forms.Button
+    Friend WithEvents btnFindBank As System.Windows.Forms.Button
+    'Является обязательной для конструктора форм Windows Forms
+    Private components As System.ComponentModel.IContainer
+    'Примечание: следующая процедура является обязательной для конструктора форм Windows Forms
+    'Для ее изменения используйте конструктор форм Windows Form.  
+    'Не изменяйте ее в редакторе исходного кода.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+    Me.components = New System.ComponentModel.Container
+    Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(FrmOTCHET_SPR_RUB))
+    Me.GroupBox2 = New System.Windows.Forms.GroupBox
+    Me.btnFindBank = New System.Windows.Forms.Button
+    Me.btnFindPS = New System.Windows.Forms.Button
+    Me.Label38 = New System.Windows.Forms.Label
+    Me.cmbBanks = New System.Windows.Forms.ComboBox
+    Me.btnFindResident = New System.Windows.Forms.Button
+    Me.cmbAccounts = New System.Windows.Forms.ComboBox
+    Me.lbSchetOrPS = New System.Windows.Forms.Label
+    Me.cmbKODOP = New System.Windows.Forms.ComboBox
+    Me.Label3 = New System.Windows.Forms.Label
+    Me.cmbPS = New System.Windows.Forms.ComboBox
+    Me.txtNameV = New System.Windows.Forms.TextBox
+    Me.cmbKVALK = New System.Windows.Forms.ComboBox
+    Me.Label14 = New System.Windows.Forms.Label
+    Me.txtDZAP_PO = New System.Windows.Forms.TextBox
+    Me.Label10 = New System.Windows.Forms.Label
+    Me.Label9 = New System.Windows.Forms.Label
+    Me.txtDZAP_C = New System.Windows.Forms.TextBox
+    Me.Label8 = New System.Windows.Forms.Label
+    Me.Label2 = New System.Windows.Forms.Label
+    Me.cmbResidents = New System.Windows.Forms.ComboBox
+    Me.Label1 = New System.Windows.Forms.Label
+    Me.GroupBox1 = New System.Windows.Forms.GroupBox
+    Me.RadioBtnPrint = New System.Windows.Forms.RadioButton
+    Me.RadioBtnView = New System.Windows.Forms.RadioButton
+    Me.btnPrint = New System.Windows.Forms.Button
+    Me.btnClear = New System.Windows.Forms.Button
+    Me.btnExit = New System.Windows.Forms.Button
+    Me.ToolTipKODOP = New System.Windows.Forms.ToolTip(Me.components)
+    Me.GroupBox2.SuspendLayout()
+    Me.GroupBox1.SuspendLayout()
+    Me.SuspendLayout()
+    '
+    'GroupBox2
+    '
+    Me.GroupBox2.Controls.Add(Me.btnFindBank)
+    Me.GroupBox2.Controls.Add(Me.btnFindPS)
+    Me.GroupBox2.Controls.Add(Me.Label38)
+    Me.GroupBox2.Controls.Add(Me.cmbBanks)
+    Me.GroupBox2.Controls.Add(Me.btnFindResident)
+    Me.GroupBox2.Controls.Add(Me.cmbAccounts)
+    Me.GroupBox2.Controls.Add(Me.lbSchetOrPS)
+    Me.GroupBox2.Controls.Add(Me.cmbKODOP)
+    Me.GroupBox2.Controls.Add(Me.Label3)
+    Me.GroupBox2.Controls.Add(Me.cmbPS)
+    Me.GroupBox2.Controls.Add(Me.txtNameV)
+    Me.GroupBox2.Controls.Add(Me.cmbKVALK)
+    Me.GroupBox2.Controls.Add(Me.Label14)
+    Me.GroupBox2.Controls.Add(Me.txtDZAP_PO)
+    Me.GroupBox2.Controls.Add(Me.Label10)
+    Me.GroupBox2.Controls.Add(Me.Label9)
+    Me.GroupBox2.Controls.Add(Me.txtDZAP_C)
+    Me.GroupBox2.Controls.Add(Me.Label8)
+    Me.GroupBox2.Controls.Add(Me.Label2)
+    Me.GroupBox2.Controls.Add(Me.cmbResidents)
+    Me.GroupBox2.Controls.Add(Me.Label1)
+    Me.GroupBox2.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
+    Me.GroupBox2.ForeColor = System.Drawing.SystemColors.ActiveCaption
+    Me.GroupBox2.Location = New System.Drawing.Point(8, 0)
+    Me.GroupBox2.Name = "GroupBox2"
+    Me.GroupBox2.Size = New System.Drawing.Size(554, 208)
+    Me.GroupBox2.TabIndex = 0
+    Me.GroupBox2.TabStop = False
+    Me.GroupBox2.Text = "Условия отбора "
+    '
+    'btnFindBank
+    '
+    Me.btnFindBank.Anchor = System.Windows.Forms.AnchorStyles.Top
+    Me.btnFindBank.ForeColor = System.Drawing.SystemColors.ControlText
+    Me.btnFindBank.Image = CType(resources.GetObject("btnFindBank.Image"), System.Drawing.Image)
+    Me.btnFindBank.Location = New System.Drawing.Point(518, 48)
+    Me.btnFindBank.Name = "btnFindBank"
+    Me.btnFindBank.Size = New System.Drawing.Size(26, 22)
+    Me.btnFindBank.TabIndex = 4
+    '
+    'btnFindPS
+    '
+    Me.btnFindPS.Anchor = System.Windows.Forms.AnchorStyles.Top
+    Me.btnFindPS.ForeColor = System.Drawing.SystemColors.ControlText
+    Me.btnFindPS.Image = CType(resources.GetObject("btnFindPS.Image"), System.Drawing.Image)
+    Me.btnFindPS.Location = New System.Drawing.Point(518, 93)
+    Me.btnFindPS.Name = "btnFindPS"
+    Me.btnFindPS.Size = New System.Drawing.Size(26, 22)
+    Me.btnFindPS.TabIndex = 7
+    '
+    'Label38
+    '
+    Me.Label38.BackColor = System.Drawing.Color.Silver
+    Me.Label38.ForeColor = System.Drawing.SystemColors.ControlText
+    Me.Label38.Location = New System.Drawing.Point(8, 48)
+    Me.Label38.Name = "Label38"
+    Me.Label38.Size = New System.Drawing.Size(136, 20)
+    Me.Label38.TabIndex = 135
+    Me.Label38.Text = "Уполномоченный Банк"
+    Me.Label38.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+    '
+    'cmbBanks
+    '
+    Me.cmbBanks.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
+                Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+    Me.cmbBanks.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+    Me.cmbBanks.Location = New System.Drawing.Point(152, 48)
+    Me.cmbBanks.Name = "cmbBanks"
+    Me.cmbBanks.Size = New System.Drawing.Size(360, 21)
+    Me.cmbBanks.TabIndex = 3
+    '
+    'btnFindResident
+    '
+    Me.btnFindResident.Anchor = System.Windows.Forms.AnchorStyles.Top
+    Me.btnFindResident.ForeColor = System.Drawing.SystemColors.ControlText
+    Me.btnFindResident.Image = CType(resources.GetObject("btnFindResident.Image"), System.Drawing.Image)
+    Me.btnFindResident.Location = New System.Drawing.Point(518, 24)
+    Me.btnFindResident.Name = "btnFindResident"
+    Me.btnFindResident.Size = New System.Drawing.Size(26, 22)
+    Me.btnFindResident.TabIndex = 2
+    '
+    'cmbAccounts
+    '
+    Me.cmbAccounts.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+    Me.cmbAccounts.Location = New System.Drawing.Point(152, 72)
+    Me.cmbAccounts.Name = "cmbAccounts"
+    Me.cmbAccounts.Size = New System.Drawing.Size(360, 21)
+    Me.cmbAccounts.TabIndex = 5
+    '
+    'lbSchetOrPS
+    '
+    Me.lbSchetOrPS.BackColor = System.Drawing.Color.Silver
+    Me.lbSchetOrPS.ForeColor = System.Drawing.SystemColors.ControlText
+    Me.lbSchetOrPS.Location = New System.Drawing.Point(8, 72)
+    Me.lbSchetOrPS.Name = "lbSchetOrPS"
+    Me.lbSchetOrPS.Size = New System.Drawing.Size(136, 20)
+    Me.lbSchetOrPS.TabIndex = 30
+    Me.lbSchetOrPS.Text = "Номер счёта"
+    Me.lbSchetOrPS.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+    '
+    'cmbKODOP
+    '
+    Me.cmbKODOP.Location = New System.Drawing.Point(152, 176)
+    Me.cmbKODOP.MaxLength = 5
+    Me.cmbKODOP.Name = "cmbKODOP"
+    Me.cmbKODOP.Size = New System.Drawing.Size(392, 21)
+    Me.cmbKODOP.TabIndex = 11
+    '
+    'Label3
+    '
+    Me.Label3.BackColor = System.Drawing.Color.Silver
+    Me.Label3.ForeColor = System.Drawing.SystemColors.ControlText
+    Me.Label3.Location = New System.Drawing.Point(8, 168)
+    Me.Label3.Name = "Label3"
+    Me.Label3.Size = New System.Drawing.Size(136, 32)
+    Me.Label3.TabIndex = 28
+    Me.Label3.Text = "Код вида валютной операции"
+    Me.Label3.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+    '
+    'cmbPS
+    '
+    Me.cmbPS.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+    Me.cmbPS.Items.AddRange(New Object() {"< все >", "1 - ЗАЧИСЛЕНИЕ", "2 - СПИСАНИЕ"})
+    Me.cmbPS.Location = New System.Drawing.Point(152, 96)
+    Me.cmbPS.Name = "cmbPS"
+    Me.cmbPS.Size = New System.Drawing.Size(360, 21)
+    Me.cmbPS.TabIndex = 6
+    '
+    'txtNameV
+    '
+    Me.txtNameV.Location = New System.Drawing.Point(247, 144)
+    Me.txtNameV.Name = "txtNameV"
+    Me.txtNameV.ReadOnly = True
+    Me.txtNameV.Size = New System.Drawing.Size(296, 20)
+    Me.txtNameV.TabIndex = 10
+    Me.txtNameV.TabStop = False
+    Me.txtNameV.Text = ""
+    '
+    'cmbKVALK
+    '
+    Me.cmbKVALK.Location = New System.Drawing.Point(152, 144)
+    Me.cmbKVALK.MaxLength = 3
+    Me.cmbKVALK.Name = "cmbKVALK"
+    Me.cmbKVALK.Size = New System.Drawing.Size(88, 21)
+    Me.cmbKVALK.TabIndex = 10
+    '
+    'Label14
+    '
+    Me.Label14.BackColor = System.Drawing.Color.Silver
+    Me.Label14.ForeColor = System.Drawing.SystemColors.ControlText
+    Me.Label14.Location = New System.Drawing.Point(8, 144)
+    Me.Label14.Name = "Label14"
+    Me.Label14.Size = New System.Drawing.Size(136, 20)
+    Me.Label14.TabIndex = 21
+    Me.Label14.Text = "Код валюты цены"
+    Me.Label14.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+    '
+    'txtDZAP_PO
+    '
+    Me.txtDZAP_PO.Location = New System.Drawing.Point(368, 120)
+    Me.txtDZAP_PO.MaxLength = 10
+    Me.txtDZAP_PO.Name = "txtDZAP_PO"
+    Me.txtDZAP_PO.Size = New System.Drawing.Size(175, 20)
+    Me.txtDZAP_PO.TabIndex = 9
+    Me.txtDZAP_PO.Text = ""
+    '
+    'Label10
+    '
+    Me.Label10.ForeColor = System.Drawing.SystemColors.ControlText
+    Me.Label10.Location = New System.Drawing.Point(344, 120)
+    Me.Label10.Name = "Label10"
+    Me.Label10.Size = New System.Drawing.Size(24, 16)
+    Me.Label10.TabIndex = 14
+    Me.Label10.Text = "по"
+    Me.Label10.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+    '
+    'Label9
+    '
+    Me.Label9.ForeColor = System.Drawing.SystemColors.ControlText
+    Me.Label9.Location = New System.Drawing.Point(136, 120)
+    Me.Label9.Name = "Label9"
+    Me.Label9.Size = New System.Drawing.Size(16, 20)
+    Me.Label9.TabIndex = 13
+    Me.Label9.Text = "с"
+    Me.Label9.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+    '
+    'txtDZAP_C
+    '
+    Me.txtDZAP_C.Location = New System.Drawing.Point(152, 120)
+    Me.txtDZAP_C.MaxLength = 10
+    Me.txtDZAP_C.Name = "txtDZAP_C"
+    Me.txtDZAP_C.Size = New System.Drawing.Size(175, 20)
+    Me.txtDZAP_C.TabIndex = 8
+    Me.txtDZAP_C.Text = ""
+    '
+    'Label8
+    '
+    Me.Label8.BackColor = System.Drawing.Color.Silver
+    Me.Label8.ForeColor = System.Drawing.SystemColors.ControlText
+    Me.Label8.Location = New System.Drawing.Point(8, 120)
+    Me.Label8.Name = "Label8"
+    Me.Label8.Size = New System.Drawing.Size(144, 20)
+    Me.Label8.TabIndex = 11
+    Me.Label8.Text = "Дата справки"
+    Me.Label8.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+    '
+    'Label2
+    '
+    Me.Label2.BackColor = System.Drawing.Color.Silver
+    Me.Label2.ForeColor = System.Drawing.SystemColors.ControlText
+    Me.Label2.Location = New System.Drawing.Point(8, 96)
+    Me.Label2.Name = "Label2"
+    Me.Label2.Size = New System.Drawing.Size(136, 20)
+    Me.Label2.TabIndex = 2
+    Me.Label2.Text = "Номер ПС"
+    Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+    '
+    'cmbResidents
+    '
+    Me.cmbResidents.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+    Me.cmbResidents.Location = New System.Drawing.Point(152, 24)
+    Me.cmbResidents.MaxLength = 300
+    Me.cmbResidents.Name = "cmbResidents"
+    Me.cmbResidents.Size = New System.Drawing.Size(360, 21)
+    Me.cmbResidents.TabIndex = 1
+    '
+    'Label1
+    '
+    Me.Label1.BackColor = System.Drawing.Color.Silver
+    Me.Label1.ForeColor = System.Drawing.SystemColors.ControlText
+    Me.Label1.Location = New System.Drawing.Point(8, 24)
+    Me.Label1.Name = "Label1"
+    Me.Label1.Size = New System.Drawing.Size(136, 20)
+    Me.Label1.TabIndex = 0
+    Me.Label1.Text = "Участник ВЭД"
+    Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+    '
+    'GroupBox1
+    '
+    Me.GroupBox1.Controls.Add(Me.RadioBtnPrint)
+    Me.GroupBox1.Controls.Add(Me.RadioBtnView)
+    Me.GroupBox1.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
+    Me.GroupBox1.ForeColor = System.Drawing.SystemColors.ActiveCaption
+    Me.GroupBox1.Location = New System.Drawing.Point(8, 208)
+    Me.GroupBox1.Name = "GroupBox1"
+    Me.GroupBox1.Size = New System.Drawing.Size(554, 48)
+    Me.GroupBox1.TabIndex = 12
+    Me.GroupBox1.TabStop = False
+    Me.GroupBox1.Text = "Способы печати"
+    '
+    'RadioBtnPrint
+    '
+    Me.RadioBtnPrint.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+    Me.RadioBtnPrint.ForeColor = System.Drawing.SystemColors.ControlText
+    Me.RadioBtnPrint.Location = New System.Drawing.Point(136, 18)
+    Me.RadioBtnPrint.Name = "RadioBtnPrint"
+    Me.RadioBtnPrint.Size = New System.Drawing.Size(144, 16)
+    Me.RadioBtnPrint.TabIndex = 14
+    Me.RadioBtnPrint.Text = "Печать на принтер"
+    '
+    'RadioBtnView
+    '
+    Me.RadioBtnView.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+                Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+    Me.RadioBtnView.Checked = True
+    Me.RadioBtnView.ForeColor = System.Drawing.SystemColors.ControlText
+    Me.RadioBtnView.Location = New System.Drawing.Point(8, 18)
+    Me.RadioBtnView.Name = "RadioBtnView"
+    Me.RadioBtnView.Size = New System.Drawing.Size(120, 16)
+    Me.RadioBtnView.TabIndex = 13
+    Me.RadioBtnView.TabStop = True
+    Me.RadioBtnView.Text = "Печать в окно"
+    '
+    'btnPrint
+    '
+    Me.btnPrint.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
+    Me.btnPrint.Location = New System.Drawing.Point(8, 264)
+    Me.btnPrint.Name = "btnPrint"
+    Me.btnPrint.Size = New System.Drawing.Size(93, 23)
+    Me.btnPrint.TabIndex = 15
+    Me.btnPrint.Text = "Выполнить"
+    '
+    'btnClear
+    '
+    Me.btnClear.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
+    Me.btnClear.Location = New System.Drawing.Point(120, 264)
+    Me.btnClear.Name = "btnClear"
+    Me.btnClear.Size = New System.Drawing.Size(93, 23)
+    Me.btnClear.TabIndex = 16
+    Me.btnClear.Text = "Очистить"
+    '
+    'btnExit
+    '
+    Me.btnExit.DialogResult = System.Windows.Forms.DialogResult.Cancel
+    Me.btnExit.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
+    Me.btnExit.Location = New System.Drawing.Point(468, 264)
+    Me.btnExit.Name = "btnExit"
+    Me.btnExit.Size = New System.Drawing.Size(93, 23)
+    Me.btnExit.TabIndex = 17
+    Me.btnExit.Text = "Закрыть"
+    '
+    'ToolTipKODOP
+    '
+    Me.ToolTipKODOP.AutoPopDelay = 5000
+    Me.ToolTipKODOP.InitialDelay = 500
+    Me.ToolTipKODOP.ReshowDelay = 100
+    '
+    'FrmOTCHET_SPR_RUB
+    '
+    Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+    Me.CancelButton = Me.btnExit
+    Me.ClientSize = New System.Drawing.Size(569, 291)
+    Me.Controls.Add(Me.btnExit)
+    Me.Controls.Add(Me.btnClear)
+    Me.Controls.Add(Me.btnPrint)
+    Me.Controls.Add(Me.GroupBox2)
+    Me.Controls.Add(Me.GroupBox1)
+    Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
+    Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+    Me.KeyPreview = True
+    Me.MaximizeBox = False
+    Me.MinimizeBox = False
+    Me.Name = "FrmOTCHET_SPR_RUB"
+    Me.SizeGripStyle = System.Windows.Forms.SizeGripStyle.Hide
+    Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+    Me.Text = "Список Справок о поступлении валюты РФ"
+    Me.GroupBox2.ResumeLayout(False)
+    Me.GroupBox1.ResumeLayout(False)
+    Me.ResumeLayout(False)
+
+  End Sub
+
+End Class
+End Namespace

@@ -1,0 +1,7 @@
+Namespace VELVATIX
+Partial Class FrmSPR_RUBD
+    Inherits System.Windows.Forms.Form
+
+
+End Class
+End Namespace
