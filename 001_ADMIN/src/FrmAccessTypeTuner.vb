@@ -259,7 +259,7 @@ Public Class FrmAccessTypeTuner
     End Sub
 
     Public Sub DeleteAccessTypes()
-        Dim res As Integer = Common.MsgQuestion("Вы действительно хотите удалить тип доступа """ + AType.Notes + """ ?", "Удаление типа доступа")
+        Dim res As Integer = MsgQuestion("Вы действительно хотите удалить тип доступа """ + AType.Notes + """ ?", "Удаление типа доступа")
 
         ' 6 is the Yes answer of the message box.
         If res = 6 Then
@@ -488,7 +488,7 @@ Public Class FrmAccessTypeTuner
             Exit Sub
         End If
 
-        Dim res As Integer = Common.MsgQuestion("Вы действительно хотите присвоить тип доступа  """ + AType.Notes + """  выбранным пользователям ?", "Запрос на подтверждение операции")
+        Dim res As Integer = MsgQuestion("Вы действительно хотите присвоить тип доступа  """ + AType.Notes + """  выбранным пользователям ?", "Запрос на подтверждение операции")
 
         If res = 6 Then
             Dim cntSuccess As Integer = 0
@@ -535,7 +535,7 @@ Public Class FrmAccessTypeTuner
             Exit Sub
         End If
 
-        Dim res As Integer = Common.MsgQuestion("Вы действительно хотите удалить тип доступа у выбранных пользователей ?", "Запрос на подтверждение операции")
+        Dim res As Integer = MsgQuestion("Вы действительно хотите удалить тип доступа у выбранных пользователей ?", "Запрос на подтверждение операции")
 
         If res = 6 Then
             Dim cntSuccess As Integer = 0

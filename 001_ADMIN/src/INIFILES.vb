@@ -9,44 +9,6 @@ Imports System.Runtime.InteropServices
 ''' </summary>
 Module INIFILES
 
-    Public Declare Function GetProfileString Lib "kernel32" Alias "GetProfileStringA" _
-        (ByVal lpAppName As String, _
-        ByVal lpKeyName As String, _
-        ByVal lpDefault As String, _
-        ByVal lpReturnedString As String, _
-        ByVal nSize As Long) As Integer
-
-    Public Declare Function GetPrivateProfileString Lib "kernel32" _
-        Alias "GetPrivateProfileStringA" _
-        (ByVal lpApplicationName As String, _
-        ByVal lpKeyName As String, _
-        ByVal lpDefault As String, _
-        ByVal lpReturnedString As System.Text.StringBuilder, _
-        ByVal nSize As Integer, _
-        ByVal lpFileName As String) As Int32
-
-    Public Declare Function GetSystemDirectory Lib "kernel32" _
-        Alias "GetSystemDirectoryA" _
-        (ByVal lpBuffer As String, ByVal nSize As Long) As Integer
-
-    Public Declare Function GetWindowsDirectory Lib "kernel32" _
-        Alias "GetWindowsDirectoryA" _
-        (ByVal lpBuffer As String, _
-        ByVal nSize As Long) As Integer
-
-    Public Declare Function WriteProfileString Lib "kernel32" Alias _
-                                     "WriteProfileStringA" _
-                                     (ByVal lpszSection As String, _
-                                      ByVal lpszKeyName As String, _
-                                      ByVal lpszString As String) As Integer
-    Public Declare Function WritePrivateProfileString _
-    Lib "kernel32" _
-    Alias "WritePrivateProfileStringA" _
-    (ByVal lpApplicationName As String, _
-     ByVal lpKeyName As String, _
-      ByVal lpString As String, _
-       ByVal lpFileName As String) As Int32
-
     ''' <summary>
     ''' Reads a key from win.ini. A missing key gives an empty string because the default passed is
     ''' "".

@@ -821,7 +821,7 @@ Err_0:
         Dim StrDateNow As String
         StrYear = CStr(Year(Now))
         StrMonth = IIf(Month(Now) < 10, "0", "") & CStr(Month(Now))
-        StrDay = IIf(Day(Now) < 10, "0", "") & CStr(Day(Now))
+        StrDay = IIf(DateAndTime.Day(Now) < 10, "0", "") & CStr(DateAndTime.Day(Now))
         StrDateNow = StrYear & StrMonth & StrDay
         ' Both dates are compared as yyyyMMdd strings, and fixed-width digits sort in date order.
         ' Today counts as not later and returns True. The input must be dd.MM.yyyy.
@@ -889,7 +889,7 @@ Err_0:
         ' Years are not padded, so years before 1000 give fewer than four digits.
         StrYear = CStr(Year(dDate))
         StrMonth = IIf(Month(dDate) < 10, "0", "") & CStr(Month(dDate))
-        StrDay = IIf(Day(dDate) < 10, "0", "") & CStr(Day(dDate))
+        StrDay = IIf(DateAndTime.Day(dDate) < 10, "0", "") & CStr(DateAndTime.Day(dDate))
         StrDate = StrYear & "-" & StrMonth & "-" & StrDay
         Return StrDate
     End Function
@@ -901,7 +901,7 @@ Err_0:
         Dim StrDay As String
         StrYear = Year(dMyDate).ToString
         StrMonth = IIf(Month(dMyDate) < 10, "0", "") & Month(dMyDate).ToString
-        StrDay = IIf(Day(dMyDate) < 10, "0", "") & Day(dMyDate).ToString
+        StrDay = IIf(DateAndTime.Day(dMyDate) < 10, "0", "") & DateAndTime.Day(dMyDate).ToString
         StrDate = StrDay & "." & StrMonth & "." & StrYear
         Return StrDate
     End Function

@@ -4,52 +4,6 @@
 ''' </summary>
 Module INIFILES
 
-    Public Declare Function GetProfileString _
-                           Lib "kernel32" _
-                           Alias "GetProfileStringA" _
-                           (ByVal lpAppName As String, _
-                            ByVal lpKeyName As String, _
-                            ByVal lpDefault As String, _
-                            ByVal lpReturnedString As String, _
-                            ByVal nSize As Long) As Integer
-    Public Declare Function GetPrivateProfileString _
-                           Lib "kernel32" _
-                           Alias "GetPrivateProfileStringA" _
-                           (ByVal lpApplicationName As String, _
-                            ByVal lpKeyName As String, _
-                            ByVal lpDefault As String, _
-                            ByVal lpReturnedString As System.Text.StringBuilder, _
-                            ByVal nSize As Integer, _
-                            ByVal lpFileName As String) As Integer
-
-
-    Public Declare Function GetSystemDirectory _
-                           Lib "kernel32" _
-                           Alias "GetSystemDirectoryA" _
-                           (ByVal lpBuffer As String, _
-                            ByVal nSize As Long) As Integer
-
-    Public Declare Function GetWindowsDirectory _
-                           Lib "kernel32" _
-                           Alias "GetWindowsDirectoryA" _
-                           (ByVal lpBuffer As String, _
-                            ByVal nSize As Long) As Integer
-
-    Public Declare Function WriteProfileString _
-                           Lib "kernel32" _
-                           Alias "WriteProfileStringA" _
-                           (ByVal lpszSection As String, _
-                            ByVal lpszKeyName As String, _
-                            ByVal lpszString As String) As Integer
-
-    Public Declare Function WritePrivateProfileString _
-                           Lib "kernel32" _
-                           Alias "WritePrivateProfileStringA" _
-                           (ByVal lpApplicationName As String, _
-                            ByVal lpKeyName As String, _
-                            ByVal lpString As String, _
-                            ByVal lpFileName As String) As Integer
-
     Public Function GetIni(ByVal AppName As String, _
                            ByVal KeyWord As String) As String
 

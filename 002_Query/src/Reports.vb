@@ -2,7 +2,6 @@ Module Reports
 
     Public Const gAppName As String = "REPORTS"
 
-    Private Declare Function OpenWithDialog Lib "shell32.dll" Alias "OpenAs_RunDLL" (ByVal hWndOwner As IntPtr, ByVal dwUnknown1 As Int32, ByVal strFileName As String, ByVal dwUnknown2 As Int32) As Int32
 
     Public Sub AppMain()
 

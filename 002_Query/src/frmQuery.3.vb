@@ -169,7 +169,7 @@ Partial Public Class frmQuery
             ListColumnsPanel1.Items.Add(TWTables.SelectedNode.Text)
             ' Removing the node stops the same column from being added twice. The tree then moves
             ' the selection, which is checked below.
-            TWTables.Nodes.Remove(TWTables.SelectedNode)
+            TWTables.SelectedNode.Remove()
             btnLeftAll.Enabled = True
         End If
         If (TWTables.SelectedNode Is Nothing) OrElse (TWTables.SelectedNode.Parent Is Nothing) Then

@@ -1,4 +1,5 @@
 Module Common
+#If Not VELVATIX Then ' the main program (005_VELVATIX, which links this file) holds these in its own Module [GLOBAL]
     Public gAppUserName As String = ""
     Public gAppUserPassword As String = ""
     Public gSQLUserName As String = ""
@@ -25,6 +26,7 @@ Module Common
     ''' </summary>
     Public strDecimalSymbol As String
     Public strDigitGroupingSymbol As String
+#End If
 
     Private CurrentMsgLine As String
 
@@ -128,6 +130,7 @@ ReadCCFEAINIError:
         Exit Function
     End Function
 
+#If Not VELVATIX Then ' the main program has its own (Common.VELVATIX.vb)
     Public Function ReadCCFEASET() As Integer
         Dim strTmpBuffer As String
 
@@ -227,6 +230,7 @@ ReadCCFEASETError:
         ReadCCFEASET = 16
         Exit Function
     End Function
+#End If
 
     Public Sub ReadRegionalOptions()
         strDecimalSymbol = DefDecimalSymbol()
@@ -695,7 +699,7 @@ ReadCCFEASETError:
 
         strYear = CStr(Year(Now))
         strMonth = IIf(Month(Now) < 10, "0", "") & CStr(Month(Now))
-        strDay = IIf(Day(Now) < 10, "0", "") & CStr(Day(Now))
+        strDay = IIf(DateAndTime.Day(Now) < 10, "0", "") & CStr(DateAndTime.Day(Now))
         strCurrentDate = strYear + strMonth + strDay
 
         strInDate = FormatDateForEqual(strMyDate)
@@ -770,7 +774,7 @@ ReadCCFEASETError:
 
         strYear = CStr(Year(dDate))
         strMonth = IIf(Month(dDate) < 10, "0", "") & CStr(Month(dDate))
-        strDay = IIf(Day(dDate) < 10, "0", "") & CStr(Day(dDate))
+        strDay = IIf(DateAndTime.Day(dDate) < 10, "0", "") & CStr(DateAndTime.Day(dDate))
 
         strDate = strYear + strMonth + strDay
 
@@ -785,13 +789,14 @@ ReadCCFEASETError:
 
         strYear = CStr(Year(dDate))
         strMonth = IIf(Month(dDate) < 10, "0", "") & CStr(Month(dDate))
-        strDay = IIf(Day(dDate) < 10, "0", "") & CStr(Day(dDate))
+        strDay = IIf(DateAndTime.Day(dDate) < 10, "0", "") & CStr(DateAndTime.Day(dDate))
 
         strDate = strYear + "-" + strMonth + "-" + strDay
 
         FormatDateToSting_Old = strDate
     End Function
 
+#If Not VELVATIX Then ' the main program has its own (Common.VELVATIX.vb)
     Public Function FindInColNew(ByRef pFGrid As System.Windows.Forms.DataGrid, _
                                  ByVal pCNT As Integer, _
                                  ByVal pStartCol As Integer, _
@@ -855,6 +860,7 @@ ReadCCFEASETError:
             End If
         Next CNT
     End Function
+#End If
 
     Public Sub GetCommandLineArgs(ByRef sU As String, ByRef sP As String, ByRef sDB As String)
         Dim s() As String
@@ -910,9 +916,9 @@ ReadCCFEASETError:
     Public Function Convert_DDdotMMdotYYYY_To_Date(ByVal strDate As String) As Date
         ' Needs at least 10 characters in dd.MM.yyyy layout. DateSerial rolls out-of-range parts
         ' over instead of failing, so month 13 becomes January of the next year.
-        Return DateSerial(Convert.ToInt32(strDate.Substring(6, 4)), _
-                          Convert.ToInt32(strDate.Substring(3, 2)), _
-                          Convert.ToInt32(strDate.Substring(0, 2)))
+        Return DateSerial(System.Convert.ToInt32(strDate.Substring(6, 4)), _
+                          System.Convert.ToInt32(strDate.Substring(3, 2)), _
+                          System.Convert.ToInt32(strDate.Substring(0, 2)))
     End Function
 
     Public Function FormatDateForDBF(ByVal oDate As Object) As String

@@ -372,7 +372,7 @@ Partial Public Class FrmTuner
                 End If
             Next
             FGrid.Select(FGrid.CurrentRowIndex)
-            gRESIDENT_ID = Convert.ToInt32(FGrid(FGrid.CurrentRowIndex, GetColNumberByName(FTS, FTSColumnsCount, "RESIDENT_ID")))
+            gRESIDENT_ID = System.Convert.ToInt32(FGrid(FGrid.CurrentRowIndex, GetColNumberByName(FTS, FTSColumnsCount, "RESIDENT_ID")))
             Call MoveInfToTextbox()
         End If
 

@@ -404,7 +404,7 @@ TranErr:
         Dim intIndex As Integer
         Dim decIndexChar As Integer
         Dim strChar As String
-        Dim strResultValue As String
+        Dim strResultValue As String = ""
         decIndexChar = oTextBox.SelectionStart
         oTextBox.Text = Trim(oTextBox.Text)
         ' Keeps digits and the separators . / -; the caret moves back one per dropped character
@@ -515,7 +515,7 @@ TranErr:
         Dim intIndex As Integer
         Dim decIndexChar As Integer
         Dim strChar As String
-        Dim strResultValue As String
+        Dim strResultValue As String = ""
         Dim intCountRazd As Integer
         decIndexChar = oTextBox.SelectionStart
         oTextBox.Text = oTextBox.Text.Trim

@@ -5,7 +5,7 @@ Imports System.Drawing
 Imports System.Data
 Imports System.Data.SqlClient
 
-Namespace LANMERIA
+Namespace VELVATIX
 ''' <summary>
 ''' Parameter form for the compliance-check reports. Me.Tag picks the report, the window title and
 ''' how passports are filtered.

@@ -1,4 +1,4 @@
-Namespace LANMERIA
+Namespace VELVATIX
 Partial Class FrmDOGOVOR
     Inherits System.Windows.Forms.Form
 

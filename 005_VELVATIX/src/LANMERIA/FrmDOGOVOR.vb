@@ -3,7 +3,7 @@ Imports CrystalDecisions.Shared
 Imports CrystalDecisions.ReportSource
 Imports CrystalDecisions.CrystalReports.Engine
 
-Namespace LANMERIA
+Namespace VELVATIX
 Public Class FrmDOGOVOR
 
     Public Sub New()

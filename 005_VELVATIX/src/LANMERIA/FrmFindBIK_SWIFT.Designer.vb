@@ -1,4 +1,4 @@
-Namespace LANMERIA
+Namespace VELVATIX
 Partial Class FrmFindBIK_SWIFT
     Inherits System.Windows.Forms.Form
 

@@ -8,7 +8,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.ReportSource
 Imports CrystalDecisions.Shared
 
-Namespace LANMERIA
+Namespace VELVATIX
 Partial Class FrmFindBIK_SWIFT
 
     Public Sub New()
@@ -63,8 +63,8 @@ Partial Class FrmFindBIK_SWIFT
         Exit Sub
     End Sub
     ''' <summary>
-    ''' Load dispatches on Tag, so the caller must set Tag to "SWIFT", "BIK", "DOGOVOR_CONTRACT" or
-    ''' "DOGOVOR_CREDIT" before showing the form. The comparison is exact. For the agreement modes,
+    ''' Load dispatches on Tag, so the caller must set Tag to "SWIFT", "BIK", "DOGOVOR_CONTRACT",
+    ''' "DOGOVOR_CREDIT" (or one of the tags LoadDogovorTag handles) before showing the form. The comparison is exact. For the agreement modes,
     ''' the resident, the passport and the saved agreement are read from fields of FrmPS_Contract or
     ''' FrmPS_Credit, which must already be filled.
     ''' </summary>
@@ -124,6 +124,7 @@ Partial Class FrmFindBIK_SWIFT
             Else
                 ChkNotAllDOG.Visible = True
             End If
+        ElseIf LoadDogovorTag() Then                 'договоры для ПС по 138-И и для Платежа
         Else
             ' Any other tag leaves the grid unfilled and the search group enabled.
             Common.MsgError("Необработанный тэг формы: " + Me.Tag.ToString, "Сообщение для программиста")
@@ -488,7 +489,7 @@ Partial Class FrmFindBIK_SWIFT
             '---------------------------------------------------------------------
 
             'Выводим на передний план текущую строку по ID Контракта
-            REFRESH.PositionInGrid2("FrmFindBIK_SWIFT(DOGOVOR)", 0, FGrid, FGridCount, ts, tsColumnsCount, "DOG_ID", pDOG_ID, "DOG_NPP", pDOG_NPP)
+            VELVATIX.REFRESH.PositionInGrid2("FrmFindBIK_SWIFT(DOGOVOR)", 0, FGrid, FGridCount, ts, tsColumnsCount, "DOG_ID", pDOG_ID, "DOG_NPP", pDOG_NPP)
 
         Catch ex As Exception
             Common.MsgError("Ошибка при выполнении процедуры U_DOGOVOR_SELECT_BY_ID." + vbNewLine + ex.Message.ToString, "Справочник СВИФТ")
@@ -657,6 +658,8 @@ Partial Class FrmFindBIK_SWIFT
                 IsDBNull(FGrid(FGrid.CurrentRowIndex, GetColNumberByName(ts, tsColumnsCount, "D_CLOSE"))) Then
                 btnSelect.Enabled = False
             End If
+        Else
+            CheckDogovorRow()
         End If
 
     End Sub
@@ -718,6 +721,7 @@ Partial Class FrmFindBIK_SWIFT
             ElseIf Me.Tag = "DOGOVOR_CREDIT" Then      'переносим в форму кредитного договора
                 FrmPS_Credit.DOG_ID_Saved = FGrid(FGrid.CurrentRowIndex, GetColNumberByName(ts, tsColumnsCount, "DOG_ID"))
                 FrmPS_Credit.DOG_NPP_Saved = FGrid(FGrid.CurrentRowIndex, GetColNumberByName(ts, tsColumnsCount, "DOG_NPP"))
+            ElseIf SelectDogovorTag() Then
             Else
                 Common.MsgError("Необработанный тэг формы: " + Me.Tag.ToString, "Сообщение для программиста")
                 Exit Sub
@@ -734,7 +738,7 @@ Partial Class FrmFindBIK_SWIFT
         ' на форме "Поиск" (BIK, SWIFT)
         ' -----------------------------------------
 
-        If Not (Me.Tag = "DOGOVOR_CONTRACT" Or Me.Tag = "DOGOVOR_CREDIT") Then
+        If Not Me.Tag.ToString.StartsWith("DOGOVOR_") Then
             btnSelect.PerformClick()
         End If
 
@@ -782,7 +786,7 @@ Partial Class FrmFindBIK_SWIFT
 
         ' dirDown True searches below the current row, False above it. ChkRegistr passes the
         ' case-sensitivity choice.
-        YesNo = Common.FindInColNew(FGrid, tbFindText.Text, dirDown, ChkRegistr.Checked)            '- Поиск строки в таблице
+        YesNo = Common.FindInColNew(FGrid.CurrentCell.ColumnNumber, FGrid, FGridCount, tbFindText.Text, dirDown, ChkRegistr.Checked)            '- Поиск строки в таблице
         If Not YesNo Then MsgBox("Информация не найдена." + vbNewLine + "Проверьте контекст поиска.", MsgBoxStyle.Information, Me.Text)  'Информация не найдена
 
     End Sub
@@ -824,6 +828,8 @@ Partial Class FrmFindBIK_SWIFT
                 FillGridDOGOVOR("1", FrmPS_Contract.RESIDENT_ID_Saved, FrmPS_Contract.ID_Saved, FrmPS_Contract.DOG_ID_Saved, FrmPS_Contract.DOG_NPP_Saved)
             Case "DOGOVOR_CREDIT".ToUpper
                 FillGridDOGOVOR("5", FrmPS_Credit.RESIDENT_ID_Saved, FrmPS_Credit.ID_Saved, FrmPS_Credit.DOG_ID_Saved, FrmPS_Credit.DOG_NPP_Saved)
+            Case Else
+                LoadDogovorTag()
         End Select
 
     End Sub

@@ -3,7 +3,7 @@ Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.ReportSource
 Imports CrystalDecisions.Shared
 
-Namespace LANMERIA
+Namespace VELVATIX
 Partial Public Class FrmMain
     Inherits System.Windows.Forms.Form
 

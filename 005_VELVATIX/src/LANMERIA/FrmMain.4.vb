@@ -1,4 +1,4 @@
-Namespace LANMERIA
+Namespace VELVATIX
 Partial Public Class FrmMain
     Inherits System.Windows.Forms.Form
 

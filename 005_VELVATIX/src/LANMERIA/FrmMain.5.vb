@@ -4,7 +4,7 @@ Option Explicit On
 Imports VB = Microsoft.VisualBasic
 Imports System.Data.SqlClient
 
-Namespace LANMERIA
+Namespace VELVATIX
 Partial Public Class FrmMain
 	Inherits System.Windows.Forms.Form
 #Region " Windows Form Designer generated code "

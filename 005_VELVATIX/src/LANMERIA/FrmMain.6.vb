@@ -1,6 +1,6 @@
 Imports System.IO
 
-Namespace LANMERIA
+Namespace VELVATIX
 Partial Public Class FrmMain
     Inherits System.Windows.Forms.Form
 

@@ -8,7 +8,7 @@ Imports System.Data.SqlClient
 Imports System.Math
 Imports System.Convert
 
-Namespace LANMERIA
+Namespace VELVATIX
 Partial Public Class FrmMain
     Inherits System.Windows.Forms.Form
 
@@ -259,43 +259,43 @@ Partial Public Class FrmMain
         If Priz_Refresh = False Then
             FrmListPS.Load_Grid(0)
         Else
-            FrmListPS.Load_Grid(REFRESH.GetCurPS_ID)
+            FrmListPS.Load_Grid(VELVATIX.REFRESH.GetCurPS_ID)
         End If
 
         'Программные средства (таблица Q_PS)-------------------------------------
         If Priz_Refresh = False Then
             Load_CmbPS(0)
         Else
-            Load_CmbPS(REFRESH.GetCurPS_ID_From_Cmb)
+            Load_CmbPS(VELVATIX.REFRESH.GetCurPS_ID_From_Cmb)
         End If
 
         'Счета (таблица Q_SCHET)-------------------------------------
         If Priz_Refresh = False Then
             FrmScheta.Load_Grid(0)
         Else
-            FrmScheta.Load_Grid(REFRESH.GetCurSCHET_ID)
+            FrmScheta.Load_Grid(VELVATIX.REFRESH.GetCurSCHET_ID)
         End If
 
         'Справочник банков-------------------------------------
         If Priz_Refresh = True Then
-            FrmBanks.Load_Grid(REFRESH.GetCurBANK_ID)
+            FrmBanks.Load_Grid(VELVATIX.REFRESH.GetCurBANK_ID)
         End If
 
         'Расширение полномочий резидентов-------------------------------------
         If Priz_Refresh = False Then
             FrmUpolnomR.Load_Grid(0)
         Else
-            FrmUpolnomR.Load_Grid(REFRESH.GetCurUPOLNOMR_ID)
+            FrmUpolnomR.Load_Grid(VELVATIX.REFRESH.GetCurUPOLNOMR_ID)
         End If
 
         'Иностранные партнеры-------------------------------------
         If Priz_Refresh = True Then
-            FrmIn_Partner.Load_Grid(REFRESH.GetCurPARTNER_ID)
+            FrmIn_Partner.Load_Grid(VELVATIX.REFRESH.GetCurPARTNER_ID)
         End If
 
         'Банки иностранных партнеров-------------------------------------
         If Priz_Refresh = True Then
-            FrmIn_Part_Banks.Load_Cmb(REFRESH.GetCurPARTNER_ID_From_Cmb)
+            FrmIn_Part_Banks.Load_Cmb(VELVATIX.REFRESH.GetCurPARTNER_ID_From_Cmb)
         End If
 
 
@@ -306,7 +306,7 @@ Partial Public Class FrmMain
                 FrmOplata.Load_Grid(0)
 
             Else
-                FrmOplata.Load_Grid(REFRESH.GetCurOPL_ID)
+                FrmOplata.Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID)
             End If
         End If
 
@@ -316,7 +316,7 @@ Partial Public Class FrmMain
             If Priz_Refresh = False Then
                 FrmSPR_VAL_OPR.Load_Cmb(0)
             Else
-                FrmSPR_VAL_OPR.Load_Cmb(REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb)
+                FrmSPR_VAL_OPR.Load_Cmb(VELVATIX.REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb)
             End If
         End If
 
@@ -326,7 +326,7 @@ Partial Public Class FrmMain
             If Priz_Refresh = False Then
                 FrmSPR_RUB.Load_Cmb(0)
             Else
-                FrmSPR_RUB.Load_Cmb(REFRESH.GetCurSPR_RUB_ID_From_Cmb)
+                FrmSPR_RUB.Load_Cmb(VELVATIX.REFRESH.GetCurSPR_RUB_ID_From_Cmb)
             End If
         End If
 
@@ -336,7 +336,7 @@ Partial Public Class FrmMain
             If Priz_Refresh = False Then
                 FrmDOGOVOR.Load_Cmb(0)
             Else
-                FrmDOGOVOR.Load_Cmb(REFRESH.GetCurDOGOVOR_ID_From_Cmb)
+                FrmDOGOVOR.Load_Cmb(VELVATIX.REFRESH.GetCurDOGOVOR_ID_From_Cmb)
             End If
         End If
 
@@ -363,7 +363,7 @@ Partial Public Class FrmMain
         Try
             [GLOBAL].gConString.Open()
             strSQL = "EXECUTE U_PS_SELECT " & _
-                     "        @RESIDENT_ID = " & REFRESH.GetCurRESIDENT_ID.ToString
+                     "        @RESIDENT_ID = " & VELVATIX.REFRESH.GetCurRESIDENT_ID.ToString
             adapter = New SqlDataAdapter(strSQL, gConString)
             adapter.Fill(ds)
             For iTmp = 0 To ds.Tables(0).Rows.Count - 1 Step 1
@@ -458,7 +458,7 @@ Partial Public Class FrmMain
             Dim FFrmUpolnomRD As FrmUpolnomRD
             FFrmUpolnomRD = New FrmUpolnomRD
             FrmUpolnomRD.Priz_ADD = True
-            FrmUpolnomRD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
+            FrmUpolnomRD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
             '-----------------Открываем диалоговую форму-------------
             FFrmUpolnomRD.ShowDialog()
 
@@ -473,7 +473,7 @@ Partial Public Class FrmMain
             Dim FFrmIn_Part_BanksD As FrmIn_Part_BanksD
             FFrmIn_Part_BanksD = New FrmIn_Part_BanksD
             FrmIn_Part_BanksD.Priz_ADD = True
-            FrmIn_Part_BanksD.PARTNER_ID_Saved = REFRESH.GetCurPARTNER_ID_From_Cmb
+            FrmIn_Part_BanksD.PARTNER_ID_Saved = VELVATIX.REFRESH.GetCurPARTNER_ID_From_Cmb
             '-----------------Открываем диалоговую форму-------------
             FFrmIn_Part_BanksD.ShowDialog()
 
@@ -482,7 +482,7 @@ Partial Public Class FrmMain
             Dim FFrmSchetaD As FrmSchetaD
             FFrmSchetaD = New FrmSchetaD
             FrmSchetaD.Priz_ADD = True
-            FrmSchetaD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
+            FrmSchetaD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
             '-----------------Открываем диалоговую форму-------------
             FFrmSchetaD.ShowDialog()
 
@@ -496,7 +496,7 @@ Partial Public Class FrmMain
             Dim FFrmOplataD As FrmOplataD
             FFrmOplataD = New FrmOplataD
             FrmOplataD.Priz_ADD = True
-            FrmOplataD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
+            FrmOplataD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
             '-----------------Открываем диалоговую форму-------------
             FFrmOplataD.ShowDialog()
 
@@ -517,7 +517,6 @@ Partial Public Class FrmMain
         ElseIf strLastMDIForm_Upper = "FrmSPR_CONFIRM".ToUpper Then
             Dim FFrmSPR_CONFIRM_Q As FrmSPR_CONFIRM_Q
             FFrmSPR_CONFIRM_Q = New FrmSPR_CONFIRM_Q
-            FrmSPR_CONFIRM_Q.qDel = False
             '-----------------Открываем диалоговую форму-------------
             FFrmSPR_CONFIRM_Q.ShowDialog()
 
@@ -525,10 +524,10 @@ Partial Public Class FrmMain
             Dim FFrmOBESPECHD As FrmOBESPECHD
             FFrmOBESPECHD = New FrmOBESPECHD
             FrmOBESPECHD.Priz_ADD = True
-            FrmOBESPECHD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
+            FrmOBESPECHD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
             ' A new OBESPECH, KREDIT or ISPOLNEN record takes its PS_ID from the PS combo. Editing
             ' uses the record's own PS_ID from REFRESH instead.
-            FrmOBESPECHD.PS_ID_Saved = REFRESH.GetCurPS_ID_From_Cmb
+            FrmOBESPECHD.PS_ID_Saved = VELVATIX.REFRESH.GetCurPS_ID_From_Cmb
             '-----------------Открываем диалоговую форму-------------
             FFrmOBESPECHD.ShowDialog()
 
@@ -536,8 +535,8 @@ Partial Public Class FrmMain
             Dim FFrmKREDITD As FrmKREDITD
             FFrmKREDITD = New FrmKREDITD
             FrmKREDITD.Priz_ADD = True
-            FrmKREDITD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
-            FrmKREDITD.PS_ID_Saved = REFRESH.GetCurPS_ID_From_Cmb
+            FrmKREDITD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
+            FrmKREDITD.PS_ID_Saved = VELVATIX.REFRESH.GetCurPS_ID_From_Cmb
             '-----------------Открываем диалоговую форму-------------
             FFrmKREDITD.ShowDialog()
 
@@ -545,8 +544,8 @@ Partial Public Class FrmMain
             Dim FFrmISPOLNEND As FrmISPOLNEND
             FFrmISPOLNEND = New FrmISPOLNEND
             FrmISPOLNEND.Priz_ADD = True
-            FrmISPOLNEND.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
-            FrmISPOLNEND.PS_ID_Saved = REFRESH.GetCurPS_ID_From_Cmb
+            FrmISPOLNEND.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
+            FrmISPOLNEND.PS_ID_Saved = VELVATIX.REFRESH.GetCurPS_ID_From_Cmb
             '-----------------Открываем диалоговую форму-------------
             FFrmISPOLNEND.ShowDialog()
 
@@ -555,7 +554,7 @@ Partial Public Class FrmMain
             Dim FFrmFilesD As FrmFilesD
             FFrmFilesD = New FrmFilesD
             FrmFilesD.Priz_ADD = True
-            FrmFilesD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
+            FrmFilesD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
             '-----------------Открываем диалоговую форму-------------
             FFrmFilesD.ShowDialog()
 
@@ -587,7 +586,7 @@ Partial Public Class FrmMain
             Dim FFrmBankD As FrmBankD
             FFrmBankD = New FrmBankD
             FrmBankD.Priz_ADD = False
-            FrmBankD.ID_Saved = REFRESH.GetCurBANK_ID
+            FrmBankD.ID_Saved = VELVATIX.REFRESH.GetCurBANK_ID
             '-----------------Открываем диалоговую форму-------------
             FFrmBankD.ShowDialog()
 
@@ -595,8 +594,8 @@ Partial Public Class FrmMain
             Dim FFrmUpolnomRD As FrmUpolnomRD
             FFrmUpolnomRD = New FrmUpolnomRD
             FrmUpolnomRD.Priz_ADD = False
-            FrmUpolnomRD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
-            FrmUpolnomRD.ID_Saved = REFRESH.GetCurUPOLNOMR_ID
+            FrmUpolnomRD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
+            FrmUpolnomRD.ID_Saved = VELVATIX.REFRESH.GetCurUPOLNOMR_ID
             '-----------------Открываем диалоговую форму-------------
             FFrmUpolnomRD.ShowDialog()
 
@@ -604,7 +603,7 @@ Partial Public Class FrmMain
             Dim FFrmIn_PartnerD As FrmIn_PartnerD
             FFrmIn_PartnerD = New FrmIn_PartnerD
             FrmIn_PartnerD.Priz_ADD = False
-            FrmIn_PartnerD.ID_Saved = REFRESH.GetCurPARTNER_ID
+            FrmIn_PartnerD.ID_Saved = VELVATIX.REFRESH.GetCurPARTNER_ID
             '-----------------Открываем диалоговую форму-------------
             FFrmIn_PartnerD.ShowDialog()
 
@@ -612,8 +611,8 @@ Partial Public Class FrmMain
             Dim FFrmIn_Part_BanksD As FrmIn_Part_BanksD
             FFrmIn_Part_BanksD = New FrmIn_Part_BanksD
             FrmIn_Part_BanksD.Priz_ADD = False
-            FrmIn_Part_BanksD.PARTNER_ID_Saved = REFRESH.GetCurPARTNER_ID_From_Cmb
-            FrmIn_Part_BanksD.ID_Saved = REFRESH.GetCurIN_PART_BANK_ID
+            FrmIn_Part_BanksD.PARTNER_ID_Saved = VELVATIX.REFRESH.GetCurPARTNER_ID_From_Cmb
+            FrmIn_Part_BanksD.ID_Saved = VELVATIX.REFRESH.GetCurIN_PART_BANK_ID
             '-----------------Открываем диалоговую форму-------------
             FFrmIn_Part_BanksD.ShowDialog()
 
@@ -621,20 +620,20 @@ Partial Public Class FrmMain
             Dim FFrmSchetaD As FrmSchetaD
             FFrmSchetaD = New FrmSchetaD
             FrmSchetaD.Priz_ADD = False
-            FrmSchetaD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
-            FrmSchetaD.ID_Saved = REFRESH.GetCurSCHET_ID
+            FrmSchetaD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
+            FrmSchetaD.ID_Saved = VELVATIX.REFRESH.GetCurSCHET_ID
             '-----------------Открываем диалоговую форму-------------
             FFrmSchetaD.ShowDialog()
 
         ElseIf strLastMDIForm_Upper = "FrmListPS".ToUpper Then
 
             'Здесь проверка,если счет 6 - то это кредит, если другой - то договор
-            If REFRESH.IsCurPS_Contract = True Then
+            If VELVATIX.REFRESH.IsCurPS_Contract = True Then
                 Dim FFrmPS_Contract As FrmPS_Contract
                 FFrmPS_Contract = New FrmPS_Contract
                 FrmPS_Contract.Priz_ADD = False
-                FrmPS_Contract.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
-                FrmPS_Contract.ID_Saved = REFRESH.GetCurPS_ID
+                FrmPS_Contract.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
+                FrmPS_Contract.ID_Saved = VELVATIX.REFRESH.GetCurPS_ID
                 '-----------------Открываем диалоговую форму-------------
                 FFrmPS_Contract.ShowDialog()
 
@@ -642,8 +641,8 @@ Partial Public Class FrmMain
                 Dim FFrmPS_Credit As FrmPS_Credit
                 FFrmPS_Credit = New FrmPS_Credit
                 FrmPS_Credit.Priz_ADD = False
-                FrmPS_Credit.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
-                FrmPS_Credit.ID_Saved = REFRESH.GetCurPS_ID
+                FrmPS_Credit.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
+                FrmPS_Credit.ID_Saved = VELVATIX.REFRESH.GetCurPS_ID
                 '-----------------Открываем диалоговую форму-------------
                 FFrmPS_Credit.ShowDialog()
 
@@ -653,8 +652,8 @@ Partial Public Class FrmMain
             Dim FFrmOplataD As FrmOplataD
             FFrmOplataD = New FrmOplataD
             FrmOplataD.Priz_ADD = False
-            FrmOplataD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
-            FrmOplataD.ID_Saved = REFRESH.GetCurOPL_ID
+            FrmOplataD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
+            FrmOplataD.ID_Saved = VELVATIX.REFRESH.GetCurOPL_ID
             '-----------------Открываем диалоговую форму-------------
             FFrmOplataD.ShowDialog()
 
@@ -663,9 +662,9 @@ Partial Public Class FrmMain
             FFrmSPR_VAL_OPRD = New FrmSPR_VAL_OPRD
             FrmSPR_VAL_OPRD.Priz_ADD_Spr = False
             FrmSPR_VAL_OPRD.Priz_ADD_Opr = False
-            FrmSPR_VAL_OPRD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
-            FrmSPR_VAL_OPRD.SPR_ID_Saved = REFRESH.GetCurSPR_VAL_OPR_ID
-            FrmSPR_VAL_OPRD.NPP_Saved = REFRESH.GetCurSPR_VAL_OPR_NPP
+            FrmSPR_VAL_OPRD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
+            FrmSPR_VAL_OPRD.SPR_ID_Saved = VELVATIX.REFRESH.GetCurSPR_VAL_OPR_ID
+            FrmSPR_VAL_OPRD.VO_ID_Saved = VELVATIX.REFRESH.GetCurSPR_VAL_OPR_VO_ID
             '-----------------Открываем диалоговую форму-------------
             FFrmSPR_VAL_OPRD.ShowDialog()
 
@@ -674,9 +673,9 @@ Partial Public Class FrmMain
             FFrmSPR_RUBD = New FrmSPR_RUBD
             FrmSPR_RUBD.Priz_ADD_Spr = False
             FrmSPR_RUBD.Priz_ADD_Opr = False
-            FrmSPR_RUBD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
-            FrmSPR_RUBD.SPR_ID_Saved = REFRESH.GetCurSPR_RUB_ID
-            FrmSPR_RUBD.NPP_Saved = REFRESH.GetCurSPR_RUB_NPP
+            FrmSPR_RUBD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
+            FrmSPR_RUBD.SPR_ID_Saved = VELVATIX.REFRESH.GetCurSPR_RUB_ID
+            FrmSPR_RUBD.NPP_Saved = VELVATIX.REFRESH.GetCurSPR_RUB_NPP
             '-----------------Открываем диалоговую форму-------------
             FFrmSPR_RUBD.ShowDialog()
 
@@ -685,12 +684,12 @@ Partial Public Class FrmMain
             FFrmSPR_CONFIRMD = New FrmSPR_CONFIRMD
             FrmSPR_CONFIRMD.Priz_ADD_Spr = False
             FrmSPR_CONFIRMD.Priz_ADD_Opr = False
-            FrmSPR_CONFIRMD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
+            FrmSPR_CONFIRMD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
             ' Unlike the other two SPR dialogs, FrmSPR_CONFIRMD also gets the PS_ID from the PS
             ' combo.
-            FrmSPR_CONFIRMD.PS_ID_Saved = REFRESH.GetCurPS_ID_From_Cmb
-            FrmSPR_CONFIRMD.SPR_ID_Saved = REFRESH.GetCurSPR_CONFIRM_ID
-            FrmSPR_CONFIRMD.NPP_Saved = REFRESH.GetCurSPR_CONFIRM_NPP
+            FrmSPR_CONFIRMD.PS_ID_Saved = VELVATIX.REFRESH.GetCurPS_ID_From_Cmb
+            FrmSPR_CONFIRMD.SPR_ID_Saved = VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID
+            FrmSPR_CONFIRMD.NPP_Saved = VELVATIX.REFRESH.GetCurSPR_CONFIRM_NPP
             '-----------------Открываем диалоговую форму-------------
             FFrmSPR_CONFIRMD.ShowDialog()
 
@@ -698,9 +697,9 @@ Partial Public Class FrmMain
             Dim FFrmOBESPECHD As FrmOBESPECHD
             FFrmOBESPECHD = New FrmOBESPECHD
             FrmOBESPECHD.Priz_ADD = False
-            FrmOBESPECHD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
-            FrmOBESPECHD.PS_ID_Saved = REFRESH.GetCurOBESPECH_PS_ID
-            FrmOBESPECHD.ID_Saved = REFRESH.GetCurOBESPECH_ID
+            FrmOBESPECHD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
+            FrmOBESPECHD.PS_ID_Saved = VELVATIX.REFRESH.GetCurOBESPECH_PS_ID
+            FrmOBESPECHD.ID_Saved = VELVATIX.REFRESH.GetCurOBESPECH_ID
             '-----------------Открываем диалоговую форму-------------
             FFrmOBESPECHD.ShowDialog()
 
@@ -708,9 +707,9 @@ Partial Public Class FrmMain
             Dim FFrmKREDITD As FrmKREDITD
             FFrmKREDITD = New FrmKREDITD
             FrmKREDITD.Priz_ADD = False
-            FrmKREDITD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
-            FrmKREDITD.PS_ID_Saved = REFRESH.GetCurKREDIT_PS_ID
-            FrmKREDITD.ID_Saved = REFRESH.GetCurKREDIT_ID
+            FrmKREDITD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
+            FrmKREDITD.PS_ID_Saved = VELVATIX.REFRESH.GetCurKREDIT_PS_ID
+            FrmKREDITD.ID_Saved = VELVATIX.REFRESH.GetCurKREDIT_ID
             '-----------------Открываем диалоговую форму-------------
             FFrmKREDITD.ShowDialog()
 
@@ -718,9 +717,9 @@ Partial Public Class FrmMain
             Dim FFrmISPOLNEND As FrmISPOLNEND
             FFrmISPOLNEND = New FrmISPOLNEND
             FrmISPOLNEND.Priz_ADD = False
-            FrmISPOLNEND.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
-            FrmISPOLNEND.PS_ID_Saved = REFRESH.GetCurISPOLNEN_PS_ID
-            FrmISPOLNEND.ID_Saved = REFRESH.GetCurISPOLNEN_ID
+            FrmISPOLNEND.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
+            FrmISPOLNEND.PS_ID_Saved = VELVATIX.REFRESH.GetCurISPOLNEN_PS_ID
+            FrmISPOLNEND.ID_Saved = VELVATIX.REFRESH.GetCurISPOLNEN_ID
             '-----------------Открываем диалоговую форму-------------
             FFrmISPOLNEND.ShowDialog()
 
@@ -728,15 +727,15 @@ Partial Public Class FrmMain
             Dim FFrmFilesD As FrmFilesD
             FFrmFilesD = New FrmFilesD
             FrmFilesD.Priz_ADD = False
-            FrmFilesD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
-            FrmFilesD.ID_Saved = REFRESH.GetCurFiles_ID
+            FrmFilesD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
+            FrmFilesD.ID_Saved = VELVATIX.REFRESH.GetCurFiles_ID
             '-----------------Открываем диалоговую форму-------------
             FFrmFilesD.ShowDialog()
 
         ElseIf strLastMDIForm_Upper = "FrmDOGOVOR".ToUpper Then
 
 
-            If REFRESH.IsCurDOGOVOR_Contract = True Then
+            If VELVATIX.REFRESH.IsCurDOGOVOR_Contract = True Then
                 Dim FFrmDOGOVOR_Contract As FrmDOGOVOR_Contract
                 FFrmDOGOVOR_Contract = New FrmDOGOVOR_Contract
                 ' Both add flags are cleared, so the dialog gets an existing DOG_ID and DOG_NPP
@@ -744,9 +743,9 @@ Partial Public Class FrmMain
                 ' the dialog class.
                 FrmDOGOVOR_Contract.Priz_ADD_DOG = False
                 FrmDOGOVOR_Contract.Priz_ADD_NPP = False
-                FrmDOGOVOR_Contract.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
-                FrmDOGOVOR_Contract.DOG_ID_Saved = REFRESH.GetCurDOGOVOR_ID
-                FrmDOGOVOR_Contract.DOG_NPP_Saved = REFRESH.GetCurDOGOVOR_NPP
+                FrmDOGOVOR_Contract.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
+                FrmDOGOVOR_Contract.DOG_ID_Saved = VELVATIX.REFRESH.GetCurDOGOVOR_ID
+                FrmDOGOVOR_Contract.DOG_NPP_Saved = VELVATIX.REFRESH.GetCurDOGOVOR_NPP
                 '-----------------Открываем диалоговую форму-------------
                 FFrmDOGOVOR_Contract.ShowDialog()
             Else
@@ -754,9 +753,9 @@ Partial Public Class FrmMain
                 FFrmDOGOVOR_Credit = New FrmDOGOVOR_Credit
                 FrmDOGOVOR_Credit.Priz_ADD_DOG = False
                 FrmDOGOVOR_Credit.Priz_ADD_NPP = False
-                FrmDOGOVOR_Credit.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
-                FrmDOGOVOR_Credit.DOG_ID_Saved = REFRESH.GetCurDOGOVOR_ID
-                FrmDOGOVOR_Credit.DOG_NPP_Saved = REFRESH.GetCurDOGOVOR_NPP
+                FrmDOGOVOR_Credit.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
+                FrmDOGOVOR_Credit.DOG_ID_Saved = VELVATIX.REFRESH.GetCurDOGOVOR_ID
+                FrmDOGOVOR_Credit.DOG_NPP_Saved = VELVATIX.REFRESH.GetCurDOGOVOR_NPP
                 '-----------------Открываем диалоговую форму-------------
                 FFrmDOGOVOR_Credit.ShowDialog()
             End If

@@ -1,4 +1,4 @@
-Namespace LANMERIA
+Namespace VELVATIX
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class FrmOBESPECH
     Inherits System.Windows.Forms.Form

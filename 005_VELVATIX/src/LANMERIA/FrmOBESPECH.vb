@@ -1,7 +1,7 @@
 Imports Microsoft.Win32
 Imports TSConsts
 
-Namespace LANMERIA
+Namespace VELVATIX
 ''' <summary>
 ''' Guarantee list for the current resident and deal passport. Closing only hides the form, and the
 ''' grid, status panel and table style sit in shared fields so the Shared Load_Grid can refresh the

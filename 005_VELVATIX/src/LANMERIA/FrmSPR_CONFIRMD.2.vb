@@ -1,4 +1,4 @@
-Namespace LANMERIA
+Namespace VELVATIX
 Partial Public Class FrmSPR_CONFIRMD
     Inherits System.Windows.Forms.Form
 

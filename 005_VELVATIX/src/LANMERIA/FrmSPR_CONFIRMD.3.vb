@@ -1,4 +1,4 @@
-Namespace LANMERIA
+Namespace VELVATIX
 Partial Public Class FrmSPR_CONFIRMD
     Inherits System.Windows.Forms.Form
 #Region " Windows Form Designer generated code "
@@ -305,12 +305,12 @@ Partial Public Class FrmSPR_CONFIRMD
                         TabPagePodpisi.Enabled = False
                     Else
                         MsgBox("Подтверждающий документ добавлен.", MsgBoxStyle.Information, Me.Text)
-                        REFRESH.PositionInCmb("FrmSPR_CONFIRM", FrmSPR_CONFIRM.intStateFrm, FrmSPR_CONFIRM.FCombobox, FrmSPR_CONFIRM.FCombobox_ID, CInt(tbNumberSpravki.Text.Trim))
-                        FrmSPR_CONFIRM.Load_Grid(CInt(tbNumberSpravki.Text.Trim), CInt(tbNPP.Text.Trim), PS_ID_Saved)
+                        VELVATIX.REFRESH.PositionInCmb("FrmSPR_CONFIRM", FrmSPR_CONFIRM.intStateFrm, FrmSPR_CONFIRM.FCombobox, FrmSPR_CONFIRM.FCombobox_ID, CInt(tbNumberSpravki.Text.Trim))
+                        FrmSPR_CONFIRM.Load_Grid(VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID())
 
                     End If
 
-                    REFRESH.PositionInGrid("FrmBanks", FrmBanks.intStateFrm, _
+                    VELVATIX.REFRESH.PositionInGrid("FrmBanks", FrmBanks.intStateFrm, _
                                             FrmBanks.FGrid, FrmBanks.intFGridRowCount, _
                                             FrmBanks.FTS, FrmBanks.FTSColumnsCount, _
                                             "BANK_ID", CInt(DS_Banks.Tables(0).Rows(cmbBanks.SelectedIndex)("BANK_ID")))

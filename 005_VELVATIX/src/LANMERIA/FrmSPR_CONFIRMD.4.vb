@@ -1,5 +1,5 @@
 Imports System.Data.SqlClient
-Namespace LANMERIA
+Namespace VELVATIX
 Partial Public Class FrmSPR_CONFIRMD
     Inherits System.Windows.Forms.Form
 
@@ -106,11 +106,11 @@ Partial Public Class FrmSPR_CONFIRMD
 
                     NPP_Saved = CInt(tbNPP.Text.Trim)
                     RecalcOstatok()
-                    FrmSPR_CONFIRM.Load_Cmb(REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb)
+                    FrmSPR_CONFIRM.Load_Cmb(VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb)
                     'Если справка открыта то отобразить ПД в гриде
-                    REFRESH.PositionInGrid4("FrmSPR_CONFIRM", FrmSPR_CONFIRM.intStateFrm, FrmSPR_CONFIRM.FGrid, FrmSPR_CONFIRM.intFGridRowCount, FrmSPR_CONFIRM.FTS, FrmSPR_CONFIRM.FTSColumnsCount, "NPP", NPP_Saved, "SPR_ID", SPR_ID_Saved, "PS_ID", PS_ID_Saved, "RESIDENT_ID", RESIDENT_ID_Saved)
+                    VELVATIX.REFRESH.PositionInGrid4("FrmSPR_CONFIRM", FrmSPR_CONFIRM.intStateFrm, FrmSPR_CONFIRM.FGrid, FrmSPR_CONFIRM.intFGridRowCount, FrmSPR_CONFIRM.FTS, FrmSPR_CONFIRM.FTSColumnsCount, "NPP", NPP_Saved, "SPR_ID", SPR_ID_Saved, "PS_ID", PS_ID_Saved, "RESIDENT_ID", RESIDENT_ID_Saved)
                     'Справочник Банки // SPR_CONFIRMD
-                    REFRESH.PositionInGrid("FrmBanks", FrmBanks.intStateFrm, FrmBanks.FGrid, FrmBanks.intFGridRowCount, FrmBanks.FTS, FrmBanks.FTSColumnsCount, "BANK_ID", CInt(DS_Banks.Tables(0).Rows(cmbBanks.SelectedIndex).Item("BANK_ID")))
+                    VELVATIX.REFRESH.PositionInGrid("FrmBanks", FrmBanks.intStateFrm, FrmBanks.FGrid, FrmBanks.intFGridRowCount, FrmBanks.FTS, FrmBanks.FTSColumnsCount, "BANK_ID", CInt(DS_Banks.Tables(0).Rows(cmbBanks.SelectedIndex).Item("BANK_ID")))
 
                     tbNPP.Focus()
                     Exit Sub
@@ -144,8 +144,8 @@ Partial Public Class FrmSPR_CONFIRMD
 
         ElseIf Priz_DEL_Opr = True Then
             'Удаление Подтверждающего документа
-            Response = MsgBox("Вы действительно хотите удалить подтверждающий документ № строки : " & REFRESH.GetCurSPR_CONFIRM_NPP().ToString & _
-                              " в справке № : " & REFRESH.GetCurSPR_CONFIRM_ID.ToString & " ?", _
+            Response = MsgBox("Вы действительно хотите удалить подтверждающий документ № строки : " & VELVATIX.REFRESH.GetCurSPR_CONFIRM_NPP().ToString & _
+                              " в справке № : " & VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID.ToString & " ?", _
                               MsgBoxStyle.OKCancel + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, _
                               "Удаление подтверждающего документа")
         Else
@@ -234,7 +234,7 @@ Partial Public Class FrmSPR_CONFIRMD
 
                             MsgBox("Изменения внесены в базу данных.", 0 + 64 + 0, "Удаление подтверждающего документа")
                             'Обновляем Подтверждающие документы
-                            FrmSPR_CONFIRM.Load_Cmb(REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb)
+                            FrmSPR_CONFIRM.Load_Cmb(VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb)
                             Exit Sub
                         Case Else
                             MsgError("Необработанный код возврата: " & RC.ToString, "Сообщение для программиста") : Exit Sub

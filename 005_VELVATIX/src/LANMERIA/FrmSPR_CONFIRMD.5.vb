@@ -4,7 +4,7 @@ Imports CrystalDecisions.Shared
 Imports CrystalDecisions.ReportSource
 Imports LANMERIA.Common
 
-Namespace LANMERIA
+Namespace VELVATIX
 Partial Public Class FrmSPR_CONFIRMD
     Inherits System.Windows.Forms.Form
 

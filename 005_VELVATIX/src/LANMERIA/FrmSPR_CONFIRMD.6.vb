@@ -1,4 +1,4 @@
-Namespace LANMERIA
+Namespace VELVATIX
 Partial Public Class FrmSPR_CONFIRMD
     Inherits System.Windows.Forms.Form
 
@@ -662,7 +662,7 @@ Partial Public Class FrmSPR_CONFIRMD
         Dim Result As Integer
 
         ' Any nonzero result from Read_PS_For_Bank leaves no passport selected.
-        Result = Read_PS_For_Bank(Me.cmbPS, DS_PS, Me.DS_Banks.Tables(0).Rows(Me.cmbBanks.SelectedIndex).Item("BANK_ID"))
+        Result = Read_PS_For_Bank(Me.cmbPS, DS_PS, Me.DS_Banks.Tables(0).Rows(Me.cmbBanks.SelectedIndex).Item("BANK_ID"), 0)
 
         If Result <> 0 Then Me.cmbPS.SelectedIndex = -1
 

@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 
-Namespace LANMERIA
+Namespace VELVATIX
 Partial Public Class FrmSPR_CONFIRMD
     Inherits System.Windows.Forms.Form
 
@@ -188,7 +188,7 @@ Partial Public Class FrmSPR_CONFIRMD
                     MsgBox("Изменения внесены в базу данных.", MsgBoxStyle.OkOnly Or MsgBoxStyle.Information, "Очистка даты передачи Справки в Банк")
 
                     'Перезаполнение грида данными из БД
-                    FrmSPR_CONFIRM.Load_Grid(REFRESH.GetCurSPR_CONFIRM_ID(), REFRESH.GetCurSPR_CONFIRM_NPP(), REFRESH.GetCurSPR_CONFIRM_PS_ID())
+                    FrmSPR_CONFIRM.Load_Grid(VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID())
 
                     ' After a successful clear there is nothing left to clear, so the field is
                     ' emptied and the button disabled.

@@ -1,4 +1,4 @@
-Namespace LANMERIA
+Namespace VELVATIX
 Partial Public Class FrmSPR_CONFIRMD
     Inherits System.Windows.Forms.Form
 
@@ -12,9 +12,9 @@ Partial Public Class FrmSPR_CONFIRMD
         cmbKODD.Items.Clear()
         Dim rc As Integer
         If tbD_PRED.Text.Trim.Length > 0 Then
-            rc = Read_CONFIRM_DOC_NAMES(cmbKODD, DS_CONFIRM_DOC, tbD_PRED.Text.Trim)
+            rc = Read_CONFIRM_DOC_NAMES(cmbKODD, DS_CONFIRM_DOC, tbD_PRED.Text.Trim, "")
         Else
-            rc = Read_CONFIRM_DOC_NAMES(cmbKODD, DS_CONFIRM_DOC, Format(DateTime.Now, "dd.MM.yyyy"))
+            rc = Read_CONFIRM_DOC_NAMES(cmbKODD, DS_CONFIRM_DOC, Format(DateTime.Now, "dd.MM.yyyy"), "")
         End If
 
         If rc = 0 Then

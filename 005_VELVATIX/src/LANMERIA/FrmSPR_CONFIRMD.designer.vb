@@ -1,4 +1,4 @@
-Namespace LANMERIA
+Namespace VELVATIX
 Partial Class FrmSPR_CONFIRMD
     Inherits System.Windows.Forms.Form
 

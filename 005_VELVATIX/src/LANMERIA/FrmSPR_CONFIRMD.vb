@@ -5,7 +5,7 @@ Imports VB = Microsoft.VisualBasic
 Imports System
 
 
-Namespace LANMERIA
+Namespace VELVATIX
 Partial Public Class FrmSPR_CONFIRMD
     Inherits System.Windows.Forms.Form
 
@@ -27,6 +27,7 @@ Partial Public Class FrmSPR_CONFIRMD
     Public Shared SPR_ID_Saved As Integer = 0 '  Передача данных к контрагентам
 
     Public Shared NPP_Saved As Integer = 0
+    Public Shared PD_ID_Saved As Integer = 0 ' the document (PD_ID) FrmSPR_CONFIRM, FrmSPR_CONFIRM_Q and _Q2 position on and delete
     Public Shared RESIDENT_ID_Saved As Integer = 0
     Public Shared PS_ID_Saved As Integer = 0
 

@@ -1,7 +1,7 @@
 Imports System.Data
 Imports System.Data.SqlClient
 
-Namespace LANMERIA
+Namespace VELVATIX
 Public Class FrmTunerVIDOP
     ''' <summary>
     ''' Name of the flag column for the current mode; empty until Load recognises the Tag.
@@ -14,7 +14,7 @@ Public Class FrmTunerVIDOP
 
         ChkListKODOP.Items.Clear()
 
-        RC = VK.Read_VIDOP_ForCheckedListBox(ChkListKODOP)
+        RC = VK.Read_VIDOP_ForCheckedListBox(ChkListKODOP, New DataSet, "", False, "PR_USLUG")
 
         ' A nonzero result means the list could not be read, so it is emptied and bulk ticking
         ' disabled.

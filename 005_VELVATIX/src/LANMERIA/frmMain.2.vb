@@ -5,7 +5,7 @@ Imports System.Drawing.Printing
 Imports System.Net.Sockets
 Imports System.Net.Dns
 
-Namespace LANMERIA
+Namespace VELVATIX
 Partial Public Class FrmMain
     Inherits System.Windows.Forms.Form
 #Region " Windows Form Designer generated code "
@@ -85,7 +85,7 @@ Partial Public Class FrmMain
     ''' These are per instance, unlike the shared forms. Each New FrmMain, including the one built
     ''' for Fmain, creates its own set of these windows.
     ''' </summary>
-    Public FFrmBanks As FrmBanks = New FrmBanks
+    Friend FFrmBanks As FrmBanks = New FrmBanks
     Public FFrmUpolnom As FrmUpolnomR = New FrmUpolnomR
     Public FFrmScheta As FrmScheta = New FrmScheta
     Public FFrmIn_Partner As FrmIn_Partner = New FrmIn_Partner

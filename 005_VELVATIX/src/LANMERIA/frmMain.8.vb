@@ -5,7 +5,7 @@ Imports CrystalDecisions.Shared
 Imports CrystalDecisions.CrystalReports.Engine
 Imports CrystalDecisions.ReportSource
 
-Namespace LANMERIA
+Namespace VELVATIX
 Partial Public Class FrmMain
     Inherits System.Windows.Forms.Form
 
@@ -32,41 +32,41 @@ Partial Public Class FrmMain
     Public Shared Sub ButtonDeleteClick()
         Dim FrmSPRR_VAL_OPR As FrmSPR_VAL_OPR_Q
         Dim FrmSPRR_RUB As FrmSPR_RUB_Q
-        Dim FrmSPRR_CONFIRM As FrmSPR_CONFIRM_Q
+        Dim FrmSPRR_CONFIRM As FrmSPR_CONFIRM_Q2
 
         Select Case [GLOBAL].strLastMDIForm.Trim().ToUpper
 
             Case "FrmBanks".ToUpper
-                FrmBankD.ID_Saved = REFRESH.GetCurBANK_ID()
+                FrmBankD.ID_Saved = VELVATIX.REFRESH.GetCurBANK_ID()
                 FrmBankD.DeleteBank()
 
             Case "FrmUpolnomR".ToUpper
-                FrmUpolnomRD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
-                FrmUpolnomRD.ID_Saved = REFRESH.GetCurUPOLNOMR_ID()
+                FrmUpolnomRD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
+                FrmUpolnomRD.ID_Saved = VELVATIX.REFRESH.GetCurUPOLNOMR_ID()
                 FrmUpolnomRD.DeleteUpolnomR()
 
             Case "FrmScheta".ToUpper
-                FrmSchetaD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
-                FrmSchetaD.ID_Saved = REFRESH.GetCurSCHET_ID()
+                FrmSchetaD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
+                FrmSchetaD.ID_Saved = VELVATIX.REFRESH.GetCurSCHET_ID()
                 FrmSchetaD.DeleteScheta()
 
             Case "FrmIn_Partner".ToUpper
-                FrmIn_PartnerD.ID_Saved = REFRESH.GetCurPARTNER_ID()
+                FrmIn_PartnerD.ID_Saved = VELVATIX.REFRESH.GetCurPARTNER_ID()
                 FrmIn_PartnerD.DeleteIn_Partner()
 
             Case "FrmIn_Part_Banks".ToUpper
-                FrmIn_Part_BanksD.PARTNER_ID_Saved = REFRESH.GetCurPARTNER_ID_From_Cmb()
-                FrmIn_Part_BanksD.ID_Saved = REFRESH.GetCurIN_PART_BANK_ID()
+                FrmIn_Part_BanksD.PARTNER_ID_Saved = VELVATIX.REFRESH.GetCurPARTNER_ID_From_Cmb()
+                FrmIn_Part_BanksD.ID_Saved = VELVATIX.REFRESH.GetCurIN_PART_BANK_ID()
                 FrmIn_Part_BanksD.DeleteIn_Part_Banks()
 
             Case "FrmListPS".ToUpper
-                FrmPS_Contract.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
-                FrmPS_Contract.ID_Saved = REFRESH.GetCurPS_ID()
+                FrmPS_Contract.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
+                FrmPS_Contract.ID_Saved = VELVATIX.REFRESH.GetCurPS_ID()
                 FrmPS_Contract.DeletePS_Contract()
 
             Case "FrmOplata".ToUpper
-                FrmOplataD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
-                FrmOplataD.ID_Saved = REFRESH.GetCurOPL_ID()
+                FrmOplataD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
+                FrmOplataD.ID_Saved = VELVATIX.REFRESH.GetCurOPL_ID()
                 FrmOplataD.DeleteOplata()
 
             Case "FrmSPR_VAL_OPR".ToUpper
@@ -80,37 +80,36 @@ Partial Public Class FrmMain
                 FrmSPRR_RUB.ShowDialog()
 
             Case "FrmSPR_CONFIRM".ToUpper
-                FrmSPRR_CONFIRM = New FrmSPR_CONFIRM_Q
-                FrmSPR_CONFIRM_Q.qDel = True
+                FrmSPRR_CONFIRM = New FrmSPR_CONFIRM_Q2
                 FrmSPRR_CONFIRM.ShowDialog()
 
             Case "FrmOBESPECH".ToUpper
-                FrmOBESPECHD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
-                FrmOBESPECHD.PS_ID_Saved = REFRESH.GetCurOBESPECH_PS_ID()
-                FrmOBESPECHD.ID_Saved = REFRESH.GetCurOBESPECH_ID()
+                FrmOBESPECHD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
+                FrmOBESPECHD.PS_ID_Saved = VELVATIX.REFRESH.GetCurOBESPECH_PS_ID()
+                FrmOBESPECHD.ID_Saved = VELVATIX.REFRESH.GetCurOBESPECH_ID()
                 FrmOBESPECHD.DeleteObespech()
 
             Case "FrmKREDIT".ToUpper
-                FrmKREDITD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
-                FrmKREDITD.PS_ID_Saved = REFRESH.GetCurKREDIT_PS_ID()
-                FrmKREDITD.ID_Saved = REFRESH.GetCurKREDIT_ID()
+                FrmKREDITD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
+                FrmKREDITD.PS_ID_Saved = VELVATIX.REFRESH.GetCurKREDIT_PS_ID()
+                FrmKREDITD.ID_Saved = VELVATIX.REFRESH.GetCurKREDIT_ID()
                 FrmKREDITD.DeleteKREDIT()
 
             Case "FrmISPOLNEN".ToUpper
-                FrmISPOLNEND.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
-                FrmISPOLNEND.PS_ID_Saved = REFRESH.GetCurISPOLNEN_PS_ID()
-                FrmISPOLNEND.ID_Saved = REFRESH.GetCurISPOLNEN_ID()
+                FrmISPOLNEND.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
+                FrmISPOLNEND.PS_ID_Saved = VELVATIX.REFRESH.GetCurISPOLNEN_PS_ID()
+                FrmISPOLNEND.ID_Saved = VELVATIX.REFRESH.GetCurISPOLNEN_ID()
                 FrmISPOLNEND.DeleteISPOLNEN()
 
             Case "FrmFiles".ToUpper
-                FrmFilesD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
-                FrmFilesD.ID_Saved = REFRESH.GetCurFiles_ID()
+                FrmFilesD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
+                FrmFilesD.ID_Saved = VELVATIX.REFRESH.GetCurFiles_ID()
                 FrmFilesD.Delete_Files()
 
             Case "FrmDOGOVOR".ToUpper
-                FrmDOGOVOR_Contract.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
-                FrmDOGOVOR_Contract.DOG_ID_Saved = REFRESH.GetCurDOGOVOR_ID()
-                FrmDOGOVOR_Contract.DOG_NPP_Saved = REFRESH.GetCurDOGOVOR_NPP()
+                FrmDOGOVOR_Contract.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
+                FrmDOGOVOR_Contract.DOG_ID_Saved = VELVATIX.REFRESH.GetCurDOGOVOR_ID()
+                FrmDOGOVOR_Contract.DOG_NPP_Saved = VELVATIX.REFRESH.GetCurDOGOVOR_NPP()
                 FrmDOGOVOR_Contract.DeleteDOGOVOR_Contract()
 
             Case Else
@@ -321,7 +320,8 @@ Partial Public Class FrmMain
                        FrmOplata.FGrid(FrmOplata.FGrid.CurrentRowIndex, _
                                                           TSGrids.GetColNumberByName(FrmOplata.FTS, _
                                                                                      FrmOplata.FTSColumnsCount, _
-                                                                                     "TYPE")).ToString()) = 0) Then
+                                                                                     "TYPE")).ToString(), _
+                       FrmOplata.FGrid(FrmOplata.FGrid.CurrentRowIndex, TSGrids.GetColNumberByName(FrmOplata.FTS, FrmOplata.FTSColumnsCount, "PRIZ_138")).ToString()) = 0) Then
                         RasprOplata_Oplata.Enabled = True
                     End If
 
@@ -343,7 +343,9 @@ Partial Public Class FrmMain
                     FrmSPR_CONFIRM.FGrid(FrmSPR_CONFIRM.FGrid.CurrentRowIndex, _
                     TSGrids.GetColNumberByName(FrmSPR_CONFIRM.FTS, FrmSPR_CONFIRM.FTSColumnsCount, "KODD")).ToString.Trim(), _
                     FrmSPR_CONFIRM.FGrid(FrmSPR_CONFIRM.FGrid.CurrentRowIndex, _
-                    TSGrids.GetColNumberByName(FrmSPR_CONFIRM.FTS, FrmSPR_CONFIRM.FTSColumnsCount, "DIRECTION")).ToString.Trim()) <> 0 Then
+                    TSGrids.GetColNumberByName(FrmSPR_CONFIRM.FTS, FrmSPR_CONFIRM.FTSColumnsCount, "DIRECTION")).ToString.Trim(), _
+                    FrmSPR_CONFIRM.FGrid(FrmSPR_CONFIRM.FGrid.CurrentRowIndex, _
+                    TSGrids.GetColNumberByName(FrmSPR_CONFIRM.FTS, FrmSPR_CONFIRM.FTSColumnsCount, "PR_NOT_CALC")).ToString.Trim()) <> 0 Then
                         RasprSPR_CONFIRM_Oplata.Enabled = True
                     End If
 
@@ -584,9 +586,9 @@ Partial Public Class FrmMain
     End Sub
 
     Private Sub MnuOb_Load_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuOb_Load.Click
-        Dim FrmLoad1 As FrmLoad
+        Dim FrmLoad1 As FrmLoadFormatCB
 
-        FrmLoad1 = New FrmLoad
+        FrmLoad1 = New FrmLoadFormatCB
         FrmLoad1.ShowDialog()
     End Sub
 

@@ -1,6 +1,14 @@
 Namespace VELVATIX
 Public Class FormZastavka2
 
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+    End Sub
+
     Private Sub FormZastavka2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         TimerShow.Start()
     End Sub

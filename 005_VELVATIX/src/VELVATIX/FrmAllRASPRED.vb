@@ -163,10 +163,10 @@ Public Class FrmAllRASPRED
                     ' The open lists are reloaded only if at least one document or payment was
                     ' distributed, and only if the run covered the participant those lists
                     ' currently show. RESIDENT_ID 0 means all participants, so it always matches.
-                    If cntAll > 0 And (RESIDENT_ID = 0 Or RESIDENT_ID = REFRESH.GetCurRESIDENT_ID()) Then
-                        FrmSPR_CONFIRM.Load_Grid(REFRESH.GetCurSPR_CONFIRM_PD_ID())
-                        FrmPD.Load_Grid(REFRESH.GetCurPD_ID())
-                        FrmOplata.Load_Grid(REFRESH.GetCurOPL_ID())
+                    If cntAll > 0 And (RESIDENT_ID = 0 Or RESIDENT_ID = VELVATIX.REFRESH.GetCurRESIDENT_ID()) Then
+                        FrmSPR_CONFIRM.Load_Grid(VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID())
+                        FrmPD.Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
+                        FrmOplata.Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID())
                     End If
 
                     SetFormEnabled(True)
@@ -615,7 +615,7 @@ Public Class FrmAllRASPRED
     End Sub
 
     Private Sub btnFindResident_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFindResident.Click
-        REFRESH.FindInCmb(cmbResidents, True)
+        VELVATIX.REFRESH.FindInCmb(cmbResidents, True)
     End Sub
     Private Sub cmbResidents_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmbResidents.KeyDown
         ' Enter moves focus through participant, contract, then the type checkboxes. From
@@ -705,7 +705,7 @@ Public Class FrmAllRASPRED
         End If
     End Sub
     Private Sub btnFindDOGOVOR_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFindDOGOVOR.Click
-        REFRESH.FindInCmb(cmbDOGOVOR, False)
+        VELVATIX.REFRESH.FindInCmb(cmbDOGOVOR, False)
     End Sub
     ''' <summary>
     ''' Only toggles the checkboxes. Nothing runs until btnRun is pressed.

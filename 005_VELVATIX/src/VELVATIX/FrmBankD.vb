@@ -314,13 +314,13 @@ Public Class FrmBankD
 
                     'если поменялся РЕГ №, то перечитать все грида, в которых прямо или косвенно фигурирует Банк
                     If Priz_Change_RegNum = True Then
-                        FrmListPS.Load_Grid(REFRESH.GetCurPS_ID_From_Cmb)
-                        FrmMain.Load_CmbPS(REFRESH.GetCurPS_ID_From_Cmb)
+                        FrmListPS.Load_Grid(VELVATIX.REFRESH.GetCurPS_ID_From_Cmb)
+                        FrmMain.Load_CmbPS(VELVATIX.REFRESH.GetCurPS_ID_From_Cmb)
 
-                        FrmOplata.Load_Grid(REFRESH.GetCurOPL_ID)
-                        FrmSPR_VAL_OPR.Load_Grid(REFRESH.GetCurSPR_VAL_OPR_VO_ID)
-                        FrmSPR_RUB.Load_Grid(REFRESH.GetCurSPR_RUB_ID, REFRESH.GetCurSPR_RUB_NPP)
-                        FrmDOGOVOR.Load_Grid(REFRESH.GetCurDOGOVOR_ID, REFRESH.GetCurDOGOVOR_NPP, False)
+                        FrmOplata.Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID)
+                        FrmSPR_VAL_OPR.Load_Grid(VELVATIX.REFRESH.GetCurSPR_VAL_OPR_VO_ID)
+                        FrmSPR_RUB.Load_Grid(VELVATIX.REFRESH.GetCurSPR_RUB_ID, VELVATIX.REFRESH.GetCurSPR_RUB_NPP)
+                        FrmDOGOVOR.Load_Grid(VELVATIX.REFRESH.GetCurDOGOVOR_ID, VELVATIX.REFRESH.GetCurDOGOVOR_NPP)
                     End If
 
                     ' Cleared only on success. After a failed save the flag stays set, so the next
@@ -425,7 +425,7 @@ Public Class FrmBankD
                 Case 0
                     ' The deleted ID no longer exists, so the list is reloaded on the ID returned
                     ' by VK.DefBANK_ID_For_PS for the current PS.
-                    FrmBanks.Load_Grid(VK.DefBANK_ID_For_PS(REFRESH.GetCurPS_ID_From_Cmb))
+                    FrmBanks.Load_Grid(VK.DefBANK_ID_For_PS(VELVATIX.REFRESH.GetCurPS_ID_From_Cmb))
 
                     MsgBox("Изменения внесены в базу данных." _
                           , MsgBoxStyle.ApplicationModal + MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Удаление информации об Уполномоченном Банке")

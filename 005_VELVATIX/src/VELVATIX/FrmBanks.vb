@@ -38,7 +38,7 @@ Partial Class FrmBanks
         If intStateFrm = 0 Then intStateFrm = 3 Else intStateFrm = 4
         e.Cancel = True
         Me.Hide()
-        REFRESH.DefEnabledToolBarGeneral()
+        VELVATIX.REFRESH.DefEnabledToolBarGeneral()
     End Sub
 
     Private Sub FrmBanks_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -48,7 +48,7 @@ Partial Class FrmBanks
         ' FStatusBarPanel1, so both must be set before the first load.
         FStatusBarPanel1 = StatusBarPanel1
         '
-        Load_Grid(VK.DefBANK_ID_For_PS(REFRESH.GetCurPS_ID_From_Cmb))
+        Load_Grid(VK.DefBANK_ID_For_PS(VELVATIX.REFRESH.GetCurPS_ID_From_Cmb))
     End Sub
 
     Private Sub FrmBanks_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
@@ -57,12 +57,12 @@ Partial Class FrmBanks
         ' grid because Load_Grid only runs in states 0 and 1.
         If intStateFrm = 3 Then
             intStateFrm = 0
-            Load_Grid(VK.DefBANK_ID_For_PS(REFRESH.GetCurPS_ID_From_Cmb))
+            Load_Grid(VK.DefBANK_ID_For_PS(VELVATIX.REFRESH.GetCurPS_ID_From_Cmb))
         ElseIf intStateFrm = 4 Then
             intStateFrm = 1
-            Load_Grid(VK.DefBANK_ID_For_PS(REFRESH.GetCurPS_ID_From_Cmb))
+            Load_Grid(VK.DefBANK_ID_For_PS(VELVATIX.REFRESH.GetCurPS_ID_From_Cmb))
         Else
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
     End Sub
 
@@ -84,13 +84,13 @@ Partial Class FrmBanks
         StatusBarPanel1.Width = Me.Width
         If Me.WindowState = FormWindowState.Minimized Then
             intStateFrm = 1
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
         ' And binds tighter than Or, so this reads (Normal And state 1) Or (Maximized And state
         ' 1): only a restore from minimized resets the state to 0.
         If Me.WindowState = FormWindowState.Normal And intStateFrm = 1 Or Me.WindowState = FormWindowState.Maximized And intStateFrm = 1 Then
             intStateFrm = 0
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
     End Sub
 
@@ -155,7 +155,7 @@ Partial Class FrmBanks
         ' FlagForPaint is set by a header click in MouseUp. After the grid re-sorts, the first
         ' repaint moves back to the saved BANK_ID and to the clicked column, once only.
         If FlagForPaint = True Then
-            REFRESH.PositionInGrid("FrmBanks", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "BANK_ID", FrmBankD.ID_Saved)
+            VELVATIX.REFRESH.PositionInGrid("FrmBanks", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "BANK_ID", FrmBankD.ID_Saved)
             FGrid.CurrentCell = New DataGridCell(FGrid.CurrentRowIndex, CurrentColumn)
             FlagForPaint = False
         End If
@@ -241,8 +241,8 @@ Partial Class FrmBanks
                 gConString.Close()
             End Try
             '
-            REFRESH.PositionInGrid("FrmBanks", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "BANK_ID", pID)
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.PositionInGrid("FrmBanks", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "BANK_ID", pID)
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
     End Sub
 
@@ -259,7 +259,7 @@ Partial Class FrmBanks
             FlagForPaint = True
             ' The current bank is saved before the sort so the repaint can find the same row
             ' again.
-            FrmBankD.ID_Saved = REFRESH.GetCurBANK_ID()
+            FrmBankD.ID_Saved = VELVATIX.REFRESH.GetCurBANK_ID()
             CurrentColumn = oHti.Column
         End If
     End Sub

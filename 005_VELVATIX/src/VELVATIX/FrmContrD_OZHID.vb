@@ -215,7 +215,7 @@ Public Class FrmContrD_OZHID
     End Sub
 
     Private Sub btnFindResident_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFindResident.Click
-        REFRESH.FindInCmb(cmbResidents, True)
+        VELVATIX.REFRESH.FindInCmb(cmbResidents, True)
     End Sub
 
     Private Sub cmbResidents_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmbResidents.KeyDown
@@ -274,7 +274,7 @@ Public Class FrmContrD_OZHID
 
 
     Private Sub btnFindDOGOVOR_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFindDOGOVOR.Click
-        REFRESH.FindInCmb(cmbDOGOVOR, False)
+        VELVATIX.REFRESH.FindInCmb(cmbDOGOVOR, False)
     End Sub
 
     Private Sub ChkImport_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChkOPLATA.KeyDown

@@ -1,6 +1,14 @@
 Namespace VELVATIX
 Public Class FrmContrSrok
 
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+    End Sub
+
     ''' <summary>
     ''' Report parameters, set in btnPrint_Click just before the reports run. An ID of 0 means no
     ''' filter: either "&lt; все &gt;" was chosen or nothing was loaded.
@@ -277,7 +285,7 @@ Public Class FrmContrSrok
     End Sub
 
     Private Sub btnFindResident_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindResident.Click
-        REFRESH.FindInCmb(cmbResidents, True)
+        VELVATIX.REFRESH.FindInCmb(cmbResidents, True)
     End Sub
 
     Private Sub cmbResidents_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmbResidents.KeyDown
@@ -386,7 +394,7 @@ Public Class FrmContrSrok
     End Function
 
     Private Sub btnFindPS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindPS.Click
-        REFRESH.FindInCmb(cmbPS, False)
+        VELVATIX.REFRESH.FindInCmb(cmbPS, False)
     End Sub
 
     Private Sub ChkImport_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ChkImport.KeyDown
@@ -521,7 +529,7 @@ Public Class FrmContrSrok
     End Sub
 
     Private Sub btnFindBanks_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindBanks.Click
-        REFRESH.FindInCmb(cmbBanks, True)
+        VELVATIX.REFRESH.FindInCmb(cmbBanks, True)
     End Sub
 
 End Class

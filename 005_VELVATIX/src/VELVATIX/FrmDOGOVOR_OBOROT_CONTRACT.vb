@@ -294,11 +294,11 @@ Public Class FrmDOGOVOR_OBOROT_CONTRACT
     End Sub
 
     Private Sub btnFindResident_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindResident.Click
-        REFRESH.FindInCmb(cmbResidents, True)
+        VELVATIX.REFRESH.FindInCmb(cmbResidents, True)
     End Sub
 
     Private Sub btnFindDOGOVOR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindDOGOVOR.Click
-        REFRESH.FindInCmb(cmbDOGOVOR, False)
+        VELVATIX.REFRESH.FindInCmb(cmbDOGOVOR, False)
     End Sub
 
     Private Sub txtDEND_C_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtDEND_C.KeyDown
@@ -341,7 +341,7 @@ Public Class FrmDOGOVOR_OBOROT_CONTRACT
     End Sub
 
     Private Sub btnFindInPart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindInPart.Click
-        REFRESH.FindInCmb(cmbInParts, True)
+        VELVATIX.REFRESH.FindInCmb(cmbInParts, True)
     End Sub
 
     Private Sub cmbKodContract_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmbKodContract.KeyDown

@@ -283,11 +283,11 @@ Public Class FrmDOGOVOR_SALDO_2
     End Sub
 
     Private Sub btnFindResident_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindResident.Click
-        Call REFRESH.FindInCmb(cmbResidents, True)
+        Call VELVATIX.REFRESH.FindInCmb(cmbResidents, True)
     End Sub
 
     Private Sub btnFindDOGOVOR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindDOGOVOR.Click
-        Call REFRESH.FindInCmb(cmbDOGOVOR, False)
+        Call VELVATIX.REFRESH.FindInCmb(cmbDOGOVOR, False)
     End Sub
 
     Private Sub txtDEND_C_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtDEND_C.KeyDown
@@ -326,7 +326,7 @@ Public Class FrmDOGOVOR_SALDO_2
         End If
     End Sub
     Private Sub btnFindInPart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindInPart.Click
-        Call REFRESH.FindInCmb(cmbInParts, True)
+        Call VELVATIX.REFRESH.FindInCmb(cmbInParts, True)
     End Sub
 
     Private Sub cmbKodContract_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmbKodContract.KeyDown

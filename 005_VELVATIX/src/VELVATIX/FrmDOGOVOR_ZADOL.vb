@@ -301,12 +301,12 @@ Partial Class FrmDOGOVOR_ZADOL
     End Sub
 
     Private Sub btnFindResident_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindResident.Click
-        REFRESH.FindInCmb(Me.cmbResidents, True)
+        VELVATIX.REFRESH.FindInCmb(Me.cmbResidents, True)
     End Sub
 
 
     Private Sub btnFindDOGOVOR_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFindDOGOVOR.Click
-        REFRESH.FindInCmb(Me.cmbDOGOVOR, False)
+        VELVATIX.REFRESH.FindInCmb(Me.cmbDOGOVOR, False)
     End Sub
 
     Private Sub txtDEND_C_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtDEND_C.KeyDown

@@ -264,7 +264,7 @@ Public Class FrmFilterOplata
             FrmOplata.intFiltr = 5
             FrmOplata.blnEnhFiltrOn = True
 
-            FrmOplata.Load_Grid(REFRESH.GetCurOPL_ID)
+            FrmOplata.Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID)
 
             ' The cursor is reset and the dialog closed only after Load_Grid returns.
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default

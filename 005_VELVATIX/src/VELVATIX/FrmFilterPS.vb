@@ -162,7 +162,7 @@ Partial Public Class FrmFilterPS
             FrmListPS.intFiltr = 6
             FrmListPS.blnEnhFiltrOn = True
             ' Passes the current passport id to the reload.
-            FrmListPS.Load_Grid(REFRESH.GetCurPS_ID)
+            FrmListPS.Load_Grid(VELVATIX.REFRESH.GetCurPS_ID)
 
             Cursor.Current = Cursors.Default()
             Me.Close()

@@ -5,6 +5,14 @@ Namespace VELVATIX
 ''' </summary>
 Public Class FrmFiltrSPR_RUB
 
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+    End Sub
+
 #Region "Public Property"
     ''' <summary>
     ''' Zero means no bank filter. The combo's "&lt; все &gt;" entry maps to 0.

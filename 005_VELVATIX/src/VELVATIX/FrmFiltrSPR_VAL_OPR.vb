@@ -210,7 +210,7 @@ Partial Public Class FrmFiltrSPR_VAL_OPR
         FrmSPR_VAL_OPR.blnEnhFiltrOn = True
         ' The list is reloaded with this dialog's conditions now in the shared fields, then the
         ' dialog closes.
-        FrmSPR_VAL_OPR.Load_Grid(REFRESH.GetCurSPR_VAL_OPR_VO_ID)
+        FrmSPR_VAL_OPR.Load_Grid(VELVATIX.REFRESH.GetCurSPR_VAL_OPR_VO_ID)
 
         Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         Me.Close()
@@ -257,7 +257,7 @@ Partial Public Class FrmFiltrSPR_VAL_OPR
         If txtDPRED_C.Text.Trim.Length > 0 And txtDPRED_PO.Text.Trim.Length > 0 Then
             If Common.FormatDateForEqual(txtDPRED_C.Text) > Common.FormatDateForEqual(txtDPRED_PO.Text) Then
                 Beep()
-                MsgBox("Неверный диапазон дат.", MsgBoxStyle.OK + MsgBoxStyle.Exclamation, Me.Text)
+                MsgBox("Неверный диапазон дат.", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, Me.Text)
                 txtDPRED_C.Focus()
                 Exit Function
             End If
@@ -266,7 +266,7 @@ Partial Public Class FrmFiltrSPR_VAL_OPR
         If txtDPRED_BANK_C.Text.Trim.Length > 0 And txtDPRED_BANK_PO.Text.Trim.Length > 0 Then
             If Common.FormatDateForEqual(txtDPRED_BANK_C.Text) > Common.FormatDateForEqual(txtDPRED_BANK_PO.Text) Then
                 Beep()
-                MsgBox("Неверный диапазон дат.", MsgBoxStyle.OK + MsgBoxStyle.Exclamation, Me.Text)
+                MsgBox("Неверный диапазон дат.", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, Me.Text)
                 txtDPRED_BANK_C.Focus()
                 Exit Function
             End If
@@ -275,7 +275,7 @@ Partial Public Class FrmFiltrSPR_VAL_OPR
         If txtDDOC_C.Text.Trim.Length > 0 And txtDDOC_PO.Text.Trim.Length > 0 Then
             If Common.FormatDateForEqual(txtDDOC_C.Text) > Common.FormatDateForEqual(txtDDOC_PO.Text) Then
                 Beep()
-                MsgBox("Неверный диапазон дат.", MsgBoxStyle.OK + MsgBoxStyle.Exclamation, Me.Text)
+                MsgBox("Неверный диапазон дат.", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, Me.Text)
                 txtDDOC_C.Focus()
                 Exit Function
             End If
@@ -286,7 +286,7 @@ Partial Public Class FrmFiltrSPR_VAL_OPR
             ' as text.
             If CDbl(txtSUMP_C.Text) > CDbl(txtSUMP_PO.Text) Then
                 Beep()
-                MsgBox("Неверный диапазон сумм.", MsgBoxStyle.OK + MsgBoxStyle.Exclamation, Me.Text)
+                MsgBox("Неверный диапазон сумм.", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, Me.Text)
                 txtSUMP_C.Focus()
                 Exit Function
             End If
@@ -294,7 +294,7 @@ Partial Public Class FrmFiltrSPR_VAL_OPR
         If txtSUMK_C.Text.Trim.Length > 0 And txtSUMK_PO.Text.Trim.Length > 0 Then
             If CDbl(txtSUMK_C.Text) > CDbl(txtSUMK_PO.Text) Then
                 Beep()
-                MsgBox("Неверный диапазон сумм.", MsgBoxStyle.OK + MsgBoxStyle.Exclamation, Me.Text)
+                MsgBox("Неверный диапазон сумм.", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, Me.Text)
                 txtSUMK_C.Focus()
                 Exit Function
             End If

@@ -41,7 +41,7 @@ Partial Public Class FrmISPOLNEN
         If (intStateFrm = 0) Then intStateFrm = 3 Else intStateFrm = 4
         e.Cancel = True
         Me.Hide()
-        Call REFRESH.DefEnabledToolBarGeneral()
+        Call VELVATIX.REFRESH.DefEnabledToolBarGeneral()
     End Sub
     Private Sub FrmISPOLNEN_Load(ByVal sender As System.Object, _
                                  ByVal e As System.EventArgs) _
@@ -64,7 +64,7 @@ Partial Public Class FrmISPOLNEN
             intStateFrm = 1
             Call Load_Grid(0, 0)
         Else
-            Call REFRESH.DefEnabledToolBarGeneral()
+            Call VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
     End Sub
     Private Sub GridISPOLNEN_CurrentCellChanged(ByVal sender As Object, _
@@ -91,14 +91,14 @@ Partial Public Class FrmISPOLNEN
         StatusBarPanel1.Width = Me.Width
         If Me.WindowState = FormWindowState.Minimized Then
             intStateFrm = 1
-            Call REFRESH.DefEnabledToolBarGeneral()
+            Call VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
         ' And binds tighter than Or, so this reads as (Normal And 1) Or (Maximized And 1): any
         ' restore from minimized returns to state 0.
         If Me.WindowState = FormWindowState.Normal And intStateFrm = 1 Or _
            Me.WindowState = FormWindowState.Maximized And intStateFrm = 1 Then
             intStateFrm = 0
-            Call REFRESH.DefEnabledToolBarGeneral()
+            Call VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
     End Sub
     Private Sub MnuAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuAdd.Click
@@ -129,7 +129,7 @@ Partial Public Class FrmISPOLNEN
         ' Set only by a header click in MouseUp; it is cleared below, so the row is restored once
         ' per click, not on every repaint.
         If (FlagForPaint = True) Then
-            Call REFRESH.PositionInGrid3("FrmISPOLNEN", _
+            Call VELVATIX.REFRESH.PositionInGrid3("FrmISPOLNEN", _
                                           intStateFrm, _
                                           FGrid, _
                                           intFGridRowCount, _
@@ -140,7 +140,7 @@ Partial Public Class FrmISPOLNEN
                                           "PS_ID", _
                                           FrmISPOLNEND.PS_ID_Saved, _
                                           "RESIDENT_ID", _
-                                          REFRESH.GetCurRESIDENT_ID)
+                                          VELVATIX.REFRESH.GetCurRESIDENT_ID)
             FGrid.CurrentCell = New DataGridCell(FGrid.CurrentRowIndex, Me.CurrentColumn)
             FlagForPaint = False
         End If
@@ -203,8 +203,8 @@ Partial Public Class FrmISPOLNEN
                                               " @RESIDENT_ID = @RESIDENT_ID" & _
                                               ", @PS_ID       = @PS_ID", _
                                               gConString)
-                SDA_GRID.SelectCommand.Parameters.AddWithValue("@RESIDENT_ID", REFRESH.GetCurRESIDENT_ID)
-                SDA_GRID.SelectCommand.Parameters.AddWithValue("@PS_ID", REFRESH.GetCurPS_ID_From_Cmb)
+                SDA_GRID.SelectCommand.Parameters.AddWithValue("@RESIDENT_ID", VELVATIX.REFRESH.GetCurRESIDENT_ID)
+                SDA_GRID.SelectCommand.Parameters.AddWithValue("@PS_ID", VELVATIX.REFRESH.GetCurPS_ID_From_Cmb)
                 SDA_GRID.Fill(DS_GRID, "U_ISPOLNEN")
                 FGrid.TableStyles.Clear()
                 FGrid.DataSource = DS_GRID
@@ -237,10 +237,10 @@ Partial Public Class FrmISPOLNEN
             End Try
             ' pID and pID2 are the IS_ID and PS_ID to select after the reload; Load and Activated
             ' pass 0, 0.
-            Call REFRESH.PositionInGrid3("FrmISPOLNEN", intStateFrm, FGrid, intFGridRowCount, _
+            Call VELVATIX.REFRESH.PositionInGrid3("FrmISPOLNEN", intStateFrm, FGrid, intFGridRowCount, _
                                          FTS, FTSColumnsCount, "IS_ID", pID, "PS_ID", pID2, _
-                                         "RESIDENT_ID", REFRESH.GetCurRESIDENT_ID())
-            Call REFRESH.DefEnabledToolBarGeneral()
+                                         "RESIDENT_ID", VELVATIX.REFRESH.GetCurRESIDENT_ID())
+            Call VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
     End Sub
     Private Sub GridISPOLNEN_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GridISPOLNEN.MouseUp
@@ -249,8 +249,8 @@ Partial Public Class FrmISPOLNEN
             ' Saves the current record's IDs and column before the header click reorders rows, so
             ' the next Paint can find the same record again.
             FlagForPaint = True
-            FrmISPOLNEND.PS_ID_Saved = REFRESH.GetCurISPOLNEN_PS_ID()
-            FrmISPOLNEND.ID_Saved = REFRESH.GetCurISPOLNEN_ID()
+            FrmISPOLNEND.PS_ID_Saved = VELVATIX.REFRESH.GetCurISPOLNEN_PS_ID()
+            FrmISPOLNEND.ID_Saved = VELVATIX.REFRESH.GetCurISPOLNEN_ID()
             Me.CurrentColumn = FHitTestInfo.Column
         End If
     End Sub

@@ -40,7 +40,7 @@ Public Class FrmISPOLNEND
         End If
         ' A True result means the passport is not a credit one. This form only handles credit
         ' passports, so it refuses to open.
-        If REFRESH.IsCurPS_Contract_From_Cmb = True Then
+        If VELVATIX.REFRESH.IsCurPS_Contract_From_Cmb = True Then
             Common.MsgError("Выбранный Паспорт сделки не является кредитным.", Me.Text)
             Me.Close()
             Me.Dispose()

@@ -34,7 +34,7 @@ Public Class FrmIn_Part_Banks
         End If
         e.Cancel = True
         Me.Hide()
-        REFRESH.DefEnabledToolBarGeneral()
+        VELVATIX.REFRESH.DefEnabledToolBarGeneral()
     End Sub
     '
     Private Sub FrmIn_Part_Banks_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -55,7 +55,7 @@ Public Class FrmIn_Part_Banks
             intStateFrm = 1
             Load_Cmb(ID_ForPosition())
         Else
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
     End Sub
     '
@@ -63,7 +63,7 @@ Public Class FrmIn_Part_Banks
         ID_ForPosition = GetCurPARTNER_ID()
         ' With no current partner, falls back to the default partner of the selected PS entry.
         If ID_ForPosition = 0 Then
-            ID_ForPosition = DefPARTNER_ID_For_PS(REFRESH.GetCurPS_ID_From_Cmb())
+            ID_ForPosition = DefPARTNER_ID_For_PS(VELVATIX.REFRESH.GetCurPS_ID_From_Cmb())
         End If
     End Function
     Private Sub GridIn_Part_Banks_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridIn_Part_Banks.CurrentCellChanged
@@ -85,11 +85,11 @@ Public Class FrmIn_Part_Banks
         ' Minimizing sets state 1; restoring from 1 sets it back to 0.
         If Me.WindowState = System.Windows.Forms.FormWindowState.Minimized Then
             intStateFrm = 1
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
         If (Me.WindowState = System.Windows.Forms.FormWindowState.Normal And intStateFrm = 1) Or (Me.WindowState = System.Windows.Forms.FormWindowState.Maximized And intStateFrm = 1) Then
             intStateFrm = 0
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
     End Sub
     '
@@ -123,7 +123,7 @@ Public Class FrmIn_Part_Banks
         FCmbIN_PART_ID.SelectedIndex = FCmbIN_PART.SelectedIndex
         Load_Grid(GetCurIN_PART_BANK_ID())
         ' Keeps the partner form's grid positioned on the same partner.
-        REFRESH.PositionInGrid("FrmIn_Partner", FrmIn_Partner.intStateFrm, FrmIn_Partner.FGrid, FrmIn_Partner.intFGridRowCount, FrmIn_Partner.FTS, FrmIn_Partner.FTSColumnsCount, "PARTNER_ID", GetCurPARTNER_ID_From_Cmb())
+        VELVATIX.REFRESH.PositionInGrid("FrmIn_Partner", FrmIn_Partner.intStateFrm, FrmIn_Partner.FGrid, FrmIn_Partner.intFGridRowCount, FrmIn_Partner.FTS, FrmIn_Partner.FTSColumnsCount, "PARTNER_ID", GetCurPARTNER_ID_From_Cmb())
     End Sub
     Private Sub GridIn_Part_Banks_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles GridIn_Part_Banks.Paint
         ' Reselecting on every paint keeps the whole current row highlighted.
@@ -132,7 +132,7 @@ Public Class FrmIn_Part_Banks
         End If
         ' Runs once per header click, then the flag is cleared.
         If FlagForPaint Then
-            REFRESH.PositionInGrid2("FrmIn_Part_Banks", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "IN_PART_BANK_ID", FrmIn_Part_BanksD.ID_Saved, "PARTNER_ID", FrmIn_Part_BanksD.PARTNER_ID_Saved)
+            VELVATIX.REFRESH.PositionInGrid2("FrmIn_Part_Banks", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "IN_PART_BANK_ID", FrmIn_Part_BanksD.ID_Saved, "PARTNER_ID", FrmIn_Part_BanksD.PARTNER_ID_Saved)
             FGrid.CurrentCell = New DataGridCell(FGrid.CurrentRowIndex, CurrentColumn)
             FlagForPaint = False
         End If
@@ -175,7 +175,7 @@ Public Class FrmIn_Part_Banks
         ' Skipped entirely in any state other than 0 or 1; the grid keeps its old rows.
         If intStateFrm = 0 Or intStateFrm = 1 Then
             Try
-                MyDaGrid = New SqlDataAdapter("EXECUTE U_IN_PART_BANKS_SELECT @PARTNER_ID = " & REFRESH.GetCurPARTNER_ID_From_Cmb.ToString, gConString) 'в глобале
+                MyDaGrid = New SqlDataAdapter("EXECUTE U_IN_PART_BANKS_SELECT @PARTNER_ID = " & VELVATIX.REFRESH.GetCurPARTNER_ID_From_Cmb.ToString, gConString) 'в глобале
                 MyDaGrid.SelectCommand.CommandTimeout = 300
                 MyDaGrid.Fill(MyDs, "U_IN_PART_BANKS")
                 FGrid.TableStyles.Clear()
@@ -201,8 +201,8 @@ Public Class FrmIn_Part_Banks
                 gConString.Close()
             End Try
             ' pID only selects the row to land on; it does not filter the query.
-            REFRESH.PositionInGrid2("FrmIn_Part_Banks", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "IN_PART_BANK_ID", pID, "PARTNER_ID", REFRESH.GetCurPARTNER_ID_From_Cmb())
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.PositionInGrid2("FrmIn_Part_Banks", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "IN_PART_BANK_ID", pID, "PARTNER_ID", VELVATIX.REFRESH.GetCurPARTNER_ID_From_Cmb())
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
     End Sub
     Shared Sub Load_Cmb(ByVal pID As Integer)
@@ -245,8 +245,8 @@ Public Class FrmIn_Part_Banks
             ' A header click re-sorts the grid; the current partner, bank and column are saved so
             ' the next Paint can return to the same record.
             FlagForPaint = True
-            FrmIn_Part_BanksD.PARTNER_ID_Saved = REFRESH.GetCurPARTNER_ID_From_Cmb()
-            FrmIn_Part_BanksD.ID_Saved = REFRESH.GetCurIN_PART_BANK_ID()
+            FrmIn_Part_BanksD.PARTNER_ID_Saved = VELVATIX.REFRESH.GetCurPARTNER_ID_From_Cmb()
+            FrmIn_Part_BanksD.ID_Saved = VELVATIX.REFRESH.GetCurIN_PART_BANK_ID()
             CurrentColumn = FHTC.Column
         End If
 

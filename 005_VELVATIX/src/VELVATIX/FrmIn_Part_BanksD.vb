@@ -229,7 +229,7 @@ Public Class FrmIn_Part_BanksD
                         ' stays open in add mode, so another click inserts again and a duplicate
                         ' returns 100.
                         gLastAddedID.IN_PART_BANK_ID = ds.Tables(0).Rows(0)("IN_PART_BANK_ID")
-                        REFRESH.PositionInCmb("FrmIn_Part_Banks", FrmIn_Part_Banks.intStateFrm, FrmIn_Part_Banks.FCmbIN_PART, FrmIn_Part_Banks.FCmbIN_PART_ID, PARTNER_ID_Saved)
+                        VELVATIX.REFRESH.PositionInCmb("FrmIn_Part_Banks", FrmIn_Part_Banks.intStateFrm, FrmIn_Part_Banks.FCmbIN_PART, FrmIn_Part_Banks.FCmbIN_PART_ID, PARTNER_ID_Saved)
                         FrmIn_Part_Banks.Load_Grid(gLastAddedID.IN_PART_BANK_ID)
                     Case Else
                         Common.MsgError("Необработанный код возврата процедуры U_IN_PART_BANKS_INSERT: " & Result.ToString, "Сообщение для программиста")

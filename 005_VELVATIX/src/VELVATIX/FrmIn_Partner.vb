@@ -39,7 +39,7 @@ Partial Public Class FrmIn_Partner
         End If
         e.Cancel = True
         Me.Hide()
-        REFRESH.DefEnabledToolBarGeneral()
+        VELVATIX.REFRESH.DefEnabledToolBarGeneral()
     End Sub
 
     Private Sub FrmIn_Partner_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -60,16 +60,16 @@ Partial Public Class FrmIn_Partner
             intStateFrm = 1
             Load_Grid(ID_ForPosition())
         Else
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
     End Sub
 
     Private Function ID_ForPosition() As Integer
         Dim ID As Integer
-        ID = REFRESH.GetCurPARTNER_ID_From_Cmb
+        ID = VELVATIX.REFRESH.GetCurPARTNER_ID_From_Cmb
         ' When the combo gives no partner (ID 0), the default partner for the current PS is used
         ' instead.
-        If ID = 0 Then ID = DefPARTNER_ID_For_PS(REFRESH.GetCurPS_ID_From_Cmb)
+        If ID = 0 Then ID = DefPARTNER_ID_For_PS(VELVATIX.REFRESH.GetCurPS_ID_From_Cmb)
         Return ID
     End Function
 
@@ -83,12 +83,12 @@ Partial Public Class FrmIn_Partner
         ' Shows the position as "current / total". For example, row index 2 of 10 rows gives "3 /
         ' 10", and an empty grid gives "0 / 0".
         FStatusBarPanel1.Text = IIf(intFGridRowCount = 0, "0 / 0", CType(FGrid.CurrentRowIndex + 1, String).ToString + " / " + intFGridRowCount.ToString)
-        REFRESH.PositionInCmb("FrmIn_Part_Banks", FrmIn_Part_Banks.intStateFrm, FrmIn_Part_Banks.FCmbIN_PART, FrmIn_Part_Banks.FCmbIN_PART_ID, _
-        REFRESH.GetCurPARTNER_ID)
+        VELVATIX.REFRESH.PositionInCmb("FrmIn_Part_Banks", FrmIn_Part_Banks.intStateFrm, FrmIn_Part_Banks.FCmbIN_PART, FrmIn_Part_Banks.FCmbIN_PART_ID, _
+        VELVATIX.REFRESH.GetCurPARTNER_ID)
 
         ' The contract grid is reloaded only while its filter is 4.
         If FrmDOGOVOR.intFiltr = 4 Then
-            FrmDOGOVOR.Load_Grid(REFRESH.GetCurDOGOVOR_ID, REFRESH.GetCurDOGOVOR_NPP, False)
+            FrmDOGOVOR.Load_Grid(VELVATIX.REFRESH.GetCurDOGOVOR_ID, VELVATIX.REFRESH.GetCurDOGOVOR_NPP)
         End If
     End Sub
 
@@ -101,12 +101,12 @@ Partial Public Class FrmIn_Partner
         Me.StatusBarPanel1.Width = Me.Width
         If WindowState = FormWindowState.Minimized Then
             intStateFrm = 1
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
         ' Restoring from minimized (state 1) to normal or maximized returns the form to state 0.
         If (WindowState = FormWindowState.Normal And intStateFrm = 1) Or (WindowState = FormWindowState.Maximized And intStateFrm = 1) Then
             intStateFrm = 0
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
     End Sub
 
@@ -143,7 +143,7 @@ Partial Public Class FrmIn_Partner
         ' Set by a click on a cell, this runs once on the next paint. It repositions to the saved
         ' partner, restores the clicked column, then clears the flag.
         If FlagForPaint Then
-            REFRESH.PositionInGrid("FrmIn_Partner", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "PARTNER_ID", FrmIn_PartnerD.ID_Saved)
+            VELVATIX.REFRESH.PositionInGrid("FrmIn_Partner", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "PARTNER_ID", FrmIn_PartnerD.ID_Saved)
             FGrid.CurrentCell = New DataGridCell(FGrid.CurrentRowIndex, CurrentColumn)
             FlagForPaint = False
         End If
@@ -215,8 +215,8 @@ Partial Public Class FrmIn_Partner
             Finally
                 gConString.Close()
             End Try
-            REFRESH.PositionInGrid("FrmIn_Partner", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "PARTNER_ID", pID)
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.PositionInGrid("FrmIn_Partner", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "PARTNER_ID", pID)
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
     End Sub
 
@@ -226,7 +226,7 @@ Partial Public Class FrmIn_Partner
         Dim hti As DataGrid.HitTestInfo = FGrid.HitTest(e.X, e.Y)
         If hti.Type = DataGrid.HitTestType.Cell Then
             FlagForPaint = True
-            FrmIn_PartnerD.ID_Saved = REFRESH.GetCurPARTNER_ID
+            FrmIn_PartnerD.ID_Saved = VELVATIX.REFRESH.GetCurPARTNER_ID
             CurrentColumn = hti.Column
         End If
     End Sub

@@ -250,7 +250,7 @@ Public Class FrmKontraktD
                         MsgBoxStyle.Information, Me.Text)
 
                     'подготовка следующего ввода
-                    FrmKontrakt.Load_Grid(CInt(Dky.Tables(0).Rows(0).Item("N_PP")))
+                    FrmDOGOVOR.Load_Grid(VELVATIX.REFRESH.GetCurDOGOVOR_ID, VELVATIX.REFRESH.GetCurDOGOVOR_NPP, False)
                     tbN_KONTR.Focus()
 
                 Case Else
@@ -379,7 +379,7 @@ Public Class FrmKontraktD
                 Case 0
                     MsgBox("Информация изменена.", MsgBoxStyle.OkOnly + _
                         MsgBoxStyle.Information, Me.Text)
-                    FrmKontrakt.Load_Grid(ID_Saved)
+                    FrmDOGOVOR.Load_Grid(VELVATIX.REFRESH.GetCurDOGOVOR_ID, VELVATIX.REFRESH.GetCurDOGOVOR_NPP, False)
                 Case Else
                     MsgError("Необработанный код возврата процедуры : " & _
                            Dky.Tables(0).Rows(0).Item("RC").ToString(), _

@@ -39,7 +39,7 @@ Public Class FrmKontrakt_CreditD
         ' Заполняем cmbF2_R3_G10
         cmbF2_R3_G10.Items.Clear()
         ' A failure here also ends Load, after the currency list is already filled.
-        If VK.POGASHENRead(cmbF2_R3_G10) <> 0 Then Exit Sub
+        If VK.POGASHENRead(cmbF2_R3_G10, "2") <> 0 Then Exit Sub
         cmbF2_R3_G10.SelectedIndex = -1
 
         ' если режим добавления: устанавливаем заголовок формы
@@ -283,7 +283,7 @@ Public Class FrmKontrakt_CreditD
                 Case 0
                     MsgBox("Информация добавлена.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, Me.Text)
                     ' обновляем список дополнительных изменений условий кредитного договора
-                    FrmKontrakt_Credit.Load_Grid(CType(dsKontract.Tables(0).Rows(0).Item("N_PP"), Integer))
+                    FrmDOGOVOR.Load_Grid(VELVATIX.REFRESH.GetCurDOGOVOR_ID, VELVATIX.REFRESH.GetCurDOGOVOR_NPP, False)
                 Case Else                    ' прочие, не обрабатываемые ошибки
                     Common.MsgError("Необработанный код возврата процедуры : " & intRC.ToString, "Сообщение для программиста")
                     Exit Sub
@@ -419,7 +419,7 @@ Public Class FrmKontrakt_CreditD
                     Exit Sub
                 Case 0
                     MsgBox("Информация изменена.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, Me.Text)
-                    FrmKontrakt_Credit.Load_Grid(ID_Saved)
+                    FrmDOGOVOR.Load_Grid(VELVATIX.REFRESH.GetCurDOGOVOR_ID, VELVATIX.REFRESH.GetCurDOGOVOR_NPP, False)
                 Case Else                     ' прочие, не обрабатываемые ошибки
                     Common.MsgError("Необработанный код возврата процедуры : " & intRC.ToString, "Сообщение для программиста")
                     Exit Sub

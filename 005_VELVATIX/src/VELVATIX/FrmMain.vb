@@ -402,28 +402,7 @@ Partial Public Class FrmMain
 
 #Region "--- Global ---"
 
-    ''' <summary>
-    ''' A Boolean field needs no initializer and reads False until it is first assigned.
-    ''' </summary>
-    Private Priz_Refresh As Boolean
-
-    ''' <summary>
-    ''' Each of these fields holds at most one child form and stays Nothing until assigned. Closing
-    ''' a form shown without ShowDialog disposes it, but the field still refers to the disposed
-    ''' object. Test IsDisposed or assign a new instance before showing it again.
-    ''' </summary>
-    Private FFrmBanks As FrmBanks
-    Private FFrmUpolnom As FrmUpolnomR
-
-    Private FFrmScheta As FrmScheta
-
-    Private FFrmIn_Partner As FrmIn_Partner
-    Private FFrmIn_Part_Banks As FrmIn_Part_Banks
-
-    Private FFrmOBESPECH As FrmOBESPECH
-    Private FFrmKREDIT As FrmKREDIT
-
-    Private FFrmISPOLNEN As FrmISPOLNEN
+    ' Priz_Refresh and the child forms FFrmBanks ... FFrmISPOLNEN: declared with their instances in frmMain.2.vb.
     ''' <summary>
     ''' Being Shared, this is a single value for the whole application, not one per window. It can
     ''' be read before any FrmMain exists, and because it is Public, code outside this form can

@@ -41,7 +41,7 @@ Public Class FrmOBESPECHD
 
         ' The dialog opens only for a deal passport for which REFRESH.IsCurPS_Contract_From_Cmb
         ' returns True.
-        If REFRESH.IsCurPS_Contract_From_Cmb() = False Then
+        If VELVATIX.REFRESH.IsCurPS_Contract_From_Cmb() = False Then
             MsgError("Выбранный Паспорт сделки не является контрактным.", Me.Text)
             Me.Close()
             Me.Dispose()

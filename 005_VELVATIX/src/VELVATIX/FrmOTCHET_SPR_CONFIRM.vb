@@ -311,7 +311,7 @@ Public Class FrmOTCHET_SPR_CONFIRM
     End Sub
 
     Private Sub btnFindResident_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindResident.Click
-        Call REFRESH.FindInCmb(cmbResidents, True)
+        Call VELVATIX.REFRESH.FindInCmb(cmbResidents, True)
     End Sub
 
     Private Sub cmbBanks_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmbBanks.KeyDown
@@ -319,7 +319,7 @@ Public Class FrmOTCHET_SPR_CONFIRM
     End Sub
 
     Private Sub btnFindPS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindPS.Click
-        Call REFRESH.FindInCmb(cmbPS, False)
+        Call VELVATIX.REFRESH.FindInCmb(cmbPS, False)
     End Sub
 
     Private Sub cmbBanks_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbBanks.SelectedIndexChanged
@@ -327,7 +327,7 @@ Public Class FrmOTCHET_SPR_CONFIRM
     End Sub
 
     Private Sub btnFindBank_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindBank.Click
-        Call REFRESH.FindInCmb(cmbBanks, False)
+        Call VELVATIX.REFRESH.FindInCmb(cmbBanks, False)
     End Sub
 End Class
 End Namespace

@@ -838,11 +838,11 @@ Public Class FrmOTСHET_OPLATA_2
     End Sub
 
     Private Sub btnFindResident_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindResident.Click
-        Call REFRESH.FindInCmb(Me.cmbResidents, True)
+        Call VELVATIX.REFRESH.FindInCmb(Me.cmbResidents, True)
     End Sub
 
     Private Sub btnFindPS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindPS.Click
-        Call REFRESH.FindInCmb(Me.cmbPS, False)
+        Call VELVATIX.REFRESH.FindInCmb(Me.cmbPS, False)
     End Sub
 
 #End Region 'Выбор Код вида валютной операции
@@ -992,11 +992,11 @@ Public Class FrmOTСHET_OPLATA_2
     End Sub
 
     Private Sub btnFindBank_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindBank.Click
-        Call REFRESH.FindInCmb(Me.cmbBanks, False)
+        Call VELVATIX.REFRESH.FindInCmb(Me.cmbBanks, False)
     End Sub
 
     Private Sub btnFindDOGOVOR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindDOGOVOR.Click
-        Call REFRESH.FindInCmb(Me.cmbDOGOVOR, False)
+        Call VELVATIX.REFRESH.FindInCmb(Me.cmbDOGOVOR, False)
     End Sub
 
 #End Region

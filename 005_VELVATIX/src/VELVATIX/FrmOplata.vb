@@ -68,18 +68,18 @@ Public Class FrmOplata
         End If
         FrmMain.FFrmOplataItogi.Hide()
 
-        REFRESH.RedirectMDIForm("FrmOplata")
+        VELVATIX.REFRESH.RedirectMDIForm("FrmOplata")
 
         ' Cancelling the close keeps the instance and its Shared fields alive. Hide makes it look
         ' closed.
         e.Cancel = True
         Hide()
 
-        REFRESH.DefEnabledToolBarGeneral()
+        VELVATIX.REFRESH.DefEnabledToolBarGeneral()
 
         If FrmFiles.strMDIFormForFiles.Trim.ToUpper <> [GLOBAL].strLastMDIForm.Trim.ToUpper Then
             'Загружаем инфо о файлах для конкретного выбранного документа для просмотра и отбора
-            FrmFiles.Load_Grid(REFRESH.GetCurFiles_ID(), [GLOBAL].strLastMDIForm)
+            FrmFiles.Load_Grid(VELVATIX.REFRESH.GetCurFiles_ID(), [GLOBAL].strLastMDIForm)
         End If
 
     End Sub
@@ -112,12 +112,12 @@ Public Class FrmOplata
             intStateFrm = 1
             Call Load_Grid(0)
         Else
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
 
         If FrmFiles.strMDIFormForFiles.Trim.ToUpper <> [GLOBAL].strLastMDIForm.Trim.ToUpper Then
             'Загружаем инфо о файлах для конкретного выбранного документа для просмотра и отбора
-            FrmFiles.Load_Grid(REFRESH.GetCurFiles_ID(), [GLOBAL].strLastMDIForm)
+            FrmFiles.Load_Grid(VELVATIX.REFRESH.GetCurFiles_ID(), [GLOBAL].strLastMDIForm)
         End If
 
     End Sub
@@ -136,7 +136,7 @@ Public Class FrmOplata
 
         If FrmFiles.strMDIFormForFiles.Trim.ToUpper = "FrmOplata".Trim.ToUpper Then
             'Загружаем инфо о файлах для конкретного выбранного документа для просмотра и отбора
-            FrmFiles.Load_Grid(REFRESH.GetCurFiles_ID, FrmFiles.strMDIFormForFiles)
+            FrmFiles.Load_Grid(VELVATIX.REFRESH.GetCurFiles_ID, FrmFiles.strMDIFormForFiles)
         End If
 
     End Sub
@@ -164,14 +164,14 @@ Public Class FrmOplata
                     FrmOplataItogi.intStateFrm = 4
                 End If
             End If
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
 
         ' And binds tighter than Or, so this reads (Normal and minimized-state) or (Maximized and
         ' minimized-state). It covers restoring from the minimized state.
         If Me.WindowState = FormWindowState.Normal And intStateFrm = 1 Or Me.WindowState = FormWindowState.Maximized And intStateFrm = 1 Then
             intStateFrm = 0
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
     End Sub
 
@@ -388,7 +388,7 @@ Public Class FrmOplata
 
                 If FrmFiles.strMDIFormForFiles.Trim.ToUpper = "FrmOplata".Trim.ToUpper Then
                     'Загружаем инфо о файлах для конкретного выбранного документа для просмотра и отбора
-                    FrmFiles.Load_Grid(REFRESH.GetCurFiles_ID, FrmFiles.strMDIFormForFiles)
+                    FrmFiles.Load_Grid(VELVATIX.REFRESH.GetCurFiles_ID, FrmFiles.strMDIFormForFiles)
                 End If
 
             Catch EX As Exception
@@ -404,7 +404,7 @@ Public Class FrmOplata
             ' pID for the current RESIDENT_ID.
             PositionInGrid2("FrmOplata", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "OPL_ID", pID, "RESIDENT_ID", GetCurRESIDENT_ID)
 
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
 
             ' Totals are reloaded after every grid reload so they follow the same data.
             FrmOplataItogi.Load_Grid()
@@ -416,42 +416,42 @@ Public Class FrmOplata
         intFiltr = 0
         FGrid.CaptionVisible = False
         FGrid.CaptionText = ""
-        Call Load_Grid(REFRESH.GetCurOPL_ID())
+        Call Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID())
     End Sub
 
     Public Shared Sub SetFiltr_CurPS()
         intFiltr = 1
         FGrid.CaptionVisible = True
         FGrid.CaptionText = " фильтр -> Платежи по текущему ПС"
-        Call Load_Grid(REFRESH.GetCurOPL_ID())
+        Call Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID())
     End Sub
 
     Public Shared Sub SetFiltr_PoPS()
         intFiltr = 2
         FGrid.CaptionVisible = True
         FGrid.CaptionText = " фильтр -> Платежи по ПС"
-        Call Load_Grid(REFRESH.GetCurOPL_ID())
+        Call Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID())
     End Sub
 
     Public Shared Sub SetFiltr_BezPS()
         intFiltr = 3
         FGrid.CaptionVisible = True
         FGrid.CaptionText = " фильтр -> Платежи без ПС"
-        Call Load_Grid(REFRESH.GetCurOPL_ID())
+        Call Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID())
     End Sub
 
     Public Shared Sub SetFiltr_RaspredPD()
         intFiltr = 4
         FGrid.CaptionVisible = True
         FGrid.CaptionText = " фильтр -> Платежи с распределением на ПД"
-        Call Load_Grid(REFRESH.GetCurOPL_ID())
+        Call Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID())
     End Sub
 
     Public Shared Sub SetFiltr_RaspredVozv()
         intFiltr = 6
         FGrid.CaptionVisible = True
         FGrid.CaptionText = " фильтр -> Возвраты (Платежи) с распределением на Платежи (Возвраты)"
-        Call Load_Grid(REFRESH.GetCurOPL_ID())
+        Call Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID())
     End Sub
 
     ''' <summary>
@@ -478,7 +478,7 @@ Public Class FrmOplata
             Dim FrmSPR_VAL_OPRD As New FrmSPR_VAL_OPRD
             FrmSPR_VAL_OPRD.Priz_ADD_Spr = True
             FrmSPR_VAL_OPRD.Priz_ADD_Opr = True
-            FrmSPR_VAL_OPRD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
+            FrmSPR_VAL_OPRD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
             FrmSPR_VAL_OPRD.SPR_ID_Saved = 0
             FrmSPR_VAL_OPRD.VO_ID_Saved = 0
             FrmSPR_VAL_OPRD.Owner = FrmMain.FFrmOplata
@@ -487,7 +487,7 @@ Public Class FrmOplata
             Dim FrmSPR_VAL_OPRD_138I As New FrmSPR_VAL_OPRD_138I
             FrmSPR_VAL_OPRD_138I.Priz_ADD_Spr = True
             FrmSPR_VAL_OPRD_138I.Priz_ADD_Opr = True
-            FrmSPR_VAL_OPRD_138I.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
+            FrmSPR_VAL_OPRD_138I.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
             FrmSPR_VAL_OPRD_138I.SPR_ID_Saved = 0
             FrmSPR_VAL_OPRD_138I.VO_ID_Saved = 0
             FrmSPR_VAL_OPRD_138I.Owner = FrmMain.FFrmOplata
@@ -504,7 +504,7 @@ Public Class FrmOplata
             Dim FrmSPR_RUBD As New FrmSPR_RUBD
             FrmSPR_RUBD.Priz_ADD_Spr = True
             FrmSPR_RUBD.Priz_ADD_Opr = True
-            FrmSPR_RUBD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
+            FrmSPR_RUBD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
             FrmSPR_RUBD.SPR_ID_Saved = 0
             FrmSPR_RUBD.NPP_Saved = 0
             FrmSPR_RUBD.Owner = FrmMain.FFrmOplata
@@ -519,7 +519,7 @@ Public Class FrmOplata
             Dim FrmSPR_VAL_OPRD As New FrmSPR_VAL_OPRD
             FrmSPR_VAL_OPRD.Priz_ADD_Spr = False
             FrmSPR_VAL_OPRD.Priz_ADD_Opr = True
-            FrmSPR_VAL_OPRD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
+            FrmSPR_VAL_OPRD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
             FrmSPR_VAL_OPRD.SPR_ID_Saved = 0
             FrmSPR_VAL_OPRD.VO_ID_Saved = 0
             FrmSPR_VAL_OPRD.Owner = FrmMain.FFrmOplata
@@ -528,7 +528,7 @@ Public Class FrmOplata
             Dim FrmSPR_VAL_OPRD_138I As New FrmSPR_VAL_OPRD_138I
             FrmSPR_VAL_OPRD_138I.Priz_ADD_Spr = False
             FrmSPR_VAL_OPRD_138I.Priz_ADD_Opr = True
-            FrmSPR_VAL_OPRD_138I.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
+            FrmSPR_VAL_OPRD_138I.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
             FrmSPR_VAL_OPRD_138I.SPR_ID_Saved = 0
             FrmSPR_VAL_OPRD_138I.VO_ID_Saved = 0
             FrmSPR_VAL_OPRD_138I.Owner = FrmMain.FFrmOplata
@@ -541,7 +541,7 @@ Public Class FrmOplata
             Dim FrmSPR_RUBD As New FrmSPR_RUBD
             FrmSPR_RUBD.Priz_ADD_Spr = False
             FrmSPR_RUBD.Priz_ADD_Opr = True
-            FrmSPR_RUBD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
+            FrmSPR_RUBD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
             FrmSPR_RUBD.SPR_ID_Saved = 0
             FrmSPR_RUBD.NPP_Saved = 0
             FrmSPR_RUBD.Owner = FrmMain.FFrmOplata
@@ -626,7 +626,7 @@ Public Class FrmOplata
         ' Sorting by a header moves rows. The row is found again by OPL_ID, and the clicked column
         ' becomes current. The flag is cleared so this happens once per click.
         If FlagForPaint = True Then
-            PositionInGrid2("FrmOplata", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "OPL_ID", FrmOplataD.ID_Saved, "RESIDENT_ID", REFRESH.GetCurRESIDENT_ID)
+            PositionInGrid2("FrmOplata", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "OPL_ID", FrmOplataD.ID_Saved, "RESIDENT_ID", VELVATIX.REFRESH.GetCurRESIDENT_ID)
             FGrid.CurrentCell = New DataGridCell(FGrid.CurrentRowIndex, CurrentColumn)
             FlagForPaint = False
         End If
@@ -1003,7 +1003,7 @@ Public Class FrmOplata
 
         If ht.Type = DataGrid.HitTestType.ColumnHeader Then
             FlagForPaint = True
-            FrmOplataD.ID_Saved = REFRESH.GetCurOPL_ID()
+            FrmOplataD.ID_Saved = VELVATIX.REFRESH.GetCurOPL_ID()
             CurrentColumn = ht.Column
         End If
 
@@ -1016,7 +1016,7 @@ Public Class FrmOplata
         intFiltr = 7
         FGrid.CaptionVisible = True
         FGrid.CaptionText = " фильтр -> Платежи по контрактным ПС - все"
-        Call Load_Grid(REFRESH.GetCurOPL_ID())
+        Call Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID())
     End Sub
 
     Private Sub MnFiltrPS_Contract_1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnFiltrPS_Contract_1.Click
@@ -1026,7 +1026,7 @@ Public Class FrmOplata
         intFiltr = 71
         FGrid.CaptionVisible = True
         FGrid.CaptionText = " фильтр -> Платежи по контрактным ПС - с кодом вида контракта 1"
-        Call Load_Grid(REFRESH.GetCurOPL_ID())
+        Call Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID())
     End Sub
 
 
@@ -1037,7 +1037,7 @@ Public Class FrmOplata
         intFiltr = 72
         FGrid.CaptionVisible = True
         FGrid.CaptionText = " фильтр -> Платежи по контрактным ПС - с кодом вида контракта 2"
-        Call Load_Grid(REFRESH.GetCurOPL_ID())
+        Call Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID())
     End Sub
 
     Private Sub MnFiltrPS_Contract_3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnFiltrPS_Contract_3.Click
@@ -1047,7 +1047,7 @@ Public Class FrmOplata
         intFiltr = 73
         FGrid.CaptionVisible = True
         FGrid.CaptionText = " фильтр -> Платежи по контрактным ПС - с кодом вида контракта 3"
-        Call Load_Grid(REFRESH.GetCurOPL_ID())
+        Call Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID())
     End Sub
 
     Private Sub MnFiltrPS_Contract_4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnFiltrPS_Contract_4.Click
@@ -1057,7 +1057,7 @@ Public Class FrmOplata
         intFiltr = 74
         FGrid.CaptionVisible = True
         FGrid.CaptionText = " фильтр -> Платежи по контрактным ПС - с кодом вида контракта 4"
-        Call Load_Grid(REFRESH.GetCurOPL_ID())
+        Call Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID())
     End Sub
 
     Private Sub MnFiltrPS_Contract_9_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnFiltrPS_Contract_9.Click
@@ -1068,7 +1068,7 @@ Public Class FrmOplata
         intFiltr = 79
         FGrid.CaptionVisible = True
         FGrid.CaptionText = " фильтр -> Платежи по контрактным ПС - с кодом вида контракта 9"
-        Call Load_Grid(REFRESH.GetCurOPL_ID())
+        Call Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID())
     End Sub
 
     Private Sub MnFiltrPS_Credit_0_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnFiltrPS_Credit_0.Click
@@ -1079,7 +1079,7 @@ Public Class FrmOplata
         intFiltr = 8
         FGrid.CaptionVisible = True
         FGrid.CaptionText = " фильтр -> Платежи по кредитным ПС - все"
-        Call Load_Grid(REFRESH.GetCurOPL_ID())
+        Call Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID())
     End Sub
 
     Private Sub MnFiltrPS_Credit_5_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnFiltrPS_Credit_5.Click
@@ -1089,7 +1089,7 @@ Public Class FrmOplata
         intFiltr = 85
         FGrid.CaptionVisible = True
         FGrid.CaptionText = " фильтр -> Платежи по кредитным ПС - с кодом вида кредитного договора 5"
-        Call Load_Grid(REFRESH.GetCurOPL_ID())
+        Call Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID())
     End Sub
 
     Private Sub MnFiltrPS_Credit_6_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnFiltrPS_Credit_6.Click
@@ -1099,14 +1099,14 @@ Public Class FrmOplata
         intFiltr = 86
         FGrid.CaptionVisible = True
         FGrid.CaptionText = " фильтр -> Платежи по кредитным ПС - с кодом вида кредитного договора 6"
-        Call Load_Grid(REFRESH.GetCurOPL_ID())
+        Call Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID())
     End Sub
 
     Private Sub MnuP_NEW_OPLATA_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuP_NEW_OPLATA.Click
         Dim FrmOplataD As New FrmOplataD
 
         FrmOplataD.Priz_ADD = True
-        FrmOplataD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
+        FrmOplataD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
         FrmOplataD.Owner = Me
         FrmOplataD.ShowDialog()
 

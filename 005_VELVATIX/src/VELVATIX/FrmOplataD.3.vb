@@ -219,7 +219,7 @@ Partial Public Class FrmOplataD
 
                 If FrmMain.FCmbPS.Text.Trim.Length > 0 Then
                     Dim cur_bank_id As Integer
-                    cur_bank_id = VK.DefBANK_ID_For_PS(REFRESH.GetCurPS_ID_From_Cmb)
+                    cur_bank_id = VK.DefBANK_ID_For_PS(VELVATIX.REFRESH.GetCurPS_ID_From_Cmb)
                     ' Row i of DS_Banks is taken to be item i of cmbBanks. The loop does not stop
                     ' at a match, so the last matching row wins, and with no match the selection
                     ' is left unchanged.
@@ -231,7 +231,7 @@ Partial Public Class FrmOplataD
                 End If
                 If FrmMain.FCmbPS.Text.Trim.Length > 0 Then
                     Dim cur_ps_id As Integer
-                    cur_ps_id = REFRESH.GetCurPS_ID_From_Cmb
+                    cur_ps_id = VELVATIX.REFRESH.GetCurPS_ID_From_Cmb
                     ' Relies on DS_PS being loaded already, with rows in the same order as the
                     ' cmbPS items.
                     For i = 0 To DS_PS.Tables(0).Rows.Count - 1
@@ -279,7 +279,7 @@ Partial Public Class FrmOplataD
                                 " @RESIDENT_ID = @RESIDENT_ID, " & _
                                 " @VO_ID       = @VO_ID", gConString)
             CMD.SelectCommand.Parameters.Add(New SqlClient.SqlParameter("@RESIDENT_ID", CObj(RESIDENT_ID_Saved)))
-            CMD.SelectCommand.Parameters.Add(New SqlClient.SqlParameter("@VO_ID", CObj(REFRESH.GetCurSPR_VAL_OPR_VO_ID)))
+            CMD.SelectCommand.Parameters.Add(New SqlClient.SqlParameter("@VO_ID", CObj(VELVATIX.REFRESH.GetCurSPR_VAL_OPR_VO_ID)))
             CMD.Fill(DS)
 
             If DS.Tables(0).Rows.Count <= 0 Then
@@ -491,8 +491,8 @@ Partial Public Class FrmOplataD
                                     " @SPR_ID      = @SPR_ID" & _
                                     ", @NPP         = @NPP", gConString)
             CMD.SelectCommand.Parameters.Add(New SqlClient.SqlParameter("@RESIDENT_ID", CObj(RESIDENT_ID_Saved)))
-            CMD.SelectCommand.Parameters.Add(New SqlClient.SqlParameter("@SPR_ID", CObj(REFRESH.GetCurSPR_RUB_ID)))
-            CMD.SelectCommand.Parameters.Add(New SqlClient.SqlParameter("@NPP", CObj(REFRESH.GetCurSPR_RUB_NPP)))
+            CMD.SelectCommand.Parameters.Add(New SqlClient.SqlParameter("@SPR_ID", CObj(VELVATIX.REFRESH.GetCurSPR_RUB_ID)))
+            CMD.SelectCommand.Parameters.Add(New SqlClient.SqlParameter("@NPP", CObj(VELVATIX.REFRESH.GetCurSPR_RUB_NPP)))
             CMD.Fill(DS)
 
             If DS.Tables(0).Rows.Count <= 0 Then

@@ -16,7 +16,7 @@ Partial Public Class FrmOplataD
                         & ", @OPL_ID      = @OPL_ID"
             Dim daOPLATA As New SqlClient.SqlDataAdapter(Sqlstmt, gConString)
             daOPLATA.SelectCommand.Parameters.AddWithValue("@RESIDENT_ID", RESIDENT_ID_Saved)
-            daOPLATA.SelectCommand.Parameters.AddWithValue("@OPL_ID", REFRESH.GetCurOPL_ID)
+            daOPLATA.SelectCommand.Parameters.AddWithValue("@OPL_ID", VELVATIX.REFRESH.GetCurOPL_ID)
             daOPLATA.Fill(DS)
             If DS.Tables(0).Rows.Count <= 0 Then
                 Common.MsgError("Платёж не найден. Обновите список Платежей.", Me.Text)

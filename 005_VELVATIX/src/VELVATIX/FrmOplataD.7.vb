@@ -208,16 +208,16 @@ Partial Public Class FrmOplataD
                     '----------------------------------
                     'при работе с платежами: добавить в связанной форме перечисления
                     If Trim(BANK_ID) <> "NULL" Then
-                        Call REFRESH.PositionInGrid("FrmBanks", FrmBanks.intStateFrm, FrmBanks.FGrid, FrmBanks.intFGridRowCount, FrmBanks.FTS, FrmBanks.FTSColumnsCount, "BANK_ID", CInt(BANK_ID))
+                        Call VELVATIX.REFRESH.PositionInGrid("FrmBanks", FrmBanks.intStateFrm, FrmBanks.FGrid, FrmBanks.intFGridRowCount, FrmBanks.FTS, FrmBanks.FTSColumnsCount, "BANK_ID", CInt(BANK_ID))
                     End If
                     If Trim(SCHET_ID) <> "NULL" Then
-                        Call REFRESH.PositionInGrid2("FrmScheta", FrmScheta.intStateFrm, FrmScheta.FGrid, FrmScheta.intFGridRowCount, FrmScheta.FTS, FrmScheta.FTSColumnsCount, "SCHET_ID", CInt(SCHET_ID), "RESIDENT_ID", RESIDENT_ID_Saved)
+                        Call VELVATIX.REFRESH.PositionInGrid2("FrmScheta", FrmScheta.intStateFrm, FrmScheta.FGrid, FrmScheta.intFGridRowCount, FrmScheta.FTS, FrmScheta.FTSColumnsCount, "SCHET_ID", CInt(SCHET_ID), "RESIDENT_ID", RESIDENT_ID_Saved)
                     End If
                     If Trim(PARTNER_ID) <> "NULL" Then
-                        Call REFRESH.PositionInGrid("FrmIn_Partner", FrmIn_Partner.intStateFrm, FrmIn_Partner.FGrid, FrmIn_Partner.intFGridRowCount, FrmIn_Partner.FTS, FrmIn_Partner.FTSColumnsCount, "PARTNER_ID", CInt(PARTNER_ID))
+                        Call VELVATIX.REFRESH.PositionInGrid("FrmIn_Partner", FrmIn_Partner.intStateFrm, FrmIn_Partner.FGrid, FrmIn_Partner.intFGridRowCount, FrmIn_Partner.FTS, FrmIn_Partner.FTSColumnsCount, "PARTNER_ID", CInt(PARTNER_ID))
                     End If
                     If Trim(PARTNER_ID) <> "NULL" And Trim(IN_PART_BANK_ID) <> "NULL" Then
-                        Call REFRESH.PositionInGrid2("FrmIn_Part_Banks", FrmIn_Part_Banks.intStateFrm, FrmIn_Part_Banks.FGrid, FrmIn_Part_Banks.intFGridRowCount, FrmIn_Part_Banks.FTS, FrmIn_Part_Banks.FTSColumnsCount, "IN_PART_BANK_ID", CInt(IN_PART_BANK_ID), "PARTNER_ID", CInt(PARTNER_ID))
+                        Call VELVATIX.REFRESH.PositionInGrid2("FrmIn_Part_Banks", FrmIn_Part_Banks.intStateFrm, FrmIn_Part_Banks.FGrid, FrmIn_Part_Banks.intFGridRowCount, FrmIn_Part_Banks.FTS, FrmIn_Part_Banks.FTSColumnsCount, "IN_PART_BANK_ID", CInt(IN_PART_BANK_ID), "PARTNER_ID", CInt(PARTNER_ID))
                     End If
                     '----------------------------------
                     If Parent_Form.Trim.ToUpper = "FrmSPR_VAL_OPR".ToUpper Or Parent_Form.Trim.ToUpper = "FrmSPR_RUB".ToUpper Then

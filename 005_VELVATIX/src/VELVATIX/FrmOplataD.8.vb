@@ -202,19 +202,19 @@ Partial Public Class FrmOplataD
                     RecalcOstatok()   ' пересчет сумм ОСТАТКА на лицевом счете
                     FrmOplata.Load_Grid(FrmOplataD.ID_Saved)
                     If BANK_ID.Trim <> "NULL" Then
-                        REFRESH.PositionInGrid("FrmBanks", FrmBanks.intStateFrm, FrmBanks.FGrid, FrmBanks.intFGridRowCount, FrmBanks.FTS, FrmBanks.FTSColumnsCount, "BANK_ID", CInt(BANK_ID))
+                        VELVATIX.REFRESH.PositionInGrid("FrmBanks", FrmBanks.intStateFrm, FrmBanks.FGrid, FrmBanks.intFGridRowCount, FrmBanks.FTS, FrmBanks.FTSColumnsCount, "BANK_ID", CInt(BANK_ID))
                     End If
                     If SCHET_ID.Trim <> "NULL" Then
-                        REFRESH.PositionInGrid2("FrmScheta", FrmScheta.intStateFrm, FrmScheta.FGrid, FrmScheta.intFGridRowCount, FrmScheta.FTS, FrmScheta.FTSColumnsCount, "SCHET_ID", CInt(SCHET_ID), "RESIDENT_ID", FrmOplataD.RESIDENT_ID_Saved)
+                        VELVATIX.REFRESH.PositionInGrid2("FrmScheta", FrmScheta.intStateFrm, FrmScheta.FGrid, FrmScheta.intFGridRowCount, FrmScheta.FTS, FrmScheta.FTSColumnsCount, "SCHET_ID", CInt(SCHET_ID), "RESIDENT_ID", FrmOplataD.RESIDENT_ID_Saved)
                     End If
                     If PARTNER_ID.Trim <> "NULL" Then
-                        REFRESH.PositionInGrid("FrmIn_Partner", FrmIn_Partner.intStateFrm, FrmIn_Partner.FGrid, FrmIn_Partner.intFGridRowCount, FrmIn_Partner.FTS, FrmIn_Partner.FTSColumnsCount, "PARTNER_ID", CInt(PARTNER_ID))
+                        VELVATIX.REFRESH.PositionInGrid("FrmIn_Partner", FrmIn_Partner.intStateFrm, FrmIn_Partner.FGrid, FrmIn_Partner.intFGridRowCount, FrmIn_Partner.FTS, FrmIn_Partner.FTSColumnsCount, "PARTNER_ID", CInt(PARTNER_ID))
                     End If
                     If PARTNER_ID.Trim <> "NULL" Then
-                        REFRESH.PositionInCmb("FrmIn_Part_Banks", FrmIn_Part_Banks.intStateFrm, FrmIn_Part_Banks.FCmbIN_PART, FrmIn_Part_Banks.FCmbIN_PART_ID, CInt(PARTNER_ID))
+                        VELVATIX.REFRESH.PositionInCmb("FrmIn_Part_Banks", FrmIn_Part_Banks.intStateFrm, FrmIn_Part_Banks.FCmbIN_PART, FrmIn_Part_Banks.FCmbIN_PART_ID, CInt(PARTNER_ID))
                     End If
                     If PARTNER_ID.Trim <> "NULL" And IN_PART_BANK_ID.Trim <> "NULL" Then
-                        REFRESH.PositionInGrid2("FrmIn_Part_Banks", FrmIn_Part_Banks.intStateFrm, FrmIn_Part_Banks.FGrid, FrmIn_Part_Banks.intFGridRowCount, FrmIn_Part_Banks.FTS, FrmIn_Part_Banks.FTSColumnsCount, "IN_PART_BANK_ID", CInt(IN_PART_BANK_ID), "PARTNER_ID", CInt(PARTNER_ID))
+                        VELVATIX.REFRESH.PositionInGrid2("FrmIn_Part_Banks", FrmIn_Part_Banks.intStateFrm, FrmIn_Part_Banks.FGrid, FrmIn_Part_Banks.intFGridRowCount, FrmIn_Part_Banks.FTS, FrmIn_Part_Banks.FTSColumnsCount, "IN_PART_BANK_ID", CInt(IN_PART_BANK_ID), "PARTNER_ID", CInt(PARTNER_ID))
                     End If
                 Case Else
                     MsgError("Необработанный код возврата процедуры U_OPLATA_UPDATE" & _

@@ -56,7 +56,7 @@ Public Class FrmPD
             intStateFrm = 4
         End If
 
-        REFRESH.RedirectMDIForm("FrmPD")
+        VELVATIX.REFRESH.RedirectMDIForm("FrmPD")
 
         ' Closing is always cancelled and the form is only hidden. The instance and the shared
         ' grid references stay valid for the next show. The state set above makes Load_Grid skip
@@ -64,13 +64,13 @@ Public Class FrmPD
         e.Cancel = True
         Me.Hide()
 
-        REFRESH.DefEnabledToolBarGeneral()
+        VELVATIX.REFRESH.DefEnabledToolBarGeneral()
 
         'Refresh Files --------------------------
         If FrmFiles.strMDIFormForFiles.Trim.ToUpper <> [GLOBAL].strLastMDIForm.Trim.ToUpper Then
             ' Reloads the files pane only when it belongs to a form other than the one now active.
             ' The comparison ignores case and surrounding spaces.
-            FrmFiles.Load_Grid(REFRESH.GetCurFiles_ID, [GLOBAL].strLastMDIForm)
+            FrmFiles.Load_Grid(VELVATIX.REFRESH.GetCurFiles_ID, [GLOBAL].strLastMDIForm)
         End If
 
     End Sub
@@ -98,12 +98,12 @@ Public Class FrmPD
             intStateFrm = 1
             Load_Grid(0)
         Else
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
 
         'Refresh Files --------------------------
         If FrmFiles.strMDIFormForFiles.Trim.ToUpper <> [GLOBAL].strLastMDIForm.Trim.ToUpper Then
-            FrmFiles.Load_Grid(REFRESH.GetCurFiles_ID, [GLOBAL].strLastMDIForm)
+            FrmFiles.Load_Grid(VELVATIX.REFRESH.GetCurFiles_ID, [GLOBAL].strLastMDIForm)
         End If
 
     End Sub
@@ -119,7 +119,7 @@ Public Class FrmPD
         'Refresh Files --------------------------
         If FrmFiles.strMDIFormForFiles.Trim.ToUpper = "FrmPD".Trim.ToUpper Then
             ' The files pane is refreshed only while it is attached to this form.
-            FrmFiles.Load_Grid(REFRESH.GetCurFiles_ID, FrmFiles.strMDIFormForFiles)
+            FrmFiles.Load_Grid(VELVATIX.REFRESH.GetCurFiles_ID, FrmFiles.strMDIFormForFiles)
         End If
 
 
@@ -138,14 +138,14 @@ Public Class FrmPD
         ' State 1 marks a minimised form; Load_Grid still runs in that state.
         If Me.WindowState = FormWindowState.Minimized Then
             intStateFrm = 1
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
 
         ' Leaving the minimised state, to either normal or maximised, returns to state 0.
         If ((WindowState = FormWindowState.Normal And intStateFrm = 1) Or _
             (WindowState = FormWindowState.Maximized And intStateFrm = 1)) Then
             intStateFrm = 0
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
     End Sub
 #End Region
@@ -183,7 +183,7 @@ Public Class FrmPD
         MnuSPRAdd.Enabled = False
         If intFGridRowCount > 0 Then
             If Not IsDBNull(FGrid.Item(FGrid.CurrentRowIndex, TSGrids.GetColNumberByName(FTS, FTSColumnsCount, "PS_ID"))) Then
-                If REFRESH.GetCurPD_SPR_ID = 0 Then
+                If VELVATIX.REFRESH.GetCurPD_SPR_ID = 0 Then
                     MnuSPRAdd.Enabled = True
                 End If
                 If [GLOBAL].gUserRole = "AUDIT" Then
@@ -199,8 +199,8 @@ Public Class FrmPD
         MnuSPRAddCurRemove.Text = "Включить ПД в выбранную Справку о ПД"
         If intFGridRowCount > 0 Then
             If Not IsDBNull(FGrid.Item(FGrid.CurrentRowIndex, TSGrids.GetColNumberByName(FTS, FTSColumnsCount, "PS_ID"))) Then
-                If REFRESH.GetCurPD_SPR_ID() = 0 Then
-                    If REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb > 0 And CInt(FGrid.Item(FGrid.CurrentRowIndex, TSGrids.GetColNumberByName(FTS, FTSColumnsCount, "PS_ID"))) = REFRESH.GetCurPS_ID_From_Cmb Then
+                If VELVATIX.REFRESH.GetCurPD_SPR_ID() = 0 Then
+                    If VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb > 0 And CInt(FGrid.Item(FGrid.CurrentRowIndex, TSGrids.GetColNumberByName(FTS, FTSColumnsCount, "PS_ID"))) = VELVATIX.REFRESH.GetCurPS_ID_From_Cmb Then
                         MnuSPRAddCurRemove.Enabled = True
                     End If
                 Else
@@ -216,13 +216,13 @@ Public Class FrmPD
         MnuGoSPR.Enabled = False
         ' Jumping to the certificate also requires the certificate toolbar button to be enabled on
         ' the main form.
-        If VK.FFrmMain.ToolBarCONFIRM.Enabled AndAlso REFRESH.GetCurPD_SPR_ID() > 0 Then
+        If VK.FFrmMain.ToolBarCONFIRM.Enabled AndAlso VELVATIX.REFRESH.GetCurPD_SPR_ID() > 0 Then
             MnuGoSPR.Enabled = True
         End If
 
 
         MnuView.Enabled = False
-        If REFRESH.GetCurPD_SPR_ID() > 0 Then
+        If VELVATIX.REFRESH.GetCurPD_SPR_ID() > 0 Then
             MnuView.Enabled = True
         End If
         ' Print follows View: both need the current document to be in a certificate.
@@ -279,7 +279,7 @@ Public Class FrmPD
                 ' The procedure is called for the whole resident with fixed PS_ID 0 and SPR_ID -1.
                 ' Every filter below is applied on the client through the DataView, not in SQL.
                 da = New SqlClient.SqlDataAdapter("EXECUTE U_SPR_CONFIRM_SELECT_BY_ID  " & _
-                                                  "@RESIDENT_ID  = " & REFRESH.GetCurRESIDENT_ID.ToString & _
+                                                  "@RESIDENT_ID  = " & VELVATIX.REFRESH.GetCurRESIDENT_ID.ToString & _
                                                   ", @PS_ID        = 0 " & _
                                                   ", @SPR_ID       = -1" _
                                                  , gConString)
@@ -302,10 +302,10 @@ Public Class FrmPD
                         dv.RowFilter = ""
 
                     Case 1 ' Pд по ПС
-                        dv.RowFilter = "PS_ID = " & REFRESH.GetCurPS_ID_From_Cmb.ToString
+                        dv.RowFilter = "PS_ID = " & VELVATIX.REFRESH.GetCurPS_ID_From_Cmb.ToString
 
                     Case 10 ' Pд по ПС, не включённые в СПД
-                        dv.RowFilter = "SPR_ID is null and PS_ID = " & REFRESH.GetCurPS_ID_From_Cmb.ToString
+                        dv.RowFilter = "SPR_ID is null and PS_ID = " & VELVATIX.REFRESH.GetCurPS_ID_From_Cmb.ToString
 
                     Case 110 ' все по ПС
                         ' Isnull with a sentinel string is how the row filter tests for a non-null
@@ -430,7 +430,7 @@ Public Class FrmPD
 
                 'Refresh Files --------------------------
                 If FrmFiles.strMDIFormForFiles.Trim.ToUpper = "FrmPD".Trim.ToUpper Then
-                    FrmFiles.Load_Grid(REFRESH.GetCurFiles_ID, FrmFiles.strMDIFormForFiles)
+                    FrmFiles.Load_Grid(VELVATIX.REFRESH.GetCurFiles_ID, FrmFiles.strMDIFormForFiles)
                 End If
 
             Catch ex As Exception
@@ -444,9 +444,9 @@ Public Class FrmPD
 
             ' Reselects the document whose PD_ID is pID after the reload. Load and Activated pass
             ' 0.
-            REFRESH.PositionInGrid2("FrmPD", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "PD_ID", pID, "RESIDENT_ID", REFRESH.GetCurRESIDENT_ID())
+            VELVATIX.REFRESH.PositionInGrid2("FrmPD", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "PD_ID", pID, "RESIDENT_ID", VELVATIX.REFRESH.GetCurRESIDENT_ID())
 
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
             FrmMain.CheckWarning(0, "258_2_4")
         End If
     End Sub
@@ -467,7 +467,7 @@ Public Class FrmPD
         End If
 
         If FlagForPaint = True Then
-            REFRESH.PositionInGrid2("FrmPD", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "PD_ID", FrmPDD.ID_Saved, "RESIDENT_ID", REFRESH.GetCurRESIDENT_ID())
+            VELVATIX.REFRESH.PositionInGrid2("FrmPD", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "PD_ID", FrmPDD.ID_Saved, "RESIDENT_ID", VELVATIX.REFRESH.GetCurRESIDENT_ID())
             FGrid.CurrentCell = New DataGridCell(FGrid.CurrentRowIndex, CurrentColumn)
             FlagForPaint = False
         End If
@@ -523,20 +523,20 @@ Public Class FrmPD
     ''' viewer window; PrintSPR passes 1 without opening one.
     ''' </summary>
     Public Shared Sub ViewSPR()
-        If REFRESH.GetCurPD_SPR_ID() = 0 Then
+        If VELVATIX.REFRESH.GetCurPD_SPR_ID() = 0 Then
             MsgBox("Подтверждающий документ не включён в Справку о ПД", MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation, "Просмотр Справки о подтверждающих документах")
         Else
             Dim F As New FrmReportViewer
             F.Text = "Справка о подтверждающих документах"
             F.Show()
-            F.Print_SPR_CONFIRM(0, REFRESH.GetCurPD_SPR_ID, REFRESH.GetCurPD_PS_ID, REFRESH.GetCurRESIDENT_ID())
+            F.Print_SPR_CONFIRM(0, VELVATIX.REFRESH.GetCurPD_SPR_ID, VELVATIX.REFRESH.GetCurPD_PS_ID, VELVATIX.REFRESH.GetCurRESIDENT_ID())
         End If
     End Sub
     Public Shared Sub PrintSPR()
-        If REFRESH.GetCurPD_SPR_ID() = 0 Then
+        If VELVATIX.REFRESH.GetCurPD_SPR_ID() = 0 Then
             MsgBox("Подтверждающий документ не включён в Справку о ПД", MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation, "Печать Справки о подтверждающих документах")
         Else
-            FrmReportViewer.Print_SPR_CONFIRM(1, REFRESH.GetCurPD_SPR_ID, REFRESH.GetCurPD_PS_ID, REFRESH.GetCurRESIDENT_ID())
+            FrmReportViewer.Print_SPR_CONFIRM(1, VELVATIX.REFRESH.GetCurPD_SPR_ID, VELVATIX.REFRESH.GetCurPD_PS_ID, VELVATIX.REFRESH.GetCurRESIDENT_ID())
         End If
     End Sub
     Private Sub MnuColorShowLeg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuColorShowLeg.Click
@@ -579,7 +579,7 @@ Public Class FrmPD
         FGrid.CaptionVisible = False
         FGrid.CaptionText = ""
         strNameFiltr = ""
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
 
     Private Sub MnuFiltrNotBank_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuFiltrNotBank.Click
@@ -594,28 +594,28 @@ Public Class FrmPD
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД в СПД с флагом Справка готова для передачи в Банк"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
     Public Shared Sub SetFiltr_NotBank()
         intFiltr = 5
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД в СПД, не представленные в Банк (отсутствует Дата представления справки в банк)"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
     Public Shared Sub SetFiltr_CurPS()
         intFiltr = 1
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД по текущему ПС"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
     Public Shared Sub SetFiltr_CurPSOutSPR()
         intFiltr = 10
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД по текущему ПС, не включённые в СПД"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
 
     Public Shared Sub SetFiltr_InSPR()
@@ -623,14 +623,14 @@ Public Class FrmPD
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД в СПД"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
     Public Shared Sub SetFiltr_OutSPR()
         intFiltr = 4
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД по ПС, не включённые в СПД"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
 
     Private Sub MnuFiltrEnh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuFiltrEnh.Click
@@ -897,7 +897,7 @@ Public Class FrmPD
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД, отображаемые в ВБК (без признака Не учитывать в расчёте сальдо, оборотов и не показывать в ВБК)"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
 
     Public Shared Sub SetFiltr_RaspredOplata()
@@ -905,7 +905,7 @@ Public Class FrmPD
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД с распределением на Платежи"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
 
     Private Sub MnuRPD_Oplata_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuRPD_Oplata.Click
@@ -916,8 +916,8 @@ Public Class FrmPD
 
         ' Context for the split dialog goes through shared fields, which are set before
         ' ShowDialog.
-        FrmRaspSPR_CONFIRMOplata.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
-        FrmRaspSPR_CONFIRMOplata.PD_ID_Saved = REFRESH.GetCurPD_ID()
+        FrmRaspSPR_CONFIRMOplata.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
+        FrmRaspSPR_CONFIRMOplata.PD_ID_Saved = VELVATIX.REFRESH.GetCurPD_ID()
 
 
         frm.ShowDialog()
@@ -934,14 +934,14 @@ Public Class FrmPD
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД с истекающим контрольным сроком"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
     Public Shared Sub SetFiltr_Viol()
         intFiltr = 8
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД с нарушением контрольного срока представления в Банк"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
 
     Private Sub MnuFiltrUnload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuFiltrUnload.Click
@@ -952,7 +952,7 @@ Public Class FrmPD
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД в СПД, переданные в Банк (проекты)"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
     Private Sub GridPD_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GridPD.MouseUp
         ' Only header clicks arm the repositioning in Paint; clicks on cells leave the flag alone.
@@ -960,7 +960,7 @@ Public Class FrmPD
         If ghti.Type = DataGrid.HitTestType.ColumnHeader Then
             FlagForPaint = True
             ' The PD id is kept in the shared FrmPDD.ID_Saved field, which Paint reads back.
-            FrmPDD.ID_Saved = REFRESH.GetCurPD_ID()
+            FrmPDD.ID_Saved = VELVATIX.REFRESH.GetCurPD_ID()
             CurrentColumn = ghti.Column
         End If
     End Sub
@@ -978,10 +978,10 @@ Public Class FrmPD
     End Sub
 
     Private Sub MnuGoSPR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuGoSPR.Click
-        If REFRESH.GetCurPD_SPR_ID() = 0 Then
+        If VELVATIX.REFRESH.GetCurPD_SPR_ID() = 0 Then
             MsgBox("Подтверждающий документ не включён в Справку о ПД", MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation, "Печать Справки о подтверждающих документах")
         Else
-            GoSPR(REFRESH.GetCurPD_PS_ID, REFRESH.GetCurPD_SPR_ID, REFRESH.GetCurPD_ID)
+            GoSPR(VELVATIX.REFRESH.GetCurPD_PS_ID, VELVATIX.REFRESH.GetCurPD_SPR_ID, VELVATIX.REFRESH.GetCurPD_ID)
         End If
     End Sub
     ''' <summary>
@@ -1006,20 +1006,20 @@ Public Class FrmPD
         End If
 
         'Position in ComboBox SPR_CONFIRM
-        REFRESH.PositionInCmb("FrmSPR_CONFIRM", FrmSPR_CONFIRM.intStateFrm, FrmSPR_CONFIRM.FCombobox, FrmSPR_CONFIRM.FCombobox_ID, pSPR_ID)
+        VELVATIX.REFRESH.PositionInCmb("FrmSPR_CONFIRM", FrmSPR_CONFIRM.intStateFrm, FrmSPR_CONFIRM.FCombobox, FrmSPR_CONFIRM.FCombobox_ID, pSPR_ID)
 
         'Position in GridSPR_CONFIRM
-        REFRESH.PositionInGrid2("FrmSPR_CONFIRM", FrmSPR_CONFIRM.intStateFrm, FrmSPR_CONFIRM.FGrid, FrmSPR_CONFIRM.intFGridRowCount, FrmSPR_CONFIRM.FTS, FrmSPR_CONFIRM.FTSColumnsCount, "PD_ID", pPD_ID, "RESIDENT_ID", REFRESH.GetCurRESIDENT_ID())
+        VELVATIX.REFRESH.PositionInGrid2("FrmSPR_CONFIRM", FrmSPR_CONFIRM.intStateFrm, FrmSPR_CONFIRM.FGrid, FrmSPR_CONFIRM.intFGridRowCount, FrmSPR_CONFIRM.FTS, FrmSPR_CONFIRM.FTSColumnsCount, "PD_ID", pPD_ID, "RESIDENT_ID", VELVATIX.REFRESH.GetCurRESIDENT_ID())
     End Sub
 
     Private Sub MnuSPRAddCurRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuSPRAddCurRemove.Click
         ' The same menu item adds or removes depending on whether the document is already in a
         ' certificate, matching the text set in CntMnuPD_Popup.
-        If REFRESH.GetCurPD_SPR_ID > 0 Then
-            PDRemoveFromSPR(REFRESH.GetCurRESIDENT_ID(), REFRESH.GetCurPD_ID())
+        If VELVATIX.REFRESH.GetCurPD_SPR_ID > 0 Then
+            PDRemoveFromSPR(VELVATIX.REFRESH.GetCurRESIDENT_ID(), VELVATIX.REFRESH.GetCurPD_ID())
         Else
             ' An empty pD_PRED selects the existing-certificate path of PDAddToSPR.
-            PDAddToSPR(REFRESH.GetCurRESIDENT_ID(), REFRESH.GetCurPD_ID(), REFRESH.GetCurPS_ID_From_Cmb, REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb, "")
+            PDAddToSPR(VELVATIX.REFRESH.GetCurRESIDENT_ID(), VELVATIX.REFRESH.GetCurPD_ID(), VELVATIX.REFRESH.GetCurPS_ID_From_Cmb, VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb, "")
         End If
     End Sub
 
@@ -1129,14 +1129,14 @@ Public Class FrmPD
                         ' new certificate only the PS has to match, and the combo is positioned on
                         ' pSPR_ID.
                         If pD_PRED.Trim.Length = 0 Then
-                            If REFRESH.GetCurPS_ID_From_Cmb = pPS_ID And (REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb = 0 Or REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb = pSPR_ID) Then
-                                FrmSPR_CONFIRM.Load_Cmb(REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb)
-                                REFRESH.PositionInGrid2("FrmSPR_CONFIRM", FrmSPR_CONFIRM.intStateFrm, FrmSPR_CONFIRM.FGrid, FrmSPR_CONFIRM.intFGridRowCount, FrmSPR_CONFIRM.FTS, FrmSPR_CONFIRM.FTSColumnsCount, "PD_ID", pPD_ID, "RESIDENT_ID", REFRESH.GetCurRESIDENT_ID())
+                            If VELVATIX.REFRESH.GetCurPS_ID_From_Cmb = pPS_ID And (VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb = 0 Or VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb = pSPR_ID) Then
+                                FrmSPR_CONFIRM.Load_Cmb(VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb)
+                                VELVATIX.REFRESH.PositionInGrid2("FrmSPR_CONFIRM", FrmSPR_CONFIRM.intStateFrm, FrmSPR_CONFIRM.FGrid, FrmSPR_CONFIRM.intFGridRowCount, FrmSPR_CONFIRM.FTS, FrmSPR_CONFIRM.FTSColumnsCount, "PD_ID", pPD_ID, "RESIDENT_ID", VELVATIX.REFRESH.GetCurRESIDENT_ID())
                             End If
                         Else
-                            If REFRESH.GetCurPS_ID_From_Cmb = pPS_ID Then
+                            If VELVATIX.REFRESH.GetCurPS_ID_From_Cmb = pPS_ID Then
                                 FrmSPR_CONFIRM.Load_Cmb(pSPR_ID)
-                                REFRESH.PositionInGrid2("FrmSPR_CONFIRM", FrmSPR_CONFIRM.intStateFrm, FrmSPR_CONFIRM.FGrid, FrmSPR_CONFIRM.intFGridRowCount, FrmSPR_CONFIRM.FTS, FrmSPR_CONFIRM.FTSColumnsCount, "PD_ID", pPD_ID, "RESIDENT_ID", REFRESH.GetCurRESIDENT_ID())
+                                VELVATIX.REFRESH.PositionInGrid2("FrmSPR_CONFIRM", FrmSPR_CONFIRM.intStateFrm, FrmSPR_CONFIRM.FGrid, FrmSPR_CONFIRM.intFGridRowCount, FrmSPR_CONFIRM.FTS, FrmSPR_CONFIRM.FTSColumnsCount, "PD_ID", pPD_ID, "RESIDENT_ID", VELVATIX.REFRESH.GetCurRESIDENT_ID())
                             End If
                         End If
                         Exit Sub
@@ -1200,7 +1200,7 @@ Public Class FrmPD
                         ' Reloads positioned on the removed document and keeps the certificate
                         ' combo on its current selection.
                         Load_Grid(pPD_ID)
-                        FrmSPR_CONFIRM.Load_Cmb(REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb)
+                        FrmSPR_CONFIRM.Load_Cmb(VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb)
 
                         Exit Sub
                     Case Else
@@ -1259,7 +1259,7 @@ Public Class FrmPD
                     Case 0
                         MsgBox("Изменения внесены в базу данных.", MsgBoxStyle.OKOnly + MsgBoxStyle.Information, s)
 
-                        Load_Grid(REFRESH.GetCurPD_ID)
+                        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID)
                         ' The certificate combo is reloaded with 0 rather than the current
                         ' certificate id.
                         FrmSPR_CONFIRM.Load_Cmb(0)
@@ -1283,8 +1283,8 @@ Public Class FrmPD
 
         ' Context for FrmPD_Q goes through its shared fields, which are set before the dialog is
         ' shown.
-        FrmPD_Q.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID
-        FrmPD_Q.ID_Saved = REFRESH.GetCurPD_ID
+        FrmPD_Q.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
+        FrmPD_Q.ID_Saved = VELVATIX.REFRESH.GetCurPD_ID
 
         frm.ShowDialog()
     End Sub
@@ -1301,14 +1301,14 @@ Public Class FrmPD
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД по ПС"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
     Public Shared Sub SetFiltrPS_Contract_1()
         intFiltr = 111
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД по ПС с кодом вида контракта 1"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
 
     Private Sub MnFiltrPS_Contract_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnFiltrPS_Contract_2.Click
@@ -1319,7 +1319,7 @@ Public Class FrmPD
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД по ПС с кодом вида контракта 2"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
 
     Private Sub MnFiltrPS_Contract_3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnFiltrPS_Contract_3.Click
@@ -1330,7 +1330,7 @@ Public Class FrmPD
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД по ПС с кодом вида контракта 3"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
 
     Private Sub MnFiltrPS_Contract_4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnFiltrPS_Contract_4.Click
@@ -1341,7 +1341,7 @@ Public Class FrmPD
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД по ПС с кодом вида контракта 4"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
     Private Sub MnFiltrPS_Contract_9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnFiltrPS_Contract_9.Click
         SetFiltrPS_Contract_9()
@@ -1351,7 +1351,7 @@ Public Class FrmPD
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД по ПС с кодом вида контракта 9"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
 
     Private Sub GridPD_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles GridPD.MouseDown
@@ -1379,7 +1379,7 @@ Public Class FrmPD
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД без ПС (идентифицированные на контракт)"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
 
     Private Sub MnFiltrBezPS_Contract_1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnFiltrBezPS_Contract_1.Click
@@ -1390,7 +1390,7 @@ Public Class FrmPD
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД без ПС (идентифицированные на контракт) с кодом вида контракта 1"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
 
     Private Sub MnFiltrBezPS_Contract_2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnFiltrBezPS_Contract_2.Click
@@ -1401,7 +1401,7 @@ Public Class FrmPD
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД без ПС (идентифицированные на контракт) с кодом вида контракта 2"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
 
     Private Sub MnFiltrBezPS_Contract_3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnFiltrBezPS_Contract_3.Click
@@ -1412,7 +1412,7 @@ Public Class FrmPD
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД без ПС (идентифицированные на контракт) с кодом вида контракта 3"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
 
     Private Sub MnFiltrBezPS_Contract_4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnFiltrBezPS_Contract_4.Click
@@ -1423,7 +1423,7 @@ Public Class FrmPD
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД без ПС (идентифицированные на контракт) с кодом вида контракта 4"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
     Private Sub MnFiltrBezPS_Contract_9_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnFiltrBezPS_Contract_9.Click
         SetFiltrBezPS_Contract_9()
@@ -1433,7 +1433,7 @@ Public Class FrmPD
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД без ПС (идентифицированные на контракт) с кодом вида контракта 9"
         FGrid.CaptionText = strNameFiltr
-        Load_Grid(REFRESH.GetCurPD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
     End Sub
 
     Private Sub MnuFiltrFlagReady_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuFiltrFlagReady.Click

@@ -151,7 +151,7 @@ Partial Public Class FrmPS_Contract
                         MsgBox("Изменения внесены в базу данных.", 64, "Очистка даты передачи проекта Паспорта сделки в Банк")
                         ' The list grid is reloaded keeping the current passport. The cleared date
                         ' leaves nothing to clear, so the button is disabled.
-                        FrmListPS.Load_Grid(REFRESH.GetCurPS_ID)
+                        FrmListPS.Load_Grid(VELVATIX.REFRESH.GetCurPS_ID)
                         tbD_UnLoad.Text = ""
                         Me.BtnClrD_UnLoad.Enabled = False
                         Exit Sub

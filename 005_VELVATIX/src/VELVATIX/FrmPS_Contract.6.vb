@@ -145,7 +145,7 @@ Partial Public Class FrmPS_Contract
             ' CurrentRowIndex is -1 when the result has no rows, and then the fields stay cleared.
             If gridRAZRESH.CurrentRowIndex >= 0 Then
                 gridRAZRESH.Select(gridRAZRESH.CurrentRowIndex)
-                REFRESH.PositionInGrid("FrmPS_Contract(RAZRESH)", 0, gridRAZRESH, CType(DSet.Tables(0).Rows.Count, Integer), TSGridRAZRESH, TSGridRAZRESHColumnsCount, "RAZR_ID", pID)
+                VELVATIX.REFRESH.PositionInGrid("FrmPS_Contract(RAZRESH)", 0, gridRAZRESH, CType(DSet.Tables(0).Rows.Count, Integer), TSGridRAZRESH, TSGridRAZRESHColumnsCount, "RAZR_ID", pID)
 
                 tbN_RAZR.Text = gridRAZRESH.Item(gridRAZRESH.CurrentRowIndex, TSGrids.GetColNumberByName(TSGridRAZRESH, TSGridRAZRESHColumnsCount, "N_RAZR"))
                 ' A null date makes CDate throw. The Catch below then reports it as a

@@ -149,7 +149,7 @@ Partial Public Class FrmPS_Credit
                 Case 0
                     ' Обновление в списке
                     FrmListPS.Load_Grid(0)
-                    FrmMain.Load_CmbPS(REFRESH.GetCurPS_ID)
+                    FrmMain.Load_CmbPS(VELVATIX.REFRESH.GetCurPS_ID)
                     MsgBox("Изменения внесены в базу данных.", MsgBoxStyle.Information, "Удаление Паспорта сделки")
                     Exit Sub
 

@@ -127,7 +127,7 @@ Partial Public Class FrmPS_Credit
             If gridGRAF_VOZVR.CurrentRowIndex >= 0 Then 'проверка есть ли у нас записи в грид
                 gridGRAF_VOZVR.Select(gridGRAF_VOZVR.CurrentRowIndex)
                 'Позиционируемся на сохраненный ID
-                REFRESH.PositionInGrid(thisFormName, 0, gridGRAF_VOZVR, ds.Tables(0).Rows.Count, tsgridGRAF_VOZVR, tsgridGRAF_VOZVRColumnsCount, "GRAF_ID", pID)
+                VELVATIX.REFRESH.PositionInGrid(thisFormName, 0, gridGRAF_VOZVR, ds.Tables(0).Rows.Count, tsgridGRAF_VOZVR, tsgridGRAF_VOZVRColumnsCount, "GRAF_ID", pID)
 
                 If IsDBNull(gridGRAF_VOZVR.Item(gridGRAF_VOZVR.CurrentRowIndex, GetColNumberByName(tsgridGRAF_VOZVR, tsgridGRAF_VOZVRColumnsCount, "D_VOZV"))) Then
                     tbD_VOZV.Text = ""

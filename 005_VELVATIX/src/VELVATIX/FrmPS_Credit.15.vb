@@ -317,7 +317,7 @@ Partial Public Class FrmPS_Credit
 
             If gridZAIM.CurrentRowIndex >= 0 Then
                 gridZAIM.Select(gridZAIM.CurrentRowIndex)
-                REFRESH.PositionInGrid("FrmPS_Credit(ZAIM)", 0, gridZAIM, ds.Tables(0).Rows.Count, _
+                VELVATIX.REFRESH.PositionInGrid("FrmPS_Credit(ZAIM)", 0, gridZAIM, ds.Tables(0).Rows.Count, _
                  tsgridZAIM, tsgridZAIMColumnsCount, "ZAIM_ID", pID)
                 cmbInPartner_ID.SelectedIndex = cmbInPartner_ID.FindStringExact(Trim(gridZAIM.Item(gridZAIM.CurrentRowIndex, TSGrids.GetColNumberByName(tsgridZAIM, tsgridZAIMColumnsCount, "PARTNER_ID"))))
                 cmbInPartner.SelectedIndex = cmbInPartner_ID.SelectedIndex

@@ -41,7 +41,7 @@ Partial Public Class FrmPS_Credit
                         MsgBox("Изменения внесены в базу данных.", 64, "Очистка даты передачи проекта Паспорта сделки в Банк")
                         ' Reload the passport list before touching this form, keeping the list on
                         ' the current passport.
-                        Call FrmListPS.Load_Grid(REFRESH.GetCurPS_ID)
+                        Call FrmListPS.Load_Grid(VELVATIX.REFRESH.GetCurPS_ID)
                         tbD_UnLoad.Text = ""
                         ' Once the date is cleared there is nothing left to clear, so the button
                         ' stays off until the form is loaded again.
@@ -291,7 +291,7 @@ Partial Public Class FrmPS_Credit
         ' CurrentRowIndex is -1 when the grid has no rows, so positioning is skipped.
         If FGridZadol.CurrentRowIndex >= 0 Then
             FGridZadol.Select(FGridZadol.CurrentRowIndex)
-            REFRESH.PositionInGrid("FrmPS_Credit(ZADOL)", 0, FGridZadol, Dataset.Tables(0).Rows.Count, tsgridZADOL, tsgridZADOLColumnsCount, "IZM_ID", pID)
+            VELVATIX.REFRESH.PositionInGrid("FrmPS_Credit(ZADOL)", 0, FGridZadol, Dataset.Tables(0).Rows.Count, tsgridZADOL, tsgridZADOLColumnsCount, "IZM_ID", pID)
         End If
 
         ' Edit and delete need a row to act on.

@@ -12,7 +12,7 @@ Partial Public Class FrmPS_Credit
 
 		' Without a selected participant the form closes and disposes itself inside Load, and
 		' nothing after this line runs.
-		If REFRESH.GetCurRESIDENT_ID <= 0 Then
+		If VELVATIX.REFRESH.GetCurRESIDENT_ID <= 0 Then
 			Common.MsgError("Не выбран Участник ВЭД.", Me.Text)
 			Me.Close()
 			Me.Dispose()

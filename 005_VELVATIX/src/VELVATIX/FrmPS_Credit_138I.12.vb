@@ -38,7 +38,7 @@ Partial Public Class FrmPS_Credit_138I
                     Case 0
                         ' The list and the side panel are reloaded only after a successful delete.
                         FrmListPS.Load_Grid(0)
-                        FrmMain.Load_CmbPS(REFRESH.GetCurPS_ID)   ' Загружаем Наименование ПС на боковой панели
+                        FrmMain.Load_CmbPS(VELVATIX.REFRESH.GetCurPS_ID)   ' Загружаем Наименование ПС на боковой панели
                         MsgBox("Изменения внесены в базу данных.", MsgBoxStyle.Information, "Удаление Паспорта сделки")
                     Case 10
                         MsgError("Ошибка при удалении Паспорта сделки.", "Удаление Паспорта сделки")

@@ -209,7 +209,7 @@ Partial Public Class FrmPS_Credit_138I
             If gridPS_PEREVOD.CurrentRowIndex >= 0 Then
                 gridPS_PEREVOD.Select(Me.gridPS_PEREVOD.CurrentRowIndex)
                 'Позиционирование на заданной строке   pID
-                REFRESH.PositionInGrid("FrmPS_Credit_138I(PS_PEREVOD)", 0, Me.gridPS_PEREVOD, dbSet.Tables(0).Rows.Count, _
+                VELVATIX.REFRESH.PositionInGrid("FrmPS_Credit_138I(PS_PEREVOD)", 0, Me.gridPS_PEREVOD, dbSet.Tables(0).Rows.Count, _
                 tsgridPS_PEREVOD, tsgridPS_PEREVODColumnsCount, _
                 "PEREVOD_ID", pID)
                 ' These values are read after PositionInGrid, so they come from the row matched to

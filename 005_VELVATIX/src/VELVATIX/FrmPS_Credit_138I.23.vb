@@ -176,7 +176,7 @@ Partial Public Class FrmPS_Credit_138I
         ' установка в грид текущей строки и колонки
         If FGridZadol.CurrentRowIndex >= 0 Then
             FGridZadol.Select(FGridZadol.CurrentRowIndex)
-            REFRESH.PositionInGrid("FrmPS_Credit_138I(ZADOL)", 0, FGridZadol, dsData.Tables(0).Rows.Count, tsgridZADOL, tsgridZADOLColumnsCount, "IZM_ID", pID)
+            VELVATIX.REFRESH.PositionInGrid("FrmPS_Credit_138I(ZADOL)", 0, FGridZadol, dsData.Tables(0).Rows.Count, tsgridZADOL, tsgridZADOLColumnsCount, "IZM_ID", pID)
         End If
 
         If dsData.Tables(0).Rows.Count > 0 Then

@@ -18,7 +18,7 @@ Partial Public Class FrmPS_Credit_138I
 
         ' Nothing else can load without a chosen resident. Close, Dispose and Exit Sub together
         ' keep the rest of Load from running on a closed form.
-        If REFRESH.GetCurRESIDENT_ID() <= 0 Then
+        If VELVATIX.REFRESH.GetCurRESIDENT_ID() <= 0 Then
             Common.MsgError("Не выбран Участник ВЭД.", Me.Text)
             Me.Close() : Me.Dispose()
             Exit Sub

@@ -28,11 +28,11 @@ Public Class FrmPS_REPORT
             cmbResidents.SelectedIndex = -1
             ' Setting SelectedIndex raises cmbResidents_SelectedIndexChanged, which fills cmbPS
             ' and DS_PS, so this must run before the passport search below.
-            If REFRESH.GetCurRESIDENT_ID > 0 Then cmbResidents.SelectedIndex = SearchCurRESIDENTinDS(REFRESH.GetCurRESIDENT_ID)
+            If VELVATIX.REFRESH.GetCurRESIDENT_ID > 0 Then cmbResidents.SelectedIndex = SearchCurRESIDENTinDS(VELVATIX.REFRESH.GetCurRESIDENT_ID)
 
             ' If the current passport is not in the list, this sets -1 and clears the default
             ' first-passport selection.
-            If cmbResidents.SelectedIndex >= 0 Then cmbPS.SelectedIndex = SearchCurPSinDS(REFRESH.GetCurPS_ID_From_Cmb)
+            If cmbResidents.SelectedIndex >= 0 Then cmbPS.SelectedIndex = SearchCurPSinDS(VELVATIX.REFRESH.GetCurPS_ID_From_Cmb)
 
         Catch ex As Exception
             MsgError("Ошибка: " & vbCrLf & ex.ToString, "Сообщение об ошибке")
@@ -189,11 +189,11 @@ Public Class FrmPS_REPORT
     End Sub
 
     Private Sub btnFindResident_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFindResident.Click
-        REFRESH.FindInCmb(cmbResidents, True)
+        VELVATIX.REFRESH.FindInCmb(cmbResidents, True)
     End Sub
 
     Private Sub btnFindPS_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnFindPS.Click
-        REFRESH.FindInCmb(cmbPS, False)
+        VELVATIX.REFRESH.FindInCmb(cmbPS, False)
     End Sub
 End Class
 End Namespace

@@ -80,8 +80,8 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
             ' Grids are reloaded only after the loop. Reloading inside it would shift the row
             ' indexes that the loop reads marks, IDs and amounts from.
             ReLoad_AllGrids()
-            FrmSPR_CONFIRM.Load_Grid(REFRESH.GetCurSPR_CONFIRM_PD_ID)
-            FrmPD.Load_Grid(REFRESH.GetCurPD_ID)
+            FrmSPR_CONFIRM.Load_Grid(VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID)
+            FrmPD.Load_Grid(VELVATIX.REFRESH.GetCurPD_ID)
             ' The payment list is reloaded on the same payment, so its remainder reflects the
             ' distribution just done.
             FrmOplata.Load_Grid(OPL_ID_Saved)
@@ -130,8 +130,8 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
                 End If
             Next
             ReLoad_AllGrids()
-            FrmSPR_CONFIRM.Load_Grid(REFRESH.GetCurSPR_CONFIRM_PD_ID)
-            FrmPD.Load_Grid(REFRESH.GetCurPD_ID)
+            FrmSPR_CONFIRM.Load_Grid(VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID)
+            FrmPD.Load_Grid(VELVATIX.REFRESH.GetCurPD_ID)
             FrmOplata.Load_Grid(OPL_ID_Saved)
             MsgBox(strMessage + "Выбрано ПД для распределения: " + intCountPDForAction.ToString + vbNewLine + "Успешно обработано" + ControlChars.Tab + ":  " + intCountPDFinishedOK.ToString + vbNewLine + "Отклонено из-за ошибок" + ControlChars.Tab + ":  " + intCountPDFinishedBAD.ToString, MsgBoxStyle.Information, Me.Text)
         End If
@@ -146,8 +146,8 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
             strPD_ID = GridHandRasp.Item(GridHandRasp.CurrentRowIndex, GetColNumberByName(tsHandR, tsHandRColumnsCount, "PD_ID")).ToString
             CancelRaspred(strPD_ID, TxtSumCancelRasp.Text.Trim, False)
             ReLoad_AllGrids()
-            FrmSPR_CONFIRM.Load_Grid(REFRESH.GetCurSPR_CONFIRM_PD_ID)
-            FrmPD.Load_Grid(REFRESH.GetCurPD_ID)
+            FrmSPR_CONFIRM.Load_Grid(VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID)
+            FrmPD.Load_Grid(VELVATIX.REFRESH.GetCurPD_ID)
             FrmOplata.Load_Grid(OPL_ID_Saved)
         End If
     End Sub
@@ -159,8 +159,8 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
             strPD_ID = GridHandNotRasp.Item(GridHandNotRasp.CurrentRowIndex, GetColNumberByName(tsHandNR, tsHandNRColumnsCount, "PD_ID")).ToString
             MakeRaspred(strPD_ID, TxtSumRasp.Text.Trim, False)
             ReLoad_AllGrids()
-            FrmSPR_CONFIRM.Load_Grid(REFRESH.GetCurSPR_CONFIRM_PD_ID)
-            FrmPD.Load_Grid(REFRESH.GetCurPD_ID)
+            FrmSPR_CONFIRM.Load_Grid(VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID)
+            FrmPD.Load_Grid(VELVATIX.REFRESH.GetCurPD_ID)
             FrmOplata.Load_Grid(OPL_ID_Saved)
         End If
     End Sub

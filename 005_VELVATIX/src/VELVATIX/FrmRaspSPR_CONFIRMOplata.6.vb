@@ -70,7 +70,7 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
         If [GLOBAL].strLastMDIForm.Trim.ToUpper = "FrmSPR_CONFIRM".ToUpper Then
             FrmSPR_CONFIRM.Load_Grid(PD_ID_Saved)
         Else
-            FrmSPR_CONFIRM.Load_Grid(REFRESH.GetCurSPR_CONFIRM_PD_ID())
+            FrmSPR_CONFIRM.Load_Grid(VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID())
         End If
 
         ' The same rule applies to FrmPD: this form's PD is used only when FrmPD was the last MDI
@@ -78,10 +78,10 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
         If [GLOBAL].strLastMDIForm.Trim.ToUpper = "FrmPD".ToUpper Then
             FrmPD.Load_Grid(PD_ID_Saved)
         Else
-            FrmPD.Load_Grid(REFRESH.GetCurPD_ID())
+            FrmPD.Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
         End If
 
-        FrmOplata.Load_Grid(REFRESH.GetCurOPL_ID())
+        FrmOplata.Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID())
 
 
         '----- Автоматическое распределение -----
@@ -152,16 +152,16 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
         If [GLOBAL].strLastMDIForm.Trim.ToUpper = "FrmSPR_CONFIRM".ToUpper Then
             FrmSPR_CONFIRM.Load_Grid(PD_ID_Saved)
         Else
-            FrmSPR_CONFIRM.Load_Grid(REFRESH.GetCurSPR_CONFIRM_PD_ID())
+            FrmSPR_CONFIRM.Load_Grid(VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID())
         End If
 
         If [GLOBAL].strLastMDIForm.Trim.ToUpper = "FrmPD".ToUpper Then
             FrmPD.Load_Grid(PD_ID_Saved)
         Else
-            FrmPD.Load_Grid(REFRESH.GetCurPD_ID())
+            FrmPD.Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
         End If
 
-        FrmOplata.Load_Grid(REFRESH.GetCurOPL_ID())
+        FrmOplata.Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID())
 
         '----- Автоматическое распределение -----
         MsgBox(strMessOK & _
@@ -192,16 +192,16 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
         If [GLOBAL].strLastMDIForm.Trim.ToUpper = "FrmSPR_CONFIRM".ToUpper Then
             FrmSPR_CONFIRM.Load_Grid(PD_ID_Saved)
         Else
-            FrmSPR_CONFIRM.Load_Grid(REFRESH.GetCurSPR_CONFIRM_PD_ID())
+            FrmSPR_CONFIRM.Load_Grid(VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID())
         End If
 
         If [GLOBAL].strLastMDIForm.Trim.ToUpper = "FrmPD".ToUpper Then
             FrmPD.Load_Grid(PD_ID_Saved)
         Else
-            FrmPD.Load_Grid(REFRESH.GetCurPD_ID())
+            FrmPD.Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
         End If
 
-        FrmOplata.Load_Grid(REFRESH.GetCurOPL_ID())
+        FrmOplata.Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID())
     End Sub
 
     Private Sub btnHandRasp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHandRasp.Click
@@ -223,16 +223,16 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
         If [GLOBAL].strLastMDIForm.Trim.ToUpper = "FrmSPR_CONFIRM".ToUpper Then
             FrmSPR_CONFIRM.Load_Grid(PD_ID_Saved)
         Else
-            FrmSPR_CONFIRM.Load_Grid(REFRESH.GetCurSPR_CONFIRM_PD_ID())
+            FrmSPR_CONFIRM.Load_Grid(VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID())
         End If
 
         If [GLOBAL].strLastMDIForm.Trim.ToUpper = "FrmPD".ToUpper Then
             FrmPD.Load_Grid(PD_ID_Saved)
         Else
-            FrmPD.Load_Grid(REFRESH.GetCurPD_ID())
+            FrmPD.Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
         End If
 
-        FrmOplata.Load_Grid(REFRESH.GetCurOPL_ID())
+        FrmOplata.Load_Grid(VELVATIX.REFRESH.GetCurOPL_ID())
     End Sub
 
 #End Region

@@ -56,16 +56,16 @@ Public Class FrmSPR_CONFIRM
         Else
             intStateFrm = 4
         End If
-        REFRESH.RedirectMDIForm("FrmSPR_CONFIRM")
+        VELVATIX.REFRESH.RedirectMDIForm("FrmSPR_CONFIRM")
         e.Cancel = True
         Me.Hide()
-        REFRESH.DefEnabledToolBarGeneral()
+        VELVATIX.REFRESH.DefEnabledToolBarGeneral()
 
         ' The files panel is reloaded only when it is bound to another form; the empty Then branch
         ' means no action.
         If FrmFiles.strMDIFormForFiles.Trim.ToUpper = [GLOBAL].strLastMDIForm.Trim.ToUpper Then
         Else
-            FrmFiles.Load_Grid(REFRESH.GetCurFiles_ID(), [GLOBAL].strLastMDIForm)
+            FrmFiles.Load_Grid(VELVATIX.REFRESH.GetCurFiles_ID(), [GLOBAL].strLastMDIForm)
         End If
     End Sub
 
@@ -92,14 +92,14 @@ Public Class FrmSPR_CONFIRM
                 intStateFrm = 1
                 Load_Cmb()
             Else
-                REFRESH.DefEnabledToolBarGeneral()
+                VELVATIX.REFRESH.DefEnabledToolBarGeneral()
             End If
 
         End If
 
         If FrmFiles.strMDIFormForFiles.Trim.ToUpper = [GLOBAL].strLastMDIForm.Trim.ToUpper Then
         Else
-            FrmFiles.Load_Grid(REFRESH.GetCurFiles_ID(), [GLOBAL].strLastMDIForm)
+            FrmFiles.Load_Grid(VELVATIX.REFRESH.GetCurFiles_ID(), [GLOBAL].strLastMDIForm)
         End If
     End Sub
 
@@ -111,7 +111,7 @@ Public Class FrmSPR_CONFIRM
         FStatusBarPanel1.Text = IIf(intFGridRowCount = 0, "0 / 0", (FGrid.CurrentRowIndex + 1).ToString + " / " + intFGridRowCount.ToString)
 
         If FrmFiles.strMDIFormForFiles.Trim.ToUpper = "FrmSPR_CONFIRM".Trim.ToUpper Then
-            FrmFiles.Load_Grid(REFRESH.GetCurFiles_ID(), FrmFiles.strMDIFormForFiles)
+            FrmFiles.Load_Grid(VELVATIX.REFRESH.GetCurFiles_ID(), FrmFiles.strMDIFormForFiles)
         End If
     End Sub
 
@@ -126,14 +126,14 @@ Public Class FrmSPR_CONFIRM
 
         If Me.WindowState = FormWindowState.Minimized Then
             intStateFrm = 1
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
 
         ' And binds tighter than Or, so this reads (Normal And state 1) Or (Maximized And state
         ' 1), which covers a restore after minimizing.
         If Me.WindowState = FormWindowState.Normal And intStateFrm = 1 Or Me.WindowState = FormWindowState.Maximized And intStateFrm = 1 Then
             intStateFrm = 0
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
 
     End Sub
@@ -211,8 +211,8 @@ Public Class FrmSPR_CONFIRM
             Try
                 gConString.Open()
                 da = New SqlClient.SqlDataAdapter("EXECUTE U_SPR_CONFIRM_SELECT @RESIDENT_ID = @RESIDENT_ID , @PS_ID = @PS_ID", gConString)
-                da.SelectCommand.Parameters.AddWithValue("@RESIDENT_ID", REFRESH.GetCurRESIDENT_ID)
-                da.SelectCommand.Parameters.AddWithValue("@PS_ID", REFRESH.GetCurPS_ID_From_Cmb)
+                da.SelectCommand.Parameters.AddWithValue("@RESIDENT_ID", VELVATIX.REFRESH.GetCurRESIDENT_ID)
+                da.SelectCommand.Parameters.AddWithValue("@PS_ID", VELVATIX.REFRESH.GetCurPS_ID_From_Cmb)
                 ' Clearing is required; without it, Fill would append to rows from the previous
                 ' load.
                 DS_SPR.Clear()
@@ -276,9 +276,9 @@ Public Class FrmSPR_CONFIRM
                 da = New SqlClient.SqlDataAdapter("EXECUTE U_SPR_CONFIRM_SELECT_BY_ID  @RESIDENT_ID  = @RESIDENT_ID" + _
                                                   ", @PS_ID        = @PS_ID" + _
                                                   ", @SPR_ID       = @SPR_ID", gConString)
-                da.SelectCommand.Parameters.AddWithValue("@RESIDENT_ID", REFRESH.GetCurRESIDENT_ID)
-                da.SelectCommand.Parameters.AddWithValue("@PS_ID", REFRESH.GetCurPS_ID_From_Cmb)
-                da.SelectCommand.Parameters.AddWithValue("@SPR_ID", REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb)
+                da.SelectCommand.Parameters.AddWithValue("@RESIDENT_ID", VELVATIX.REFRESH.GetCurRESIDENT_ID)
+                da.SelectCommand.Parameters.AddWithValue("@PS_ID", VELVATIX.REFRESH.GetCurPS_ID_From_Cmb)
+                da.SelectCommand.Parameters.AddWithValue("@SPR_ID", VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb)
                 ' Timeout of 300 seconds, well above the ADO.NET default of 30 seconds.
                 da.SelectCommand.CommandTimeout = 300
                 da.Fill(DS, "U_SPR_CONFIRM")
@@ -363,7 +363,7 @@ Public Class FrmSPR_CONFIRM
                 FStatusBarPanel1.Text = IIf(intFGridRowCount = 0, "0 / 0", (FGrid.CurrentRowIndex + 1).ToString + " / " + intFGridRowCount.ToString)
 
                 If FrmFiles.strMDIFormForFiles.Trim.ToUpper = "FrmSPR_CONFIRM".Trim.ToUpper Then
-                    FrmFiles.Load_Grid(REFRESH.GetCurFiles_ID(), FrmFiles.strMDIFormForFiles)
+                    FrmFiles.Load_Grid(VELVATIX.REFRESH.GetCurFiles_ID(), FrmFiles.strMDIFormForFiles)
                 End If
 
             Catch ex As Exception
@@ -375,9 +375,9 @@ Public Class FrmSPR_CONFIRM
                 gConString.Close()
             End Try
 
-            PositionInGrid2("FrmSPR_CONFIRM", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "PD_ID", pID, "RESIDENT_ID", REFRESH.GetCurRESIDENT_ID)
+            PositionInGrid2("FrmSPR_CONFIRM", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "PD_ID", pID, "RESIDENT_ID", VELVATIX.REFRESH.GetCurRESIDENT_ID)
 
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
             FrmMain.CheckWarning(0, "258_2_4")
         End If
     End Sub
@@ -389,7 +389,7 @@ Public Class FrmSPR_CONFIRM
     Private Sub GridSPR_CONFIRM_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles GridSPR_CONFIRM.Paint
         If FGrid.CurrentRowIndex >= 0 Then FGrid.Select(FGrid.CurrentRowIndex)
         If FlagForPaint = True Then
-            PositionInGrid2("FrmSPR_CONFIRM", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "PD_ID", FrmSPR_CONFIRMD.PD_ID_Saved, "RESIDENT_ID", REFRESH.GetCurRESIDENT_ID)
+            PositionInGrid2("FrmSPR_CONFIRM", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "PD_ID", FrmSPR_CONFIRMD.PD_ID_Saved, "RESIDENT_ID", VELVATIX.REFRESH.GetCurRESIDENT_ID)
             FGrid.CurrentCell = New DataGridCell(FGrid.CurrentRowIndex, CurrentColumn)
             FlagForPaint = False
         End If
@@ -446,22 +446,22 @@ Public Class FrmSPR_CONFIRM
         FGrid.CaptionText = strNameFiltr + strNameFiltrTail
 
         ' Passes the current PD_ID so the same document stays selected after reloading.
-        Load_Grid(REFRESH.GetCurSPR_CONFIRM_PD_ID())
+        Load_Grid(VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID())
     End Sub
 
     Public Shared Sub ViewSPR()
         Dim i As Integer
         ' Both IDs at 0 means no certificate is chosen in the combo or in the grid row.
-        If REFRESH.GetCurSPR_CONFIRM_ID() = 0 And REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb() = 0 Then
+        If VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID() = 0 And VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb() = 0 Then
             MsgBox("Выберите справку для просмотра", MsgBoxStyle.Exclamation, "Просмотр Справки о подтверждающих документах")
             Exit Sub
         End If
 
         ' A certificate chosen in the combo takes precedence over the current row's certificate.
-        If REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb() > 0 Then
-            i = REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb()
+        If VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb() > 0 Then
+            i = VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb()
         Else
-            i = REFRESH.GetCurSPR_CONFIRM_ID()
+            i = VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID()
         End If
 
         Dim Rp As New FrmReportViewer
@@ -469,21 +469,21 @@ Public Class FrmSPR_CONFIRM
         Rp.Show()
 
         ' The first argument is 0 here and 1 in PrintSPR; otherwise the two calls are the same.
-        FrmReportViewer.Print_SPR_CONFIRM(0, i, REFRESH.GetCurPS_ID_From_Cmb(), REFRESH.GetCurRESIDENT_ID())
+        FrmReportViewer.Print_SPR_CONFIRM(0, i, VELVATIX.REFRESH.GetCurPS_ID_From_Cmb(), VELVATIX.REFRESH.GetCurRESIDENT_ID())
     End Sub
 
     Public Shared Sub PrintSPR()
         Dim i As Integer
-        If REFRESH.GetCurSPR_CONFIRM_ID() = 0 And REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb() = 0 Then
+        If VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID() = 0 And VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb() = 0 Then
             MsgBox("Выберите справку для печати", MsgBoxStyle.Exclamation, "Печать Справки о подтверждающих документах")
             Exit Sub
         End If
-        If REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb() > 0 Then
-            i = REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb()
+        If VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb() > 0 Then
+            i = VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb()
         Else
-            i = REFRESH.GetCurSPR_CONFIRM_ID()
+            i = VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID()
         End If
-        FrmReportViewer.Print_SPR_CONFIRM(1, i, REFRESH.GetCurPS_ID_From_Cmb(), REFRESH.GetCurRESIDENT_ID())
+        FrmReportViewer.Print_SPR_CONFIRM(1, i, VELVATIX.REFRESH.GetCurPS_ID_From_Cmb(), VELVATIX.REFRESH.GetCurRESIDENT_ID())
     End Sub
 
     Private Sub MnuColorShowLeg_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuColorShowLeg.Click
@@ -518,7 +518,7 @@ Public Class FrmSPR_CONFIRM
         FGrid.CaptionVisible = False
         FGrid.CaptionText = ""
         strNameFiltr = ""
-        Load_Grid(REFRESH.GetCurSPR_CONFIRM_PD_ID)
+        Load_Grid(VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID)
     End Sub
 
     Private Sub MnuFiltrNotBank_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuFiltrNotBank.Click
@@ -531,7 +531,7 @@ Public Class FrmSPR_CONFIRM
         strNameFiltr = " фильтр -> ПД в СПД по текущему ПС, не представленные в Банк" + _
                        " (отсутствует Дата представления справки в банк)"
         FGrid.CaptionText = strNameFiltr + strNameFiltrTail
-        Load_Grid(REFRESH.GetCurSPR_CONFIRM_PD_ID)
+        Load_Grid(VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID)
     End Sub
 
     Public Shared Sub SetFiltr_FlagReady()
@@ -540,7 +540,7 @@ Public Class FrmSPR_CONFIRM
         strNameFiltr = " фильтр -> ПД в СПД по текущему ПС с флагом" + _
                        " Справка готова для передачи в Банк "
         FGrid.CaptionText = strNameFiltr + strNameFiltrTail
-        Load_Grid(REFRESH.GetCurSPR_CONFIRM_PD_ID)
+        Load_Grid(VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID)
     End Sub
 
     Private Sub MnuFiltrEnh_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuFiltrEnh.Click
@@ -756,7 +756,7 @@ Public Class FrmSPR_CONFIRM
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД в СПД по текущему ПС, отображаемые в ВБК (без признака Не учитывать в расчёте сальдо, оборотов и не показывать в ВБК)"
         FGrid.CaptionText = strNameFiltr + strNameFiltrTail
-        Load_Grid(REFRESH.GetCurSPR_CONFIRM_PD_ID)
+        Load_Grid(VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID)
     End Sub
 
     Public Shared Sub SetFiltr_RaspredOplata()
@@ -764,7 +764,7 @@ Public Class FrmSPR_CONFIRM
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД в СПД по текущему ПС с распределением на Платежи"
         FGrid.CaptionText = strNameFiltr + strNameFiltrTail
-        Load_Grid(REFRESH.GetCurSPR_CONFIRM_PD_ID)
+        Load_Grid(VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID)
     End Sub
 
     Private Sub MnuRSPR_CONFIRM_Oplata_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuRSPR_CONFIRM_Oplata.Click
@@ -774,8 +774,8 @@ Public Class FrmSPR_CONFIRM
     Public Shared Sub RunRaspredSPR_CONFIRMToOplata()
         Dim FRSPR_CONFIRMOplata As New FrmRaspSPR_CONFIRMOplata
         ' Inputs go through Shared fields and must be set before ShowDialog.
-        FrmRaspSPR_CONFIRMOplata.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
-        FrmRaspSPR_CONFIRMOplata.PD_ID_Saved = REFRESH.GetCurSPR_CONFIRM_PD_ID
+        FrmRaspSPR_CONFIRMOplata.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
+        FrmRaspSPR_CONFIRMOplata.PD_ID_Saved = VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID
         FRSPR_CONFIRMOplata.ShowDialog()
     End Sub
 
@@ -792,7 +792,7 @@ Public Class FrmSPR_CONFIRM
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД в СПД по текущему ПС с истекающим контрольным сроком"
         FGrid.CaptionText = strNameFiltr + strNameFiltrTail
-        Load_Grid(REFRESH.GetCurSPR_CONFIRM_PD_ID)
+        Load_Grid(VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID)
     End Sub
 
     Public Shared Sub SetFiltr_Viol()
@@ -800,7 +800,7 @@ Public Class FrmSPR_CONFIRM
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД в СПД по текущему ПС с нарушением контрольного срока представления в Банк"
         FGrid.CaptionText = strNameFiltr + strNameFiltrTail
-        Load_Grid(REFRESH.GetCurSPR_CONFIRM_PD_ID)
+        Load_Grid(VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID)
     End Sub
 
     Private Sub MnuFiltrUnload_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuFiltrUnload.Click
@@ -812,7 +812,7 @@ Public Class FrmSPR_CONFIRM
         FGrid.CaptionVisible = True
         strNameFiltr = " фильтр -> ПД в СПД по текущему ПС, переданные в Банк (проекты)"
         FGrid.CaptionText = strNameFiltr + strNameFiltrTail
-        Load_Grid(REFRESH.GetCurSPR_CONFIRM_PD_ID)
+        Load_Grid(VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID)
     End Sub
 
     Private CurrentColumn As Integer
@@ -827,7 +827,7 @@ Public Class FrmSPR_CONFIRM
 
         If HTI.Type = DataGrid.HitTestType.ColumnHeader Then
             FlagForPaint = True
-            FrmSPR_CONFIRMD.PD_ID_Saved = REFRESH.GetCurSPR_CONFIRM_PD_ID
+            FrmSPR_CONFIRMD.PD_ID_Saved = VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID
             CurrentColumn = HTI.Column
         End If
     End Sub

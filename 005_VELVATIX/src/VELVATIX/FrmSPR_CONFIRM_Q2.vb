@@ -35,11 +35,11 @@ Public Class FrmSPR_CONFIRM_Q2
 
     FrmSPR_CONFIRMD.Priz_DEL_Spr = True
 
-    FrmSPR_CONFIRMD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
+    FrmSPR_CONFIRMD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
     ' A whole certificate is deleted, so no document ID is passed.
     FrmSPR_CONFIRMD.PD_ID_Saved = 0
-    FrmSPR_CONFIRMD.PS_ID_Saved = REFRESH.GetCurPS_ID_From_Cmb()
-    FrmSPR_CONFIRMD.SPR_ID_Saved = REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb()
+    FrmSPR_CONFIRMD.PS_ID_Saved = VELVATIX.REFRESH.GetCurPS_ID_From_Cmb()
+    FrmSPR_CONFIRMD.SPR_ID_Saved = VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb()
 
     FrmSPR_CONFIRMD.Delete_SPR_CONFIRM()
 
@@ -51,8 +51,8 @@ Public Class FrmSPR_CONFIRM_Q2
 
     FrmSPR_CONFIRMD.Priz_DEL_Opr = True
 
-    FrmSPR_CONFIRMD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
-    FrmSPR_CONFIRMD.PD_ID_Saved = REFRESH.GetCurSPR_CONFIRM_PD_ID()
+    FrmSPR_CONFIRMD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
+    FrmSPR_CONFIRMD.PD_ID_Saved = VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID()
     ' Only one document is deleted, so the PS and certificate IDs are zeroed.
     FrmSPR_CONFIRMD.PS_ID_Saved = 0
     FrmSPR_CONFIRMD.SPR_ID_Saved = 0
@@ -76,7 +76,7 @@ Public Class FrmSPR_CONFIRM_Q2
       Exit Sub
     End If
 
-    FrmPD.PDRemoveALLFromSPR(REFRESH.GetCurRESIDENT_ID(), REFRESH.GetCurPS_ID_From_Cmb(), REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb())
+    FrmPD.PDRemoveALLFromSPR(VELVATIX.REFRESH.GetCurRESIDENT_ID(), VELVATIX.REFRESH.GetCurPS_ID_From_Cmb(), VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb())
     Me.Close()
 
   End Sub
@@ -84,7 +84,7 @@ Public Class FrmSPR_CONFIRM_Q2
   Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
     ' Unlike the delete buttons, this sets no flags or saved IDs.
-    FrmPD.PDRemoveFromSPR(REFRESH.GetCurRESIDENT_ID(), REFRESH.GetCurSPR_CONFIRM_PD_ID())
+    FrmPD.PDRemoveFromSPR(VELVATIX.REFRESH.GetCurRESIDENT_ID(), VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID())
     Me.Close()
 
   End Sub

@@ -348,14 +348,14 @@ Partial Public Class FrmSPR_RUBD
                         MsgBox("Поступление валюты РФ добавлено.", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, Me.Text)
                         ' NumberSpravki and tbNPP must parse as integers here. The insert has
                         ' already been committed by the time these CInt calls run.
-                        REFRESH.PositionInCmb("FrmSPR_RUB", FrmSPR_RUB.intStateFrm, FrmSPR_RUB.FCombobox, FrmSPR_RUB.FCombobox_ID, CInt(NumberSpravki.Trim))
+                        VELVATIX.REFRESH.PositionInCmb("FrmSPR_RUB", FrmSPR_RUB.intStateFrm, FrmSPR_RUB.FCombobox, FrmSPR_RUB.FCombobox_ID, CInt(NumberSpravki.Trim))
                         FrmSPR_RUB.Load_Grid(CInt(NumberSpravki.Trim), CInt(tbNPP.Text.Trim))
                     End If
 
                     ' Repositions the bank and account grids on their own forms at the bank and
                     ' account just used.
-                    REFRESH.PositionInGrid("FrmBanks", FrmBanks.intStateFrm, FrmBanks.FGrid, FrmBanks.intFGridRowCount, FrmBanks.FTS, FrmBanks.FTSColumnsCount, "BANK_ID", CInt(DS_Banks.Tables(0).Rows(cmbBanks.SelectedIndex)("BANK_ID")))
-                    REFRESH.PositionInGrid2("FrmScheta", FrmScheta.intStateFrm, FrmScheta.FGrid, FrmScheta.intFGridRowCount, FrmScheta.FTS, FrmScheta.FTSColumnsCount, "SCHET_ID", CInt(DS_RUB_SCHET.Tables(0).Rows(cmbNumSchet.SelectedIndex)("SCHET_ID")), "RESIDENT_ID", RESIDENT_ID_Saved)
+                    VELVATIX.REFRESH.PositionInGrid("FrmBanks", FrmBanks.intStateFrm, FrmBanks.FGrid, FrmBanks.intFGridRowCount, FrmBanks.FTS, FrmBanks.FTSColumnsCount, "BANK_ID", CInt(DS_Banks.Tables(0).Rows(cmbBanks.SelectedIndex)("BANK_ID")))
+                    VELVATIX.REFRESH.PositionInGrid2("FrmScheta", FrmScheta.intStateFrm, FrmScheta.FGrid, FrmScheta.intFGridRowCount, FrmScheta.FTS, FrmScheta.FTSColumnsCount, "SCHET_ID", CInt(DS_RUB_SCHET.Tables(0).Rows(cmbNumSchet.SelectedIndex)("SCHET_ID")), "RESIDENT_ID", RESIDENT_ID_Saved)
 
                     ' When opened from FrmOplata, the form closes after one successful add.
                     ' Otherwise it clears for the next line of the same certificate.

@@ -147,7 +147,7 @@ Partial Public Class FrmSPR_RUBD
             '
             If FrmMain.FCmbPS.Text.Trim.Length > 0 Then
                 Dim idx As Integer, cur_BANK_ID As Integer
-                cur_BANK_ID = VK.DefBANK_ID_For_PS(REFRESH.GetCurPS_ID_From_Cmb)
+                cur_BANK_ID = VK.DefBANK_ID_For_PS(VELVATIX.REFRESH.GetCurPS_ID_From_Cmb)
                 ' The combobox item index is used as the DataSet row index, so cmbBanks must list
                 ' the DS_Banks rows in the same order. There is no Exit For, so the last matching
                 ' row wins. If no row matches, the selection is left unchanged.
@@ -163,7 +163,7 @@ Partial Public Class FrmSPR_RUBD
             '
             If FrmMain.FCmbPS.Text.Trim.Length > 0 Then
                 Dim idx As Integer, cur_PS_ID As Integer
-                cur_PS_ID = REFRESH.GetCurPS_ID_From_Cmb
+                cur_PS_ID = VELVATIX.REFRESH.GetCurPS_ID_From_Cmb
                 For idx = 0 To DS_RUB_PS.Tables(0).Rows.Count - 1
                     If CType(DS_RUB_PS.Tables(0).Rows(idx).Item("PS_ID"), Integer) = _
                         cur_PS_ID Then
@@ -341,7 +341,7 @@ Partial Public Class FrmSPR_RUBD
             '
             If FrmMain.FCmbPS.Text.Trim.Length > 0 Then
                 Dim idx As Integer, cur_PS_ID As Integer
-                cur_PS_ID = REFRESH.GetCurPS_ID_From_Cmb
+                cur_PS_ID = VELVATIX.REFRESH.GetCurPS_ID_From_Cmb
                 For idx = 0 To DS_RUB_PS.Tables(0).Rows.Count - 1
                     If CType(DS_RUB_PS.Tables(0).Rows(idx).Item("PS_ID"), Integer) = _
                         cur_PS_ID Then
@@ -424,7 +424,7 @@ Partial Public Class FrmSPR_RUBD
             " @RESIDENT_ID = @RESIDENT_ID, @OPL_ID      = @OPL_ID", gConString)
             ' The values are passed as parameters, not built into the command text.
             DA_Oplata.SelectCommand.Parameters.AddWithValue("@RESIDENT_ID", RESIDENT_ID_Saved)
-            DA_Oplata.SelectCommand.Parameters.AddWithValue("@OPL_ID", REFRESH.GetCurOPL_ID())
+            DA_Oplata.SelectCommand.Parameters.AddWithValue("@OPL_ID", VELVATIX.REFRESH.GetCurOPL_ID())
             '
             DA_Oplata.Fill(DS_Oplata)
             '

@@ -37,8 +37,8 @@ Public Class FrmSPR_RUB_Q
                 Me.Close()
             Else
                 FrmSPR_RUBD.Priz_DEL_Spr = True
-                FrmSPR_RUBD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
-                FrmSPR_RUBD.SPR_ID_Saved = REFRESH.GetCurSPR_RUB_ID_From_Cmb()
+                FrmSPR_RUBD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
+                FrmSPR_RUBD.SPR_ID_Saved = VELVATIX.REFRESH.GetCurSPR_RUB_ID_From_Cmb()
                 ' NPP 0 here means the whole certificate, not one receipt.
                 FrmSPR_RUBD.NPP_Saved = 0
                 FrmSPR_RUBD.Delete_SPR_RUB()
@@ -48,7 +48,7 @@ Public Class FrmSPR_RUB_Q
             Dim nF As New FrmSPR_RUBD()
             FrmSPR_RUBD.Priz_ADD_Spr = True
             FrmSPR_RUBD.Priz_ADD_Opr = True
-            FrmSPR_RUBD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
+            FrmSPR_RUBD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
             ' SPR_ID 0 marks a certificate that does not exist yet.
             FrmSPR_RUBD.SPR_ID_Saved = 0
             FrmSPR_RUBD.NPP_Saved = 0
@@ -60,11 +60,11 @@ Public Class FrmSPR_RUB_Q
     Private Sub cmdOPR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOPR.Click
         If qDel = True Then
             FrmSPR_RUBD.Priz_DEL_Opr = True
-            FrmSPR_RUBD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
+            FrmSPR_RUBD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
             ' A single receipt takes its certificate ID and NPP from the current receipt, not from
             ' the combo box.
-            FrmSPR_RUBD.SPR_ID_Saved = REFRESH.GetCurSPR_RUB_ID()
-            FrmSPR_RUBD.NPP_Saved = REFRESH.GetCurSPR_RUB_NPP()
+            FrmSPR_RUBD.SPR_ID_Saved = VELVATIX.REFRESH.GetCurSPR_RUB_ID()
+            FrmSPR_RUBD.NPP_Saved = VELVATIX.REFRESH.GetCurSPR_RUB_NPP()
             FrmSPR_RUBD.Delete_SPR_RUB()
             Me.Close()
         Else
@@ -75,8 +75,8 @@ Public Class FrmSPR_RUB_Q
                 Dim nF As New FrmSPR_RUBD()
                 FrmSPR_RUBD.Priz_ADD_Spr = False
                 FrmSPR_RUBD.Priz_ADD_Opr = True
-                FrmSPR_RUBD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
-                FrmSPR_RUBD.SPR_ID_Saved = REFRESH.GetCurSPR_RUB_ID_From_Cmb()
+                FrmSPR_RUBD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
+                FrmSPR_RUBD.SPR_ID_Saved = VELVATIX.REFRESH.GetCurSPR_RUB_ID_From_Cmb()
                 FrmSPR_RUBD.NPP_Saved = 0
                 nF.Owner = Nothing
                 nF.ShowDialog()

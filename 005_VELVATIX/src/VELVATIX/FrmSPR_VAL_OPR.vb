@@ -64,7 +64,7 @@ Public Class FrmSPR_VAL_OPR
         End If
 
         'Перенаправление вызова MDI Формы
-        Call REFRESH.RedirectMDIForm("FrmSPR_VAL_OPR")
+        Call VELVATIX.REFRESH.RedirectMDIForm("FrmSPR_VAL_OPR")
 
         ' Cancel must stay set, otherwise the form is disposed while the shared fields still point
         ' at its controls.
@@ -72,11 +72,11 @@ Public Class FrmSPR_VAL_OPR
         Me.Hide()
 
         'Установка пунктов Меню и кнопок на ToolBar-е
-        Call REFRESH.DefEnabledToolBarGeneral()
+        Call VELVATIX.REFRESH.DefEnabledToolBarGeneral()
 
         'Обновление Грида Файлов
         If FrmFiles.strMDIFormForFiles.Trim.ToUpper <> [GLOBAL].strLastMDIForm.Trim.ToUpper Then
-            Call FrmFiles.Load_Grid(REFRESH.GetCurFiles_ID(), [GLOBAL].strLastMDIForm)
+            Call FrmFiles.Load_Grid(VELVATIX.REFRESH.GetCurFiles_ID(), [GLOBAL].strLastMDIForm)
         End If
 
     End Sub
@@ -109,12 +109,12 @@ Public Class FrmSPR_VAL_OPR
             intStateFrm = 1
             Load_Cmb(0)
         Else
-            Call REFRESH.DefEnabledToolBarGeneral()
+            Call VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
 
         'Обновление Грида Файлов
         If FrmFiles.strMDIFormForFiles.Trim.ToUpper <> [GLOBAL].strLastMDIForm.Trim.ToUpper Then
-            Call FrmFiles.Load_Grid(REFRESH.GetCurFiles_ID(), [GLOBAL].strLastMDIForm)
+            Call FrmFiles.Load_Grid(VELVATIX.REFRESH.GetCurFiles_ID(), [GLOBAL].strLastMDIForm)
         End If
 
     End Sub
@@ -130,7 +130,7 @@ Public Class FrmSPR_VAL_OPR
 
         'Обновление Грида Файлов
         If FrmFiles.strMDIFormForFiles.Trim.ToUpper = "FrmSPR_VAL_OPR".Trim.ToUpper Then
-            Call FrmFiles.Load_Grid(REFRESH.GetCurFiles_ID(), FrmFiles.strMDIFormForFiles)
+            Call FrmFiles.Load_Grid(VELVATIX.REFRESH.GetCurFiles_ID(), FrmFiles.strMDIFormForFiles)
         End If
 
     End Sub
@@ -150,7 +150,7 @@ Public Class FrmSPR_VAL_OPR
             intStateFrm = 1 'Была ранее развернута
 
             'Установка пунктов Меню и кнопок на ToolBar-е
-            Call REFRESH.DefEnabledToolBarGeneral()
+            Call VELVATIX.REFRESH.DefEnabledToolBarGeneral()
 
         End If
 
@@ -161,7 +161,7 @@ Public Class FrmSPR_VAL_OPR
             intStateFrm = 0 'Была ранее свернута
 
             'Установка пунктов Меню и кнопок на ToolBar-е
-            Call REFRESH.DefEnabledToolBarGeneral()
+            Call VELVATIX.REFRESH.DefEnabledToolBarGeneral()
 
         End If
     End Sub
@@ -239,7 +239,7 @@ Public Class FrmSPR_VAL_OPR
         ' opens.
         FrmOplataD.Priz_ADD = True
 
-        FrmOplataD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
+        FrmOplataD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
 
         frmOplata.Owner = Me
         frmOplata.ShowDialog()
@@ -281,7 +281,7 @@ Public Class FrmSPR_VAL_OPR
 
                 Dim da As SqlDataAdapter = _
                     New SqlDataAdapter("EXECUTE U_SPR_VAL_OPR_SELECT @RESIDENT_ID = @RESIDENT_ID", [GLOBAL].gConString)
-                da.SelectCommand.Parameters.AddWithValue("@RESIDENT_ID", REFRESH.GetCurRESIDENT_ID())
+                da.SelectCommand.Parameters.AddWithValue("@RESIDENT_ID", VELVATIX.REFRESH.GetCurRESIDENT_ID())
 
                 ' Cleared so a repeated load does not append rows to the previous result.
                 DS_SPR.Clear()
@@ -302,7 +302,7 @@ Public Class FrmSPR_VAL_OPR
                     FCombobox_ID.Items.Add(DS_SPR.Tables(0).Rows(n).Item("SPR_ID"))
                 Next
 
-                Call REFRESH.PositionInCmb("FrmSPR_VAL_OPR", intStateFrm, FCombobox, FCombobox_ID, pID)
+                Call VELVATIX.REFRESH.PositionInCmb("FrmSPR_VAL_OPR", intStateFrm, FCombobox, FCombobox_ID, pID)
 
                 ' With no certificates the combo has no items, so SelectedIndexChanged cannot load
                 ' the grid and it is loaded here instead.
@@ -337,9 +337,9 @@ Public Class FrmSPR_VAL_OPR
                 da = New SqlDataAdapter("EXECUTE U_SPR_VAL_OPR_SELECT_BY_ID  " & _
                     "@RESIDENT_ID = @RESIDENT_ID, " & _
                     "@SPR_ID      = @SPR_ID", [GLOBAL].gConString)
-                da.SelectCommand.Parameters.AddWithValue("@RESIDENT_ID", REFRESH.GetCurRESIDENT_ID().ToString())
+                da.SelectCommand.Parameters.AddWithValue("@RESIDENT_ID", VELVATIX.REFRESH.GetCurRESIDENT_ID().ToString())
                 ' An SPR_ID of 0 comes from the "all certificates" entry.
-                da.SelectCommand.Parameters.AddWithValue("@SPR_ID", REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb)
+                da.SelectCommand.Parameters.AddWithValue("@SPR_ID", VELVATIX.REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb)
                 da.SelectCommand.CommandTimeout = 300
 
                 da.Fill(DS_SPR, "U_SPR_VAL_OPR")
@@ -371,7 +371,7 @@ Public Class FrmSPR_VAL_OPR
 
                     Case 3 'по текущему ПС
 
-                        DV.RowFilter = "PS_ID = " & REFRESH.GetCurPS_ID_From_Cmb.ToString
+                        DV.RowFilter = "PS_ID = " & VELVATIX.REFRESH.GetCurPS_ID_From_Cmb.ToString
 
                     Case 4 'без ПС
 
@@ -422,7 +422,7 @@ Public Class FrmSPR_VAL_OPR
 
                 'Обновление Грида Файлов
                 If FrmFiles.strMDIFormForFiles.Trim.ToUpper = "FrmSPR_VAL_OPR".Trim.ToUpper Then
-                    Call FrmFiles.Load_Grid(REFRESH.GetCurFiles_ID(), FrmFiles.strMDIFormForFiles)
+                    Call FrmFiles.Load_Grid(VELVATIX.REFRESH.GetCurFiles_ID(), FrmFiles.strMDIFormForFiles)
                 End If
 
             Catch ex As Exception
@@ -434,10 +434,10 @@ Public Class FrmSPR_VAL_OPR
                 [GLOBAL].gConString.Close()
             End Try
 
-            Call REFRESH.PositionInGrid2("FrmSPR_VAL_OPR", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "VO_ID", pID, "RESIDENT_ID", REFRESH.GetCurRESIDENT_ID())
+            Call VELVATIX.REFRESH.PositionInGrid2("FrmSPR_VAL_OPR", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "VO_ID", pID, "RESIDENT_ID", VELVATIX.REFRESH.GetCurRESIDENT_ID())
 
             'Установка пунктов Меню и кнопок на ToolBar-е
-            Call REFRESH.DefEnabledToolBarGeneral()
+            Call VELVATIX.REFRESH.DefEnabledToolBarGeneral()
 
             ' Делаем проверку на необходимость вывода сообщения
             Call FrmMain.CheckWarning(0, "117_1_3")
@@ -457,7 +457,7 @@ Public Class FrmSPR_VAL_OPR
         If FGrid.CurrentRowIndex >= 0 Then FGrid.Select(FGrid.CurrentRowIndex)
 
         If FlagForPaint = True Then
-            Call REFRESH.PositionInGrid2("FrmSPR_VAL_OPR", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "VO_ID", FrmSPR_VAL_OPRD.VO_ID_Saved, "RESIDENT_ID", REFRESH.GetCurRESIDENT_ID())
+            Call VELVATIX.REFRESH.PositionInGrid2("FrmSPR_VAL_OPR", intStateFrm, FGrid, intFGridRowCount, FTS, FTSColumnsCount, "VO_ID", FrmSPR_VAL_OPRD.VO_ID_Saved, "RESIDENT_ID", VELVATIX.REFRESH.GetCurRESIDENT_ID())
 
             ' Puts the focus back in the column whose header was clicked.
             FGrid.CurrentCell = New DataGridCell(FGrid.CurrentRowIndex, CurrentColumn)
@@ -523,7 +523,7 @@ Public Class FrmSPR_VAL_OPR
         FGrid.CaptionText = strNameFiltr & strNameFiltrTail
 
         ' Passes the current VO_ID so the same operation stays selected after the reload.
-        Call Load_Grid(REFRESH.GetCurSPR_VAL_OPR_VO_ID)
+        Call Load_Grid(VELVATIX.REFRESH.GetCurSPR_VAL_OPR_VO_ID)
     End Sub
 
 #End Region
@@ -535,14 +535,14 @@ Public Class FrmSPR_VAL_OPR
     ''' When both are 0, only a message is shown.
     ''' </summary>
     Public Shared Sub ViewSPR()
-        If REFRESH.GetCurSPR_VAL_OPR_ID() = 0 And REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb() = 0 Then
+        If VELVATIX.REFRESH.GetCurSPR_VAL_OPR_ID() = 0 And VELVATIX.REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb() = 0 Then
             MsgBox("Выберите справку для просмотра", MsgBoxStyle.Exclamation, "Просмотр Справки о валютных операциях")
         Else
             Dim intID As Integer
-            If REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb() > 0 Then
-                intID = REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb()
+            If VELVATIX.REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb() > 0 Then
+                intID = VELVATIX.REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb()
             Else
-                intID = REFRESH.GetCurSPR_VAL_OPR_ID()
+                intID = VELVATIX.REFRESH.GetCurSPR_VAL_OPR_ID()
             End If
 
             Dim f As New FrmReportViewer
@@ -551,23 +551,23 @@ Public Class FrmSPR_VAL_OPR
             ' Print_SPR_VAL_OPR is 0 here and 1 in PrintSPR.
             f.Show()
 
-            Call FrmReportViewer.Print_SPR_VAL_OPR(0, intID, REFRESH.GetCurRESIDENT_ID)
+            Call FrmReportViewer.Print_SPR_VAL_OPR(0, intID, VELVATIX.REFRESH.GetCurRESIDENT_ID)
 
         End If
     End Sub
 
     Public Shared Sub PrintSPR()
-        If REFRESH.GetCurSPR_VAL_OPR_ID() = 0 And REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb() = 0 Then
+        If VELVATIX.REFRESH.GetCurSPR_VAL_OPR_ID() = 0 And VELVATIX.REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb() = 0 Then
             MsgBox("Выберите справку для печати", MsgBoxStyle.Exclamation, "Печать Справки о валютных операциях")
         Else
             Dim intID As Integer
-            If REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb() > 0 Then
-                intID = REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb()
+            If VELVATIX.REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb() > 0 Then
+                intID = VELVATIX.REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb()
             Else
-                intID = REFRESH.GetCurSPR_VAL_OPR_ID()
+                intID = VELVATIX.REFRESH.GetCurSPR_VAL_OPR_ID()
             End If
 
-            Call FrmReportViewer.Print_SPR_VAL_OPR(1, intID, REFRESH.GetCurRESIDENT_ID)
+            Call FrmReportViewer.Print_SPR_VAL_OPR(1, intID, VELVATIX.REFRESH.GetCurRESIDENT_ID)
 
         End If
     End Sub
@@ -629,7 +629,7 @@ Public Class FrmSPR_VAL_OPR
 
         strNameFiltr = ""
 
-        Call Load_Grid(REFRESH.GetCurSPR_VAL_OPR_VO_ID)
+        Call Load_Grid(VELVATIX.REFRESH.GetCurSPR_VAL_OPR_VO_ID)
 
     End Sub
 
@@ -643,7 +643,7 @@ Public Class FrmSPR_VAL_OPR
 
         FGrid.CaptionText = strNameFiltr & strNameFiltrTail
 
-        Call Load_Grid(REFRESH.GetCurSPR_VAL_OPR_VO_ID)
+        Call Load_Grid(VELVATIX.REFRESH.GetCurSPR_VAL_OPR_VO_ID)
 
     End Sub
 
@@ -657,7 +657,7 @@ Public Class FrmSPR_VAL_OPR
 
         FGrid.CaptionText = strNameFiltr & strNameFiltrTail
 
-        Call Load_Grid(REFRESH.GetCurSPR_VAL_OPR_VO_ID)
+        Call Load_Grid(VELVATIX.REFRESH.GetCurSPR_VAL_OPR_VO_ID)
 
     End Sub
 
@@ -675,7 +675,7 @@ Public Class FrmSPR_VAL_OPR
 
         FGrid.CaptionText = strNameFiltr & strNameFiltrTail
 
-        Call Load_Grid(REFRESH.GetCurSPR_VAL_OPR_VO_ID)
+        Call Load_Grid(VELVATIX.REFRESH.GetCurSPR_VAL_OPR_VO_ID)
 
     End Sub
 
@@ -999,7 +999,7 @@ Public Class FrmSPR_VAL_OPR
 
         FGrid.CaptionText = strNameFiltr & strNameFiltrTail
 
-        Call Load_Grid(REFRESH.GetCurSPR_VAL_OPR_VO_ID)
+        Call Load_Grid(VELVATIX.REFRESH.GetCurSPR_VAL_OPR_VO_ID)
 
     End Sub
 
@@ -1013,7 +1013,7 @@ Public Class FrmSPR_VAL_OPR
 
         FGrid.CaptionText = strNameFiltr & strNameFiltrTail
 
-        Call Load_Grid(REFRESH.GetCurSPR_VAL_OPR_VO_ID)
+        Call Load_Grid(VELVATIX.REFRESH.GetCurSPR_VAL_OPR_VO_ID)
 
     End Sub
 
@@ -1036,7 +1036,7 @@ Public Class FrmSPR_VAL_OPR
 
         FGrid.CaptionText = strNameFiltr & strNameFiltrTail
 
-        Call Load_Grid(REFRESH.GetCurSPR_VAL_OPR_VO_ID)
+        Call Load_Grid(VELVATIX.REFRESH.GetCurSPR_VAL_OPR_VO_ID)
 
     End Sub
 
@@ -1051,7 +1051,7 @@ Public Class FrmSPR_VAL_OPR
 
         If myHit.Type = DataGrid.HitTestType.ColumnHeader Then
             FlagForPaint = True
-            FrmSPR_VAL_OPRD.VO_ID_Saved = REFRESH.GetCurSPR_VAL_OPR_VO_ID
+            FrmSPR_VAL_OPRD.VO_ID_Saved = VELVATIX.REFRESH.GetCurSPR_VAL_OPR_VO_ID
             CurrentColumn = myHit.Column
         End If
     End Sub

@@ -142,14 +142,14 @@ Partial Public Class FrmSPR_VAL_OPRD
                             Me.TabPagePodpisi.Enabled = False
                         Else
                             MsgBox("Валютная операция добавлена.", 64, Me.Text)
-                            REFRESH.PositionInCmb("FrmSPR_VAL_OPR", FrmSPR_VAL_OPR.intStateFrm, FrmSPR_VAL_OPR.FCombobox, FrmSPR_VAL_OPR.FCombobox_ID, NumberSpravki.Trim)
+                            VELVATIX.REFRESH.PositionInCmb("FrmSPR_VAL_OPR", FrmSPR_VAL_OPR.intStateFrm, FrmSPR_VAL_OPR.FCombobox, FrmSPR_VAL_OPR.FCombobox_ID, NumberSpravki.Trim)
                             FrmSPR_VAL_OPR.Load_Grid(DS_Answer.Tables(0).Rows(0).Item("VO_ID"))
                         End If
 
-                        REFRESH.PositionInGrid("FrmBanks", FrmBanks.intStateFrm, FrmBanks.FGrid, FrmBanks.intFGridRowCount, _
+                        VELVATIX.REFRESH.PositionInGrid("FrmBanks", FrmBanks.intStateFrm, FrmBanks.FGrid, FrmBanks.intFGridRowCount, _
                                                FrmBanks.FTS, FrmBanks.FTSColumnsCount, "BANK_ID", Me.DS_Banks.Tables(0).Rows(Me.cmbBanks.SelectedIndex).Item("BANK_ID"))
 
-                        REFRESH.PositionInGrid2("FrmScheta", FrmScheta.intStateFrm, FrmScheta.FGrid, FrmScheta.intFGridRowCount, _
+                        VELVATIX.REFRESH.PositionInGrid2("FrmScheta", FrmScheta.intStateFrm, FrmScheta.FGrid, FrmScheta.intFGridRowCount, _
                                                 FrmScheta.FTS, FrmScheta.FTSColumnsCount, "SCHET_ID", Me.DS_SCHET.Tables(0).Rows(Me.cmbNumSchet.SelectedIndex).Item("SCHET_ID"), "RESIDENT_ID", RESIDENT_ID_Saved)
 
                         If Me.Parent_Form.ToUpper = "FrmOplata".ToUpper Then
@@ -295,13 +295,13 @@ Partial Public Class FrmSPR_VAL_OPRD
 
                     Case 0 ' Операция редактирования прошла успешно
                         MsgBox("Валютная операция изменена.", 64, Me.Text)
-                        FrmSPR_VAL_OPR.Load_Cmb(REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb())
-                        REFRESH.PositionInGrid2("FrmSPR_VAL_OPR", FrmSPR_VAL_OPR.intStateFrm, FrmSPR_VAL_OPR.FGrid, FrmSPR_VAL_OPR.intFGridRowCount, _
+                        FrmSPR_VAL_OPR.Load_Cmb(VELVATIX.REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb())
+                        VELVATIX.REFRESH.PositionInGrid2("FrmSPR_VAL_OPR", FrmSPR_VAL_OPR.intStateFrm, FrmSPR_VAL_OPR.FGrid, FrmSPR_VAL_OPR.intFGridRowCount, _
                                                 FrmSPR_VAL_OPR.FTS, FrmSPR_VAL_OPR.FTSColumnsCount, "VO_ID", VO_ID_Saved, "RESIDENT_ID", RESIDENT_ID_Saved)
-                        REFRESH.PositionInGrid("FrmBanks", FrmBanks.intStateFrm, FrmBanks.FGrid, FrmBanks.intFGridRowCount, _
+                        VELVATIX.REFRESH.PositionInGrid("FrmBanks", FrmBanks.intStateFrm, FrmBanks.FGrid, FrmBanks.intFGridRowCount, _
                                                FrmBanks.FTS, FrmBanks.FTSColumnsCount, "BANK_ID", Me.DS_Banks.Tables(0).Rows(Me.cmbBanks.SelectedIndex).Item("BANK_ID"))
 
-                        REFRESH.PositionInGrid2("FrmScheta", FrmScheta.intStateFrm, FrmScheta.FGrid, FrmScheta.intFGridRowCount, _
+                        VELVATIX.REFRESH.PositionInGrid2("FrmScheta", FrmScheta.intStateFrm, FrmScheta.FGrid, FrmScheta.intFGridRowCount, _
                                                 FrmScheta.FTS, FrmScheta.FTSColumnsCount, "SCHET_ID", Me.DS_SCHET.Tables(0).Rows(Me.cmbNumSchet.SelectedIndex).Item("SCHET_ID"), "RESIDENT_ID", RESIDENT_ID_Saved)
 
                         Me.tbNPP.Focus()

@@ -25,9 +25,9 @@ Partial Public Class FrmSPR_VAL_OPRD
             ' The line number and certificate id are taken from REFRESH, so the prompt names the
             ' record that is current there.
             MsgResult = MsgBox("Вы действительно хотите удалить валютную операцию № строки : " & _
-                               REFRESH.GetCurSPR_VAL_OPR_NPP().ToString & _
+                               VELVATIX.REFRESH.GetCurSPR_VAL_OPR_NPP().ToString & _
                                " в справке № : " & _
-                               REFRESH.GetCurSPR_VAL_OPR_ID().ToString & _
+                               VELVATIX.REFRESH.GetCurSPR_VAL_OPR_ID().ToString & _
                                " ?", _
                                 MsgBoxStyle.Question + MsgBoxStyle.OkCancel + MsgBoxStyle.DefaultButton2, _
                                 "Удаление валютной операции")
@@ -126,7 +126,7 @@ Partial Public Class FrmSPR_VAL_OPRD
                         Case 0
                             ' Only one line is gone, so the list is reloaded for the certificate
                             ' currently chosen in the combo.
-                            FrmSPR_VAL_OPR.Load_Cmb(REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb())
+                            FrmSPR_VAL_OPR.Load_Cmb(VELVATIX.REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb())
                             MsgBox("Изменения внесены в базу данных.", _
                                    MsgBoxStyle.Information + MsgBoxStyle.OkOnly, _
                                    "Удаление валютной операции")

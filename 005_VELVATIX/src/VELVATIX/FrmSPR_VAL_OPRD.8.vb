@@ -383,7 +383,7 @@ Partial Public Class FrmSPR_VAL_OPRD
                         MsgBox("Изменения внесены в базу данных.", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, "Очистка даты передачи Справки в Банк")
                         ' The list form is refreshed, then the date is cleared and the button
                         ' disabled, so the same date cannot be cleared twice.
-                        Call FrmSPR_VAL_OPR.Load_Grid(REFRESH.GetCurSPR_VAL_OPR_VO_ID)
+                        Call FrmSPR_VAL_OPR.Load_Grid(VELVATIX.REFRESH.GetCurSPR_VAL_OPR_VO_ID)
                         Me.tbD_UnLoad.Text = ""
                         Me.BtnClrD_UnLoad.Enabled = False
                         Exit Sub
@@ -466,7 +466,7 @@ Partial Public Class FrmSPR_VAL_OPRD
     End Sub
 
     Private Sub btnFindSchet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindSchet.Click
-        REFRESH.FindInCmb(cmbNumSchet, True)
+        VELVATIX.REFRESH.FindInCmb(cmbNumSchet, True)
     End Sub
 
     ''' <summary>

@@ -24,7 +24,7 @@ Partial Public Class FrmSPR_VAL_OPRD_138I
             'создать объект dataadapter
             da = New System.Data.SqlClient.SqlDataAdapter("EXECUTE U_OPLATA_SELECT_BY_ID  " _
              & " @RESIDENT_ID = " & RESIDENT_ID_Saved.ToString & _
-             ", @OPL_ID      = " & REFRESH.GetCurOPL_ID.ToString, [GLOBAL].gConString)
+             ", @OPL_ID      = " & VELVATIX.REFRESH.GetCurOPL_ID.ToString, [GLOBAL].gConString)
             da.Fill(ds)
             ' With no row the form closes itself; the Finally block still runs after Exit Sub.
             If ds.Tables(0).Rows.Count <= 0 Then

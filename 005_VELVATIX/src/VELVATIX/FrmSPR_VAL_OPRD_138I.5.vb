@@ -149,7 +149,7 @@ Partial Public Class FrmSPR_VAL_OPRD_138I
 
                     Case 0
                         MsgBox("Валютная операция изменена.", vbOKOnly + vbInformation, Text)
-                        FrmSPR_VAL_OPR.Load_Cmb(REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb())
+                        FrmSPR_VAL_OPR.Load_Cmb(VELVATIX.REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb())
                         PositionInGrid2("FrmSPR_VAL_OPR", FrmSPR_VAL_OPR.intStateFrm, FrmSPR_VAL_OPR.FGrid, FrmSPR_VAL_OPR.intFGridRowCount, FrmSPR_VAL_OPR.FTS, FrmSPR_VAL_OPR.FTSColumnsCount, "VO_ID", VO_ID_Saved, "RESIDENT_ID", RESIDENT_ID_Saved)
                         PositionInGrid("FrmBanks", FrmBanks.intStateFrm, FrmBanks.FGrid, FrmBanks.intFGridRowCount, FrmBanks.FTS, FrmBanks.FTSColumnsCount, "BANK_ID", DS_Banks.Tables(0).Rows(cmbBanks.SelectedIndex).Item("BANK_ID"))
                         If cmbNumSchet.SelectedIndex >= 0 Then
@@ -183,8 +183,8 @@ Partial Public Class FrmSPR_VAL_OPRD_138I
             Z = MsgBox("Вы действительно хотите удалить текущую Cправку о валютных операциях ?", vbOKCancel + vbQuestion + vbDefaultButton2, "Удаление Справки о валютных операциях")
 
         ElseIf FrmSPR_VAL_OPRD.Priz_DEL_Opr = True Then
-            Z = MsgBox("Вы действительно хотите удалить валютную операцию № строки : " & REFRESH.GetCurSPR_VAL_OPR_NPP().ToString & _
-                       " в справке № : " & REFRESH.GetCurSPR_VAL_OPR_ID().ToString & " ?", vbOKCancel + vbQuestion + vbDefaultButton2, "Удаление валютной операции")
+            Z = MsgBox("Вы действительно хотите удалить валютную операцию № строки : " & VELVATIX.REFRESH.GetCurSPR_VAL_OPR_NPP().ToString & _
+                       " в справке № : " & VELVATIX.REFRESH.GetCurSPR_VAL_OPR_ID().ToString & " ?", vbOKCancel + vbQuestion + vbDefaultButton2, "Удаление валютной операции")
         Else
             MsgError("Ошибка при определении признака удаления в FrmSPR_VAL_OPRD_138I.Delete_SPR_VAL_OPR.", "Сообщение для программиста")
             Exit Sub
@@ -247,7 +247,7 @@ Partial Public Class FrmSPR_VAL_OPRD_138I
                         Case 100
                             MsgError("Ошибка при регистрации события.", "Удаление валютной операции")
                         Case 0
-                            FrmSPR_VAL_OPR.Load_Cmb(REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb)
+                            FrmSPR_VAL_OPR.Load_Cmb(VELVATIX.REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb)
                             MsgBox("Изменения внесены в базу данных.", vbOKOnly + vbInformation, "Удаление валютной операции")
                         Case Else
                             MsgError("Необработанный код возврата процедуры U_SPR_VAL_OPR_DELETE_BY_ID: " & RC.ToString, "Сообщение для программиста")

@@ -618,7 +618,7 @@ Partial Public Class FrmSPR_VAL_OPRD_138I
                     ' The list in FrmSPR_VAL_OPR is reloaded on the current record, so it shows
                     ' the cleared date. The button is then disabled so the clear cannot be
                     ' repeated.
-                    FrmSPR_VAL_OPR.Load_Grid(REFRESH.GetCurSPR_VAL_OPR_VO_ID())
+                    FrmSPR_VAL_OPR.Load_Grid(VELVATIX.REFRESH.GetCurSPR_VAL_OPR_VO_ID())
                     tbD_UnLoad.Text = ""
                     BtnClrD_UnLoad.Enabled = False
 

@@ -11,7 +11,7 @@ Public Class FrmStreamPrint
     Private Sub FrmStreamPrint_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' A passport id of zero or less means none is chosen in the main form, so the dialog
         ' closes before anything is loaded.
-        If REFRESH.GetCurPS_ID_From_Cmb() <= 0 Then
+        If VELVATIX.REFRESH.GetCurPS_ID_From_Cmb() <= 0 Then
             MsgError("Не выбран Паспорт сделки.", Me.Text)
             Me.Close()
             Me.Dispose()
@@ -42,8 +42,8 @@ Public Class FrmStreamPrint
             ' fails.
             gConString.Open()
             Scr = "EXECUTE U_SPR_STREAM_PRINT " & _
-                  "        @RESIDENT_ID = " & REFRESH.GetCurRESIDENT_ID.ToString & ", " & _
-                  "        @PS_ID      = '" & REFRESH.GetCurPS_ID_From_Cmb().ToString & "'"
+                  "        @RESIDENT_ID = " & VELVATIX.REFRESH.GetCurRESIDENT_ID.ToString & ", " & _
+                  "        @PS_ID      = '" & VELVATIX.REFRESH.GetCurPS_ID_From_Cmb().ToString & "'"
             da = New SqlDataAdapter(Scr, gConString)
             da.Fill(ds)
             ' Type 1 lists every certificate; types 2, 3 and 4 keep only SORT_ORDER 1, 2 and 3
@@ -147,19 +147,19 @@ Public Class FrmStreamPrint
 
         ' Contract and credit passports use different report sets for the passport and the control
         ' statement.
-        If REFRESH.IsCurPS_Contract_From_Cmb() Then
+        If VELVATIX.REFRESH.IsCurPS_Contract_From_Cmb() Then
             If Me.rbPrintPS.Checked Then
-                FrmReportViewer.Print_Contract(1, REFRESH.GetCurRESIDENT_ID.ToString, REFRESH.GetCurPS_ID_From_Cmb.ToString, FrmMain.FCmbPS.Text)
+                FrmReportViewer.Print_Contract(1, VELVATIX.REFRESH.GetCurRESIDENT_ID.ToString, VELVATIX.REFRESH.GetCurPS_ID_From_Cmb.ToString, FrmMain.FCmbPS.Text)
             End If
             If Me.rbPrintVBK.Checked Then
-                FrmReportViewer.Print_VBK1_KONTRAKT(1, REFRESH.GetCurRESIDENT_ID.ToString, REFRESH.GetCurPS_ID_From_Cmb.ToString, "", "")
+                FrmReportViewer.Print_VBK1_KONTRAKT(1, VELVATIX.REFRESH.GetCurRESIDENT_ID.ToString, VELVATIX.REFRESH.GetCurPS_ID_From_Cmb.ToString, "", "")
             End If
         Else
             If Me.rbPrintPS.Checked Then
-                FrmReportViewer.Print_Credit(1, REFRESH.GetCurRESIDENT_ID.ToString, REFRESH.GetCurPS_ID_From_Cmb.ToString, FrmMain.FCmbPS.Text)
+                FrmReportViewer.Print_Credit(1, VELVATIX.REFRESH.GetCurRESIDENT_ID.ToString, VELVATIX.REFRESH.GetCurPS_ID_From_Cmb.ToString, FrmMain.FCmbPS.Text)
             End If
             If Me.rbPrintVBK.Checked Then
-                FrmReportViewer.Print_VBK_KREDIT(1, REFRESH.GetCurRESIDENT_ID.ToString, REFRESH.GetCurPS_ID_From_Cmb.ToString, "", "")
+                FrmReportViewer.Print_VBK_KREDIT(1, VELVATIX.REFRESH.GetCurRESIDENT_ID.ToString, VELVATIX.REFRESH.GetCurPS_ID_From_Cmb.ToString, "", "")
             End If
         End If
 
@@ -183,11 +183,11 @@ Public Class FrmStreamPrint
             sSPR_ID = Me.aChkListSPR(ChkListSPR.CheckedIndices(Rw)).ToString.Trim
             Select Case sType
                 Case "СПД"
-                    FrmReportViewer.Print_SPR_CONFIRM(1, CInt(sSPR_ID), REFRESH.GetCurPS_ID_From_Cmb, REFRESH.GetCurRESIDENT_ID)
+                    FrmReportViewer.Print_SPR_CONFIRM(1, CInt(sSPR_ID), VELVATIX.REFRESH.GetCurPS_ID_From_Cmb, VELVATIX.REFRESH.GetCurRESIDENT_ID)
                 Case "СBO"
-                    FrmReportViewer.Print_SPR_VAL_OPR(1, CInt(sSPR_ID), REFRESH.GetCurRESIDENT_ID)
+                    FrmReportViewer.Print_SPR_VAL_OPR(1, CInt(sSPR_ID), VELVATIX.REFRESH.GetCurRESIDENT_ID)
                 Case "СПВ"
-                    FrmReportViewer.Print_SPR_RUB(1, CInt(sSPR_ID), REFRESH.GetCurRESIDENT_ID)
+                    FrmReportViewer.Print_SPR_RUB(1, CInt(sSPR_ID), VELVATIX.REFRESH.GetCurRESIDENT_ID)
             End Select
         Next
     End Sub

@@ -162,9 +162,9 @@ Partial Public Class FrmUnload
 
                     ' Open lists are reloaded only when the exported participant is the one
                     ' currently shown, keeping their current selection.
-                    If intRESIDENT_ID = REFRESH.GetCurRESIDENT_ID Then
-                        FrmMain.Load_CmbPS(REFRESH.GetCurPS_ID_From_Cmb)
-                        FrmListPS.Load_Grid(REFRESH.GetCurPS_ID)
+                    If intRESIDENT_ID = VELVATIX.REFRESH.GetCurRESIDENT_ID Then
+                        FrmMain.Load_CmbPS(VELVATIX.REFRESH.GetCurPS_ID_From_Cmb)
+                        FrmListPS.Load_Grid(VELVATIX.REFRESH.GetCurPS_ID)
                     End If
                 End If
 
@@ -201,8 +201,8 @@ Partial Public Class FrmUnload
                     WriteRow("  (ПД в справке - " + intCntPS_ID.ToString + " )")
                     WriteRow("Всего обработано записей - " + vbTab + objDataSet.Tables("U_SPR_CONFIRM").Rows.Count.ToString)
                     WriteLine()
-                    If intRESIDENT_ID = REFRESH.GetCurRESIDENT_ID Then
-                        FrmSPR_CONFIRM.Load_Cmb(REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb)
+                    If intRESIDENT_ID = VELVATIX.REFRESH.GetCurRESIDENT_ID Then
+                        FrmSPR_CONFIRM.Load_Cmb(VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb)
                     End If
                 End If
 
@@ -229,8 +229,8 @@ Partial Public Class FrmUnload
                     WriteRow("  (ВО в справке - " + intCntSPR_VAL_OPR_ID.ToString + " )")
                     WriteRow("Всего обработано записей - " + vbTab + objDataSet.Tables("U_SPR_VAL_OPR").Rows.Count.ToString)
                     WriteLine()
-                    If intRESIDENT_ID = REFRESH.GetCurRESIDENT_ID Then
-                        FrmSPR_VAL_OPR.Load_Cmb(REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb)
+                    If intRESIDENT_ID = VELVATIX.REFRESH.GetCurRESIDENT_ID Then
+                        FrmSPR_VAL_OPR.Load_Cmb(VELVATIX.REFRESH.GetCurSPR_VAL_OPR_ID_From_Cmb)
                     End If
                 End If
 
@@ -260,8 +260,8 @@ Partial Public Class FrmUnload
                     WriteRow("  (ПВРФ в справке - " + intCntSPR_RUB_ID.ToString + " )")
                     WriteRow("Всего обработано записей - " + vbTab + objDataSet.Tables("U_SPR_RUB").Rows.Count.ToString)
                     WriteLine()
-                    If intRESIDENT_ID = REFRESH.GetCurRESIDENT_ID Then
-                        FrmSPR_RUB.Load_Cmb(REFRESH.GetCurSPR_RUB_ID_From_Cmb)
+                    If intRESIDENT_ID = VELVATIX.REFRESH.GetCurRESIDENT_ID Then
+                        FrmSPR_RUB.Load_Cmb(VELVATIX.REFRESH.GetCurSPR_RUB_ID_From_Cmb)
                     End If
                 End If
             Catch ex As Exception

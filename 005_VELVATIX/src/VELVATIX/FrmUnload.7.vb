@@ -220,12 +220,12 @@ Partial Public Class FrmUnload
 
 
     Private Sub btnFindResident_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFindResident.Click
-        REFRESH.FindInCmb(Me.cmbResidents, True)
+        VELVATIX.REFRESH.FindInCmb(Me.cmbResidents, True)
     End Sub
 
 
     Private Sub btnFindBank_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFindBank.Click
-        REFRESH.FindInCmb(Me.cmbBanks, True)
+        VELVATIX.REFRESH.FindInCmb(Me.cmbBanks, True)
     End Sub
 
 

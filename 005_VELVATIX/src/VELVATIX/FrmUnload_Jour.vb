@@ -126,7 +126,7 @@ Public Class FrmUnload_Jour
             If FGrid.CurrentRowIndex >= 0 Then
                 FGrid.Select(FGrid.CurrentRowIndex)
                 '-- сбросить выделеные в гриде colorGraySmall (gray) записи
-                Call REFRESH.PositionInGrid3_str("FrmUnload_Jour", 0, FGrid, intGridRowCount, tsGrid, tsGridColumnsCount, _
+                Call VELVATIX.REFRESH.PositionInGrid3_str("FrmUnload_Jour", 0, FGrid, intGridRowCount, tsGrid, tsGridColumnsCount, _
                             "RESIDENT_ID", pRESIDENT_ID, "BANK_ID", pBANK_ID, "FILE_UNLOAD", pFILE_UNLOAD)
             End If
 
@@ -179,7 +179,7 @@ Public Class FrmUnload_Jour
     End Sub
 
     Private Sub btnFindResident_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindResident.Click
-        REFRESH.FindInCmb(cmbResidents, True)
+        VELVATIX.REFRESH.FindInCmb(cmbResidents, True)
     End Sub
 
     Private Sub BtnFilter_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnFilter.Click
@@ -301,7 +301,7 @@ Public Class FrmUnload_Jour
     End Sub
 
     Private Sub btnFindBank_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindBank.Click
-        REFRESH.FindInCmb(cmbBanks, True)
+        VELVATIX.REFRESH.FindInCmb(cmbBanks, True)
     End Sub
 
     Private Sub MnuTunGrid_User_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuTunGrid_User.Click

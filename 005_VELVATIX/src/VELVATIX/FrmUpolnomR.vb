@@ -32,7 +32,7 @@ Public Class FrmUpolnomR
         If intStateFrm = 0 Then intStateFrm = 3 Else intStateFrm = 4
         e.Cancel = True
         Me.Hide()
-        REFRESH.DefEnabledToolBarGeneral()
+        VELVATIX.REFRESH.DefEnabledToolBarGeneral()
 
     End Sub
 
@@ -55,7 +55,7 @@ Public Class FrmUpolnomR
             intStateFrm = 1
             Load_Grid(0)
         Else
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
 
     End Sub
@@ -80,14 +80,14 @@ Public Class FrmUpolnomR
         StatusBarPanel1.Width = Me.Width
         If Me.WindowState = FormWindowState.Minimized Then
             intStateFrm = 1
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
 
         ' Restoring from minimised returns the state from 1 to 0.
         If (Me.WindowState = FormWindowState.Normal And intStateFrm = 1) Or _
             (Me.WindowState = FormWindowState.Maximized And intStateFrm = 1) Then
             intStateFrm = 0
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
 
     End Sub
@@ -131,7 +131,7 @@ Public Class FrmUpolnomR
         ' Reselects the current row on every repaint so the highlight is not lost.
         If FGrid.CurrentRowIndex >= 0 Then FGrid.Select(FGrid.CurrentRowIndex)
         If FlagForPaint Then
-            REFRESH.PositionInGrid2("FrmUpolnomR", intStateFrm, FGrid, intFGridRowCount, FTS, _
+            VELVATIX.REFRESH.PositionInGrid2("FrmUpolnomR", intStateFrm, FGrid, intFGridRowCount, FTS, _
                             FTSColumnsCount, "UPOLNOMR_ID", FrmUpolnomRD.ID_Saved, _
                             "RESIDENT_ID", GetCurRESIDENT_ID)
             FGrid.CurrentCell = New DataGridCell(FGrid.CurrentRowIndex, CurrentColumn)
@@ -223,10 +223,10 @@ Public Class FrmUpolnomR
                 gConString.Close()
             End Try
 
-            REFRESH.PositionInGrid2("FrmUpolnomR", intStateFrm, FGrid, intFGridRowCount, FTS, _
+            VELVATIX.REFRESH.PositionInGrid2("FrmUpolnomR", intStateFrm, FGrid, intFGridRowCount, FTS, _
                             FTSColumnsCount, "UPOLNOMR_ID", pID, _
                             "RESIDENT_ID", GetCurRESIDENT_ID)
-            REFRESH.DefEnabledToolBarGeneral()
+            VELVATIX.REFRESH.DefEnabledToolBarGeneral()
         End If
 
     End Sub
@@ -238,7 +238,7 @@ Public Class FrmUpolnomR
             ' A header click re-sorts the grid. The current ID and column are kept here so the
             ' next Paint can restore the position once.
             FlagForPaint = True
-            FrmUpolnomRD.ID_Saved = REFRESH.GetCurUPOLNOMR_ID
+            FrmUpolnomRD.ID_Saved = VELVATIX.REFRESH.GetCurUPOLNOMR_ID
             CurrentColumn = ht.Column
         End If
 

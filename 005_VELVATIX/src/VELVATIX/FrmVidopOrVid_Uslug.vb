@@ -30,7 +30,7 @@ Public Class FrmVidopOrVid_Uslug
         Dim ds As New DataSet
         ' Tag must be set before the form is shown. Tag Nothing throws here.
         If Me.Tag.ToString.Trim.ToUpper = "List_KODOP".ToUpper And FrmVidopOrVid_Uslug.sD_DOC.Trim.Length = 0 Then
-            VELVATIX.Common.MsgError("Не указана Дата для отбора списка кодов ВО.", "Сообщение для программиста")
+            Common.MsgError("Не указана Дата для отбора списка кодов ВО.", "Сообщение для программиста")
             Me.Close()
             Me.Dispose()
             Exit Sub
@@ -42,7 +42,7 @@ Public Class FrmVidopOrVid_Uslug
             Case "List_KODOP".ToUpper
                 ' Both dates go through the same conversion before they are compared. Dates on or
                 ' after the cutoff get the 138-I title.
-                If VELVATIX.Common.FormatDateForEqual(FrmVidopOrVid_Uslug.sD_DOC.Trim) >= VELVATIX.Common.FormatDateForEqual("01.10.2012") Then
+                If Common.FormatDateForEqual(FrmVidopOrVid_Uslug.sD_DOC.Trim) >= Common.FormatDateForEqual("01.10.2012") Then
                     Me.Text = "Список кодов видов валютных операций по 138-И"
                 Else
                     Me.Text = "Список кодов видов валютных операций по 117-И"
@@ -60,7 +60,7 @@ Public Class FrmVidopOrVid_Uslug
                     Exit Sub
                 End If
             Case Else
-                VELVATIX.Common.MsgError("Не определён тэг формы  FrmVidopOrVid_Uslug.", "Сообщение для программиста")
+                Common.MsgError("Не определён тэг формы  FrmVidopOrVid_Uslug.", "Сообщение для программиста")
                 Me.Close()
                 Me.Dispose()
                 Exit Sub

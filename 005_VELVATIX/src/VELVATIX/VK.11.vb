@@ -8,7 +8,6 @@ Namespace VELVATIX
 Partial Module VK
 
     'Визуализация файлов
-    Private Declare Function OpenWithDialog Lib "shell32.dll" Alias "OpenAs_RunDLL" (ByVal hWndOwner As IntPtr, ByVal dwUnknown1 As Integer, ByVal strFileName As String, ByVal dwUnknown2 As Integer) As Integer
     ''' <summary>
     ''' Shows the shell "Open with" dialog so the user picks the viewer. The name is trimmed before
     ''' every use, so surrounding blanks never reach the check or the shell.

@@ -9,7 +9,6 @@ Partial Module VK
     Public FFrmMain As FrmMain
     Private gVARIANT As Integer
 
-    Private Declare Function OpenWithDialog Lib "shell32.dll" Alias "OpenAs_RunDLL" (ByVal hWndOwner As IntPtr, ByVal dwUnknown1 As Integer, ByVal strFileName As String, ByVal dwUnknown2 As Integer) As Integer
 
     Private aNameColumnsExcel(0) As String
 

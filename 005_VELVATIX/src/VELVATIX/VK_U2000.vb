@@ -7,26 +7,6 @@ Namespace VELVATIX
 ''' points, so text passes through the system code page.
 ''' </summary>
 Module INIFILES
-''' <summary>
-''' Reads from WIN.INI, not from a private file. The result is written into the caller's
-''' preallocated string.
-''' </summary>
-Declare Function GetProfileString Lib "kernel32" Alias "GetProfileStringA" _
-   (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Long) As Integer
-    ''' <summary>
-    ''' The value is written into the StringBuilder, and nSize limits how many characters it may
-    ''' hold.
-    ''' </summary>
-    Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, _
-     ByVal lpKeyName As String, _
-     ByVal lpDefault As String, _
-     ByVal lpReturnedString As System.Text.StringBuilder, _
-     ByVal nSize As Int32, _
-     ByVal lpFileName As String) As Int32
-    Declare Function GetSystemDirectory Lib "kernel32" Alias "GetSystemDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Long) As Integer
-    Declare Function GetWindowsDirectory Lib "kernel32" Alias "GetWindowsDirectoryA" (ByVal lpBuffer As String, ByVal nSize As Long) As Integer
-    Declare Function WriteProfileString Lib "kernel32" Alias "WriteProfileStringA" (ByVal lpszSection As String, ByVal lpszKeyName As String, ByVal lpszString As String) As Integer
-    Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
     '
     ' Работа с WIN.INI
     '
@@ -97,6 +77,7 @@ Declare Function GetProfileString Lib "kernel32" Alias "GetProfileStringA" _
         Return sAppVal
     End Function
 End Module
+End Namespace
 
 
 ''' <summary>
@@ -222,4 +203,3 @@ Public blnTunerSPR_CONFIRMDDoubleVALK As String = "0" ' управляет дв�
 Public blnTunerSPR_CONFIRMDDoubleSUMK As String = "0" ' управляет двойным вводом поля SUMK
 
 End Module
-End Namespace

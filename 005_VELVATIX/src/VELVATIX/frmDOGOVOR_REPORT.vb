@@ -22,14 +22,14 @@ Public Class FrmDOGOVOR_REPORT
 
         cmbResidents.SelectedIndex = -1
 
-        If REFRESH.GetCurRESIDENT_ID > 0 Then
+        If VELVATIX.REFRESH.GetCurRESIDENT_ID > 0 Then
             ' Setting this index raises cmbResidents_SelectedIndexChanged, which fills DS_DOG and
             ' cmbDOGOVOR. The contract lookup below depends on that having run first.
-            cmbResidents.SelectedIndex = SearchCurRESIDENTinDS(REFRESH.GetCurRESIDENT_ID)
+            cmbResidents.SelectedIndex = SearchCurRESIDENTinDS(VELVATIX.REFRESH.GetCurRESIDENT_ID)
         End If
 
-        If REFRESH.GetCurDOGOVOR_ID > 0 Then
-            cmbDOGOVOR.SelectedIndex = SearchCurDOGOVORinDS(REFRESH.GetCurDOGOVOR_ID)
+        If VELVATIX.REFRESH.GetCurDOGOVOR_ID > 0 Then
+            cmbDOGOVOR.SelectedIndex = SearchCurDOGOVORinDS(VELVATIX.REFRESH.GetCurDOGOVOR_ID)
         End If
 
         Me.BtnRun.Focus()
@@ -163,11 +163,11 @@ Public Class FrmDOGOVOR_REPORT
     End Sub
 
     Private Sub btnFindResident_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindResident.Click
-        REFRESH.FindInCmb(cmbResidents, True)
+        VELVATIX.REFRESH.FindInCmb(cmbResidents, True)
     End Sub
 
     Private Sub btnFindDOGOVOR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindDOGOVOR.Click
-        REFRESH.FindInCmb(cmbDOGOVOR, False)
+        VELVATIX.REFRESH.FindInCmb(cmbDOGOVOR, False)
     End Sub
 
 End Class

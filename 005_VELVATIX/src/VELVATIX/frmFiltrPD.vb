@@ -183,7 +183,7 @@ Public Class FrmFiltrPD
         ' The grid flags are set before Load_Grid so that the reload runs with the extended
         ' filter.
         FrmPD.blnEnhFiltrOn = True
-        FrmPD.Load_Grid(REFRESH.GetCurPD_ID())
+        FrmPD.Load_Grid(VELVATIX.REFRESH.GetCurPD_ID())
         '+++++++++++++++++++++++++++++++++++++++++++++++++++++++
         Cursor.Current = Cursors.Default
         ' Cancel closes without FillParameters, so the stored choices are kept as they were.

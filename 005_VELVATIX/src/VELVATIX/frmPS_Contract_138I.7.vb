@@ -290,7 +290,7 @@ Partial Public Class FrmPS_Contract_138I
                 gridPS_MOD.Select(gridPS_MOD.CurrentRowIndex)
                 ' pID is passed as the MOD_ID value to look for. The reads below use whatever row
                 ' is current after this call.
-                REFRESH.PositionInGrid("FrmPS_Contract_138I(PS_MOD)", 0, gridPS_MOD, ds.Tables(0).Rows.Count, tsgridPS_MOD, tsgridPS_MODColumnsCount, "MOD_ID", pID)
+                VELVATIX.REFRESH.PositionInGrid("FrmPS_Contract_138I(PS_MOD)", 0, gridPS_MOD, ds.Tables(0).Rows.Count, tsgridPS_MOD, tsgridPS_MODColumnsCount, "MOD_ID", pID)
 
                 ' Column indexes depend on which result columns were styled, so each value is
                 ' found by name rather than by a fixed index.

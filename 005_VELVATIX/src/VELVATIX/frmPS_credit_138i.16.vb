@@ -149,7 +149,7 @@ Partial Public Class FrmPS_Credit_138I
             If gridZAIM.CurrentRowIndex >= 0 Then
                 gridZAIM.Select(gridZAIM.CurrentRowIndex)
 
-                REFRESH.PositionInGrid("FrmPS_Credit_138I(ZAIM)", 0, gridZAIM, ds.Tables(0).Rows.Count, tsgridZAIM, tsgridZAIMColumnsCount, "ZAIM_ID", pID)
+                VELVATIX.REFRESH.PositionInGrid("FrmPS_Credit_138I(ZAIM)", 0, gridZAIM, ds.Tables(0).Rows.Count, tsgridZAIM, tsgridZAIMColumnsCount, "ZAIM_ID", pID)
 
                 ' Exact match on the trimmed PARTNER_ID. If the ID is not in the combo,
                 ' SelectedIndex becomes -1.

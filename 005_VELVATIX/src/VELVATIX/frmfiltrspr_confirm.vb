@@ -44,7 +44,7 @@ Partial Public Class FrmFiltrSPR_CONFIRM
     Dim vcurPS_ID As Integer
     ' The bank selected follows the current PS's bank, not the stored pBANK_ID.
     If pBANK_ID > 0 Or True Then
-      vcurPS_ID = VK.DefBANK_ID_For_PS(REFRESH.GetCurPS_ID_From_Cmb)
+      vcurPS_ID = VK.DefBANK_ID_For_PS(VELVATIX.REFRESH.GetCurPS_ID_From_Cmb)
       For vIND = 0 To DS_Banks.Tables(0).Rows.Count - 1
         ' No early exit, so the last matching row wins; if none matches, the all-banks entry stays
         ' selected.
@@ -166,7 +166,7 @@ Partial Public Class FrmFiltrSPR_CONFIRM
       FrmSPR_CONFIRM.intFiltr = 2         'выбран расширенный фильтр
       FrmSPR_CONFIRM.blnEnhFiltrOn = True 'переменная для проверки - включен ли фильтр
 
-      FrmSPR_CONFIRM.Load_Grid(REFRESH.GetCurSPR_CONFIRM_PD_ID)
+      FrmSPR_CONFIRM.Load_Grid(VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID)
 
       Cursor.Current = Cursors.Default
       Me.Close()

@@ -1,0 +1,28 @@
+#!/usr/bin/env bash
+# Builds the suite and runs its tests under Mono and Xvfb, against the stand-ins (scripts/services.sh).
+set -u
+cd "$(dirname "$0")/.."
+dotnet build Suite.slnx -v q -nologo || exit 1
+bash scripts/services.sh start || exit 1
+if [ -z "${DISPLAY:-}" ]; then
+  Xvfb :97 -screen 0 1280x1024x24 >/dev/null 2>&1 &
+  XVFB=$!
+  export DISPLAY=:97
+  sleep 1
+fi
+# The runner, with one setting more: a form's finalizer that fails under Mono's GDI+ must not end the whole run.
+mkdir -p run/xunit
+cp "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/* run/xunit/
+sed -i 's|<runtime>|<runtime><legacyUnhandledExceptionPolicy enabled="1"/>|' run/xunit/xunit.console.exe.config
+RUNNER="$PWD/run/xunit/xunit.console.exe"
+export WINDIR="$PWD/run/windows" HOME="$PWD/run/home" MONO_IOMAP=all
+(cd out && timeout 3000 mono "$RUNNER" Suite.Tests.dll -parallel none -noshadow -xml ../run/tests.xml "$@")
+python3 - <<'PY'
+import xml.etree.ElementTree as ET
+a = ET.parse('run/tests.xml').getroot().find('assembly')
+total, failed, skipped, errors = (int(a.get(k, 0)) for k in ('total', 'failed', 'skipped', 'errors'))
+print(f"{total - failed - skipped} passed, {failed + errors} failed")
+PY
+status=$?
+[ -n "${XVFB:-}" ] && kill "$XVFB"
+grep -q 'failed="0"' run/tests.xml && [ $status -eq 0 ]
