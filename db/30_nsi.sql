@@ -84,7 +84,7 @@ CREATE TABLE LIBOR (
   NAMEL  VARCHAR(100) NOT NULL
 );
 
--- TYPE: 1 contracts, 2 credit agreements (U_VID_KONTR_SELECT @TYPE = 0 lists all).
+-- TYPE: 1 contracts, 2 credit agreements, 3 contracts that need no PS (see U_VID_KONTR_SELECT).
 CREATE TABLE VID_KONTR (
   KOD      VARCHAR(2)   NOT NULL PRIMARY KEY,
   NAMEVID  VARCHAR(250) NOT NULL,
@@ -143,7 +143,9 @@ INSERT INTO VIDOP (KOD, NAMEOP, D_BEGIN, D_END, PRIZ_138, PR_USLUG, PR_KONTRAKT,
  ('20100', 'Расчеты нерезидента в пользу резидента за выполненные работы, оказанные услуги', '2004-06-01', NULL, '0', 1, 1, 0),
  ('21100', 'Расчеты резидента в пользу нерезидента за выполненные работы, оказанные услуги', '2004-06-01', NULL, '0', 1, 1, 0),
  ('50100', 'Расчеты по кредитному договору, полученному резидентом от нерезидента', '2004-06-01', NULL, '0', 0, 0, 1),
- ('61100', 'Переводы резидентом собственных средств со своего счета на свой счет', '2004-06-01', '2012-09-30', '0', 0, 0, 0);
+ ('61100', 'Переводы резидентом собственных средств со своего счета на свой счет', '2004-06-01', '2012-09-30', '0', 0, 0, 0),
+ ('10010', 'Авансовый платеж нерезидента за вывозимые с территории Российской Федерации товары', '2012-10-01', NULL, '1', 0, 1, 0),
+ ('11010', 'Авансовый платеж резидента за ввозимые на территорию Российской Федерации товары', '2012-10-01', NULL, '1', 0, 1, 0);
 
 INSERT INTO VIDOB (KOD, NAMEO) VALUES
  ('1', 'Залог'),
@@ -181,9 +183,12 @@ INSERT INTO LIBOR (KOD, NAMEL) VALUES
 INSERT INTO VID_KONTR (KOD, NAMEVID, TYPE) VALUES
  ('1', 'Контракт на экспорт товаров', 1),
  ('2', 'Контракт на импорт товаров', 1),
- ('3', 'Контракт на выполнение работ, оказание услуг', 1),
- ('4', 'Кредитный договор', 2),
- ('5', 'Договор займа', 2);
+ ('3', 'Контракт на выполнение работ, оказание услуг резидентом', 1),
+ ('4', 'Контракт на выполнение работ, оказание услуг нерезидентом', 1),
+ ('5', 'Кредитный договор', 2),
+ ('6', 'Договор займа', 2),
+ ('9', 'Контракт иного вида', 1),
+ ('Z', 'Выплатный договор (без оформления ПС)', 3);
 
 INSERT INTO VID_USLUG (KOD, NAME_USLUG) VALUES
  ('1', 'Транспортные услуги'),
@@ -257,9 +262,9 @@ BEGIN
   DECLARE N INT DEFAULT 0;
   DECLARE M INT DEFAULT 0;
   DECLARE EXIT HANDLER FOR SQLEXCEPTION SELECT 10 AS RC;
-  CALL NSI_CODE_USED('SCHETA', 'VAL', KOD, N);
+  CALL NSI_CODE_USED('SCHET', 'KODV', KOD, N);
   IF N > 0 THEN SELECT 20 AS RC; ELSE
-  CALL NSI_CODE_USED('PS', 'VALK', KOD, N);
+  CALL NSI_CODE_USED('PS', 'KVALK', KOD, N);
   IF N > 0 THEN SELECT 30 AS RC; ELSE
   CALL NSI_CODE_USED('OPLATA', 'VALP', KOD, N); CALL NSI_CODE_USED('OPLATA', 'VALK', KOD, M);
   IF N + M > 0 THEN SELECT 40 AS RC; ELSE
@@ -351,7 +356,7 @@ BEGIN
   CREATE TEMPORARY TABLE NSI_USED (VAL VARCHAR(3), D_DOC DATETIME);
   CALL NSI_USED_VAL('OPLATA', 'VALP', 'D_PLAT');
   CALL NSI_USED_VAL('OPLATA', 'VALK', 'D_PLAT');
-  CALL NSI_USED_VAL('PS', 'VALK', 'D_PS');
+  CALL NSI_USED_VAL('PS', 'KVALK', 'D_PS');
   CALL NSI_USED_VAL('OBESPECH', 'VALP', 'D_PRED');
   CALL NSI_USED_VAL('SPR_CONFIRM', 'VALP', 'D_DOC');
   CALL NSI_USED_VAL('SPR_CONFIRM', 'VALK', 'D_DOC');

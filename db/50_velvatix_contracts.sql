@@ -2,9 +2,9 @@
 -- FrmDOGOVOR_Contract / FrmDOGOVOR_Credit, the PS closing dialog FrmPS_Close and FrmMain's two PS warnings.
 -- A contract is DOG_ID; its supplementary agreements are further rows DOG_NPP = 2, 3, ... (DOG_NPP 1 is the
 -- contract as signed). PS, IN_PART (foreign partners) and BANKS come from other files (resolved at run time).
--- MariaDB SQL, loaded into database VK by scripts/services.sh.
+-- MariaDB SQL, loaded into database VK by scripts/services.sh; can be re-run.
 
-CREATE TABLE DOGOVOR (
+CREATE TABLE IF NOT EXISTS DOGOVOR (
   RESIDENT_ID   INT           NOT NULL,
   DOG_ID        INT           NOT NULL,
   DOG_NPP       INT           NOT NULL,
@@ -39,6 +39,17 @@ CREATE TABLE DOGOVOR (
   USER_ID       VARCHAR(30)   NULL,
   PRIMARY KEY (RESIDENT_ID, DOG_ID, DOG_NPP)
 );
+
+DROP PROCEDURE IF EXISTS U_DOGOVOR_SELECT;
+DROP PROCEDURE IF EXISTS U_DOGOVOR_SELECT_BY_ID;
+DROP PROCEDURE IF EXISTS U_DOGOVOR_SELECT_BY_NPP;
+DROP PROCEDURE IF EXISTS U_DOGOVOR_SELECT_LIST_PS;
+DROP PROCEDURE IF EXISTS U_DOGOVOR_INSERT;
+DROP PROCEDURE IF EXISTS U_DOGOVOR_UPDATE;
+DROP PROCEDURE IF EXISTS U_DOGOVOR_DELETE;
+DROP PROCEDURE IF EXISTS U_PS_CLOSE;
+DROP PROCEDURE IF EXISTS U_WARNING_DZIO;
+DROP PROCEDURE IF EXISTS U_WARNING_PS_TO_PEREOF;
 
 DELIMITER $$
 
@@ -180,11 +191,12 @@ main: BEGIN
 END$$
 
 -- Deletes one contract row (deleting DOG_NPP 1 deletes the contract with its supplements). RC: 0, 10 the delete
--- failed, 15 not found, 50 a PS is drawn up under it.
+-- failed, 15 not found, 50 a PS is drawn up under it, 60 payments refer to it (DOG_REF_COUNT: 52_contracts.sql).
 CREATE PROCEDURE U_DOGOVOR_DELETE(IN p_RESIDENT_ID INT, IN p_DOG_ID INT, IN p_DOG_NPP INT, IN p_USER_ID VARCHAR(30),
   IN p_RC INT)
 main: BEGIN
   DECLARE rc INT DEFAULT 0;
+  DECLARE n INT DEFAULT 0;
   IF NOT EXISTS (SELECT 1 FROM DOGOVOR WHERE RESIDENT_ID = p_RESIDENT_ID AND DOG_ID = p_DOG_ID AND DOG_NPP = p_DOG_NPP) THEN
     SELECT 15 AS RC; LEAVE main;
   END IF;
@@ -192,6 +204,8 @@ main: BEGIN
                                 AND (p_DOG_NPP = 1 OR DOG_NPP = p_DOG_NPP)) THEN
     SELECT 50 AS RC; LEAVE main;
   END IF;
+  CALL DOG_REF_COUNT('OPLATA', p_RESIDENT_ID, p_DOG_ID, p_DOG_NPP, n);
+  IF n > 0 THEN SELECT 60 AS RC; LEAVE main; END IF;
   BEGIN
     DECLARE CONTINUE HANDLER FOR SQLEXCEPTION SET rc = 10;
     DELETE FROM DOGOVOR WHERE RESIDENT_ID = p_RESIDENT_ID AND DOG_ID = p_DOG_ID AND (p_DOG_NPP = 1 OR DOG_NPP = p_DOG_NPP);

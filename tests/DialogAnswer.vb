@@ -32,7 +32,8 @@ Public Class DialogAnswer
                 If TypeOf answer Is DialogResult Then
                     f.DialogResult = CType(answer, DialogResult)
                 Else
-                    CType(answer, Action(Of Form))(f)
+                    ' Posted, so that a message box the action opens is answered too (the timer does not tick inside its own Tick).
+                    f.BeginInvoke(CType(answer, Action(Of Form)), f)
                 End If
                 Exit For
             End If

@@ -407,7 +407,8 @@ Public Class DataGridExtended
             IsSorted = False
         End If
 
-        If Me.CurrentRowIndex >= 0 Then
+        ' Only when not selected yet: Select repaints the row (under Mono every time), so a paint would follow a paint.
+        If Me.CurrentRowIndex >= 0 AndAlso Not Me.IsSelected(CurrentRowIndex) Then
             Me.Select(CurrentRowIndex)
         End If
 

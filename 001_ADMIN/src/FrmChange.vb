@@ -796,7 +796,8 @@ Public Class FrmChange
 	End Sub
 
 	Private Sub grdUSERS_BANKS_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles grdUSERS_BANKS.Paint
-		If grdUSERS_BANKS.CurrentRowIndex >= 0 Then
+		' Only when not selected yet: Select repaints the row (under Mono every time), so a paint would follow a paint.
+		If grdUSERS_BANKS.CurrentRowIndex >= 0 AndAlso Not grdUSERS_BANKS.IsSelected(grdUSERS_BANKS.CurrentRowIndex) Then
 			grdUSERS_BANKS.Select(grdUSERS_BANKS.CurrentRowIndex)
 		End If
 	End Sub

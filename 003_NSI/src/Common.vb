@@ -386,7 +386,7 @@ ReadCCFEASETError:
         Dim intCursorPosition As Integer
         Dim intIndex As Integer
         Dim chrCHAR As String
-        Dim strPartOfString As String
+        Dim strPartOfString As String = "" ' Nothing would make Mono's TextBox raise TextChanged again and again
         Dim iCNT As Integer
 
         intCursorPosition = oTextBox.SelectionStart
@@ -426,7 +426,7 @@ ReadCCFEASETError:
         Dim intCursorPosition As Integer
         Dim intIndex As Integer
         Dim chrCHAR As String
-        Dim strPartOfString As String
+        Dim strPartOfString As String = ""
         Dim iCNT As Integer
 
         intCursorPosition = oTextBox.SelectionStart
@@ -533,7 +533,7 @@ ReadCCFEASETError:
         Dim intCursorPosition As Integer
         Dim intIndex As Integer
         Dim chrCHAR As String
-        Dim strPartOfString As String
+        Dim strPartOfString As String = ""
 
         intCursorPosition = oTextBox.SelectionStart
 

@@ -117,45 +117,56 @@ Public Class FrmMain
         ElseIf e.Button Is ToolBarDelete Then
             ButtonDeleteClick()
         ElseIf e.Button Is ToolBarFind Then
-            Dim frmFindInCol1 As New FrmFindInCol
-            frmFindInCol1.ShowDialog()
+            Using frmFindInCol1 As New FrmFindInCol
+                frmFindInCol1.ShowDialog()
+            End Using
         ElseIf e.Button Is ToolBarLoadKurs Then
-            Dim FLoadKursFromCB As New FrmLoadKursFromCB
-            FLoadKursFromCB.ShowDialog()
+            Using FLoadKursFromCB As New FrmLoadKursFromCB
+                FLoadKursFromCB.ShowDialog()
+            End Using
         ElseIf e.Button Is ToolBarExit Then
             QuestBeforeExit()
         End If
     End Sub
 
     Private Sub MnuLoadKursFromCB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuLoadKursFromCB.Click
-        Dim FLoadKursFromCB As New FrmLoadKursFromCB
-        FLoadKursFromCB.ShowDialog()
+        Using FLoadKursFromCB As New FrmLoadKursFromCB
+            FLoadKursFromCB.ShowDialog()
+        End Using
     End Sub
 
     Private Sub MnuLoadKursFromDBF_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuLoadKursFromDBF.Click
-        Dim FLoadKurs As New FrmLoadKurs
-        FLoadKurs.ShowDialog()
+        Using FLoadKurs As New FrmLoadKurs
+            FLoadKurs.ShowDialog()
+        End Using
     End Sub
+
+    ' Each dialog is disposed once closed: under Mono a closed dialog left to the finalizer lays out its owner
+    ' on the finalizer thread.
 
     'Добавление
     Public Shared Sub ButtonAddClick()
         Select Case [GLOBAL].strLastMDIForm.Trim().ToUpper
             Case "FrmVALW".ToUpper
                 ValwAdd = True
-                Dim FFrmVALWD As New FrmVALWD
-                FFrmVALWD.ShowDialog()
+                Using FFrmVALWD As New FrmVALWD
+                    FFrmVALWD.ShowDialog()
+                End Using
             Case "FrmVALUTA".ToUpper
                 VALUTAAdd = True
-                Dim FFrmVALUTAD As New FrmVALUTAD
-                FFrmVALUTAD.ShowDialog()
+                Using FFrmVALUTAD As New FrmVALUTAD
+                    FFrmVALUTAD.ShowDialog()
+                End Using
             Case "FrmKTAM".ToUpper
                 KtamAdd = True
-                Dim FFrmKTAMD As New FrmKTAMD
-                FFrmKTAMD.ShowDialog()
+                Using FFrmKTAMD As New FrmKTAMD
+                    FFrmKTAMD.ShowDialog()
+                End Using
             Case "FrmOKSMT".ToUpper
                 OKSMTAdd = True
-                Dim FFrmOKSMTD As New FrmOKSMTD
-                FFrmOKSMTD.ShowDialog()
+                Using FFrmOKSMTD As New FrmOKSMTD
+                    FFrmOKSMTD.ShowDialog()
+                End Using
         End Select
     End Sub
 
@@ -164,20 +175,24 @@ Public Class FrmMain
         Select Case [GLOBAL].strLastMDIForm.Trim().ToUpper
             Case "FrmVALW".ToUpper
                 ValwAdd = False
-                Dim FFrmVALWD As New FrmVALWD
-                FFrmVALWD.ShowDialog()
+                Using FFrmVALWD As New FrmVALWD
+                    FFrmVALWD.ShowDialog()
+                End Using
             Case "FrmVALUTA".ToUpper
                 VALUTAAdd = False
-                Dim FFrmVALUTAD As New FrmVALUTAD
-                FFrmVALUTAD.ShowDialog()
+                Using FFrmVALUTAD As New FrmVALUTAD
+                    FFrmVALUTAD.ShowDialog()
+                End Using
             Case "FrmKTAM".ToUpper
                 KtamAdd = False
-                Dim FFrmKTAMD As New FrmKTAMD
-                FFrmKTAMD.ShowDialog()
+                Using FFrmKTAMD As New FrmKTAMD
+                    FFrmKTAMD.ShowDialog()
+                End Using
             Case "FrmOKSMT".ToUpper
                 OKSMTAdd = False
-                Dim FFrmOKSMTD As New FrmOKSMTD
-                FFrmOKSMTD.ShowDialog()
+                Using FFrmOKSMTD As New FrmOKSMTD
+                    FFrmOKSMTD.ShowDialog()
+                End Using
         End Select
     End Sub
 

@@ -1,4 +1,3 @@
-<Assembly: System.Runtime.CompilerServices.InternalsVisibleTo("Suite.Tests")>
 
 ''' <summary>
 ''' Start of TUNING.exe (started by the main program as "TUNING.exe user password"): the settings file names as

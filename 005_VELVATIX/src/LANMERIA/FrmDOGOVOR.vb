@@ -298,6 +298,8 @@ Public Class FrmDOGOVOR
                         ' Keeps only the row whose DOG_ID equals pID as it stands after the VK
                         ' call.
                         DV.RowFilter = "DOG_ID = " + pID.ToString
+                    Case 9
+                        DV.RowFilter = strRowFiltr
                 End Select
                 ' The old style is removed before rebinding and added again after, so the new view
                 ' is shown with the shared FTS.

@@ -108,6 +108,7 @@ Partial Public Class FrmMain
             Case 18 : Shell_Tuning()
             Case 19 : Shell_ADMIN()
             Case 20 : RunFrmFiles()
+            Case 24 : RunFrmPD()
         End Select
     End Sub
 
@@ -169,6 +170,7 @@ Partial Public Class FrmMain
 
         FCmbPS = CmbPS
         FCmbPS_ID = CmbPS_ID
+        FCmbPS_PRIZ_138 = CmbPS_PRIZ_138
 
         FStatusBarPanel = StatusBarPanel1
         FStatusBar = StatusBar1
@@ -252,7 +254,13 @@ Partial Public Class FrmMain
         End If
 
         SetMnuApp()
-        CheckWarning()
+        SetMnuTuning()
+        ShowDB()
+        AType = New AccessType(gAppUserName)
+        AType.VK_Tuner_MainMenu()
+        If FrmReportViewer.blnWarnAuto Then CheckWarning()
+        CheckWarningDZIO(0)
+        CheckWarningPS_TO_PEREOF(0)
 
     End Sub
 
@@ -395,6 +403,7 @@ Partial Public Class FrmMain
         ' Keeps the hidden ID combo on the same index as the visible PS combo, so both lists must
         ' stay in the same order.
         FCmbPS_ID.SelectedIndex = FCmbPS.SelectedIndex
+        FCmbPS_PRIZ_138.SelectedIndex = FCmbPS.SelectedIndex
         ' The PS list grid is repositioned on every change. The bank, partner and partner-bank
         ' views follow only when Priz_Refresh is False.
         Call PositionInGrid2("FrmListPS", FrmListPS.intStateFrm, FrmListPS.FGrid, FrmListPS.intFGridRowCount, FrmListPS.FTS, FrmListPS.FTSColumnsCount, _

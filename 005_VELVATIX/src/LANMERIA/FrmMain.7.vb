@@ -355,6 +355,7 @@ Partial Public Class FrmMain
 
         FCmbPS.Items.Clear()
         FCmbPS_ID.Items.Clear()
+        FCmbPS_PRIZ_138.Items.Clear()
 
         ' Clear the ID text as well as the items. Otherwise the early exit in Position_InCmbPS
         ' could match an ID left over from the previous company's list and skip the positioning.
@@ -369,6 +370,7 @@ Partial Public Class FrmMain
             For iTmp = 0 To ds.Tables(0).Rows.Count - 1 Step 1
                 FCmbPS.Items.Add(ds.Tables(0).Rows(iTmp).Item("N_PS"))
                 FCmbPS_ID.Items.Add(ds.Tables(0).Rows(iTmp).Item("PS_ID"))
+                FCmbPS_PRIZ_138.Items.Add(ds.Tables(0).Rows(iTmp).Item("PRIZ_138"))
             Next
 
         Catch ex As Exception
@@ -406,6 +408,7 @@ Partial Public Class FrmMain
 
             ' Copy the index across so the ID combo points at the same row as the name combo.
             FCmbPS_ID.SelectedIndex = FCmbPS.SelectedIndex
+            FCmbPS_PRIZ_138.SelectedIndex = FCmbPS.SelectedIndex
 
         End If
 
@@ -514,7 +517,7 @@ Partial Public Class FrmMain
             '-----------------Открываем диалоговую форму-------------
             FFrmSPR_RUB_Q.ShowDialog()
 
-        ElseIf strLastMDIForm_Upper = "FrmSPR_CONFIRM".ToUpper Then
+        ElseIf strLastMDIForm_Upper = "FrmSPR_CONFIRM".ToUpper Or strLastMDIForm_Upper = "FrmPD".ToUpper Then
             Dim FFrmSPR_CONFIRM_Q As FrmSPR_CONFIRM_Q
             FFrmSPR_CONFIRM_Q = New FrmSPR_CONFIRM_Q
             '-----------------Открываем диалоговую форму-------------
@@ -581,6 +584,7 @@ Partial Public Class FrmMain
 
         Dim strLastMDIForm_Upper As String
         strLastMDIForm_Upper = strLastMDIForm.Trim.ToUpper
+        If Edit_138I(strLastMDIForm_Upper) Then Exit Sub
 
         If strLastMDIForm_Upper = "FrmBanks".ToUpper Then
             Dim FFrmBankD As FrmBankD
@@ -627,8 +631,20 @@ Partial Public Class FrmMain
 
         ElseIf strLastMDIForm_Upper = "FrmListPS".ToUpper Then
 
-            'Здесь проверка,если счет 6 - то это кредит, если другой - то договор
-            If VELVATIX.REFRESH.IsCurPS_Contract = True Then
+            'Здесь проверка,если счет 6 - то это кредит, если другой - то договор; ПС по 138-И - в своих формах
+            If VELVATIX.REFRESH.GetCurPS_PRIZ_138 = "1" And VELVATIX.REFRESH.IsCurPS_Contract = True Then
+                Dim FFrmPS_Contract_138I As New FrmPS_Contract_138I
+                FrmPS_Contract_138I.Priz_ADD = False
+                FrmPS_Contract_138I.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
+                FrmPS_Contract_138I.ID_Saved = VELVATIX.REFRESH.GetCurPS_ID
+                FFrmPS_Contract_138I.ShowDialog()
+            ElseIf VELVATIX.REFRESH.GetCurPS_PRIZ_138 = "1" Then
+                Dim FFrmPS_Credit_138I As New FrmPS_Credit_138I
+                FrmPS_Credit_138I.Priz_ADD = False
+                FrmPS_Credit_138I.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
+                FrmPS_Credit_138I.ID_Saved = VELVATIX.REFRESH.GetCurPS_ID
+                FFrmPS_Credit_138I.ShowDialog()
+            ElseIf VELVATIX.REFRESH.IsCurPS_Contract = True Then
                 Dim FFrmPS_Contract As FrmPS_Contract
                 FFrmPS_Contract = New FrmPS_Contract
                 FrmPS_Contract.Priz_ADD = False

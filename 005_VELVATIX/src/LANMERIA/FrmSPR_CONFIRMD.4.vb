@@ -208,6 +208,7 @@ Partial Public Class FrmSPR_CONFIRMD
                                                                                     ", @SPR_ID      = " & SPR_ID_Saved.ToString & _
                                                                                     ", @PS_ID       = " & PS_ID_Saved.ToString & _
                                                                                     ", @NPP         = " & NPP_Saved.ToString & _
+                                                                                    ", @PD_ID       = " & PD_ID_Saved.ToString & _
                                                                                     ", @USER_ID     = @USER_ID_VALUE" & _
                                                                                     ", @RC          = 0", _
                                                gConString)

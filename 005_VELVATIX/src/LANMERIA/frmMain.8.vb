@@ -83,6 +83,9 @@ Partial Public Class FrmMain
                 FrmSPRR_CONFIRM = New FrmSPR_CONFIRM_Q2
                 FrmSPRR_CONFIRM.ShowDialog()
 
+            Case "FrmPD".ToUpper
+                DeletePD()
+
             Case "FrmOBESPECH".ToUpper
                 FrmOBESPECHD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
                 FrmOBESPECHD.PS_ID_Saved = VELVATIX.REFRESH.GetCurOBESPECH_PS_ID()
@@ -134,6 +137,9 @@ Partial Public Class FrmMain
             Case "FrmSPR_CONFIRM".ToUpper
                 FrmSPR_CONFIRM.ViewSPR()
 
+            Case "FrmPD".ToUpper
+                FrmPD.ViewSPR()
+
             Case "FrmFiles".ToUpper
                 FrmFiles.ViewFiles(0)
 
@@ -158,6 +164,9 @@ Partial Public Class FrmMain
 
             Case "FrmSPR_CONFIRM".ToUpper
                 FrmSPR_CONFIRM.PrintSPR()
+
+            Case "FrmPD".ToUpper
+                FrmPD.PrintSPR()
 
             Case Else
                 MsgBox("Ошибка! Нет обработки режима печати для списочной формы " + _
@@ -189,7 +198,7 @@ Partial Public Class FrmMain
                 FrmTunerOplataD1 = New FrmTunerOplataD
                 FrmTunerOplataD1.ShowDialog()
 
-            Case "FrmSPR_CONFIRM".ToUpper
+            Case "FrmSPR_CONFIRM".ToUpper, "FrmPD".ToUpper
                 FrmTunerSPR_CONFIRMD1 = New FrmTunerSPR_CONFIRMD
                 FrmTunerSPR_CONFIRMD1.ShowDialog()
 

@@ -181,9 +181,11 @@ Public Class FrmDOGOVOR_Contract
                 tbN_DOPSOGL.Text = Trim(.Item("N_DOPSOGL").ToString)
                 tbD_DOPSOGL.Text = DateText(.Item("D_DOPSOGL"))
                 cmbPARTNER.SelectedIndex = -1
-                For i As Integer = 0 To DS_InPartner.Tables(0).Rows.Count - 1
-                    If DS_InPartner.Tables(0).Rows(i).Item("PARTNER_ID").ToString = .Item("PARTNER_ID").ToString Then cmbPARTNER.SelectedIndex = i
-                Next
+                If DS_InPartner.Tables.Count > 0 Then
+                    For i As Integer = 0 To DS_InPartner.Tables(0).Rows.Count - 1
+                        If DS_InPartner.Tables(0).Rows(i).Item("PARTNER_ID").ToString = .Item("PARTNER_ID").ToString Then cmbPARTNER.SelectedIndex = i
+                    Next
+                End If
                 cmbKVALK.SelectedIndex = cmbKVALK.FindStringExact(Trim(.Item("KVALK").ToString))
                 tbSUMK.Text = Trim(.Item("SUMK").ToString)
                 tbD_BEGIN.Text = DateText(.Item("D_BEGIN"))
@@ -475,6 +477,8 @@ Public Class FrmDOGOVOR_Contract
                     MsgError("Договор не найден. Обновите списочную форму.", "Удаление Договора")
                 Case 50
                     MsgError("Невозможно удалить Договор - по нему оформлен Паспорт сделки.", "Удаление Договора")
+                Case 60
+                    MsgError("Невозможно удалить Договор - по нему есть платежи.", "Удаление Договора")
                 Case Else
                     MsgError("Необработанный код возврата процедуры U_DOGOVOR_DELETE: " & DS.Tables(0).Rows(0).Item("RC").ToString, "Сообщение для программиста")
             End Select

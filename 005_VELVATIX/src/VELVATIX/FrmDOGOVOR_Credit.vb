@@ -175,9 +175,11 @@ Public Class FrmDOGOVOR_Credit
                 tbN_DOPSOGL.Text = Trim(.Item("N_DOPSOGL").ToString)
                 tbD_DOPSOGL.Text = DateText(.Item("D_DOPSOGL"))
                 cmbPARTNER.SelectedIndex = -1
-                For i As Integer = 0 To DS_InPartner.Tables(0).Rows.Count - 1
-                    If DS_InPartner.Tables(0).Rows(i).Item("PARTNER_ID").ToString = .Item("PARTNER_ID").ToString Then cmbPARTNER.SelectedIndex = i
-                Next
+                If DS_InPartner.Tables.Count > 0 Then
+                    For i As Integer = 0 To DS_InPartner.Tables(0).Rows.Count - 1
+                        If DS_InPartner.Tables(0).Rows(i).Item("PARTNER_ID").ToString = .Item("PARTNER_ID").ToString Then cmbPARTNER.SelectedIndex = i
+                    Next
+                End If
                 cmbKVALK.SelectedIndex = cmbKVALK.FindStringExact(Trim(.Item("KVALK").ToString))
                 tbSUMK.Text = Trim(.Item("SUMK").ToString)
                 tbD_BEGIN.Text = DateText(.Item("D_BEGIN"))

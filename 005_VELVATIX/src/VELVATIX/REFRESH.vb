@@ -380,7 +380,7 @@ Module REFRESH
 
         If FrmListPS.intStateFrm = FrmListPS.StForm_List _
         Or FrmListPS.intStateFrm = FrmListPS.StForm_List_choose Then
-            If FrmListPS.FGrid.CurrentRowIndex >= 0 Then
+            If FrmListPS.FGrid.CurrentRowIndex >= 0 And FrmListPS.intFGridRowCount > 0 Then
                 CurPS_ID = FrmListPS.FGrid.Item( _
                 FrmListPS.FGrid.CurrentRowIndex _
                 , TSGrids.GetColNumberByName(FrmListPS.FTS, FrmListPS.FTSColumnsCount, "PS_ID") + 0 _
