@@ -119,7 +119,7 @@ END$$
 -- 320 currency-operation certificates (SPR_VAL_OPR), 330 supporting-document certificates (SPR_CONFIRM),
 -- 340 RF-currency receipts (SPR_RUB), 350 contracts (DOGOVOR); those tables come from later files, and one not
 -- there yet holds no documents. Else its grants and its journal of transfers go with it: RC 0 deleted,
--- 10 the delete failed, 20 U_USERS_RESIDENTS, 21 U_JOURNAL_UNLOAD.
+-- 10 the delete failed, 20 U_USERS_RESIDENTS, 21 JOURNAL_UNLOAD.
 CREATE PROCEDURE U_RESIDENTS_DELETE(IN p_RESIDENT_ID INT, IN p_RC INT)
 main: BEGIN
   DECLARE rc INT DEFAULT 0;
@@ -144,7 +144,7 @@ main: BEGIN
     BEGIN
       DECLARE CONTINUE HANDLER FOR 1146 BEGIN END;
       DECLARE CONTINUE HANDLER FOR SQLEXCEPTION SET rc = 21;
-      DELETE FROM U_JOURNAL_UNLOAD WHERE RESIDENT_ID = p_RESIDENT_ID;
+      DELETE FROM JOURNAL_UNLOAD WHERE RESIDENT_ID = p_RESIDENT_ID;
     END;
   END IF;
   IF rc = 0 THEN

@@ -502,10 +502,13 @@ BEGIN
   SELECT l.KOD, l.NAMEL FROM LIBOR l ORDER BY CAST(l.KOD AS UNSIGNED);
 END$$
 
--- TYPE 0 or NULL: all kinds; 1 contracts; 2 credit agreements.
+-- TYPE 0 or NULL: the kinds a PS is drawn up for (contracts and credit agreements); 1 contracts; 2 credit
+-- agreements; 3 every kind (the contract list); 4 contracts with the kinds needing no PS (type 3 rows, e.g. 'Z').
 CREATE OR REPLACE PROCEDURE U_VID_KONTR_SELECT(IN TYPE INT)
 BEGIN
-  SELECT k.KOD, k.NAMEVID FROM VID_KONTR k WHERE TYPE IS NULL OR TYPE = 0 OR k.TYPE = TYPE ORDER BY k.KOD;
+  SELECT k.KOD, k.NAMEVID FROM VID_KONTR k
+   WHERE CASE IFNULL(TYPE, 0) WHEN 0 THEN k.TYPE IN (1, 2) WHEN 3 THEN TRUE WHEN 4 THEN k.TYPE IN (1, 3) ELSE k.TYPE = TYPE END
+   ORDER BY k.KOD;
 END$$
 
 CREATE OR REPLACE PROCEDURE U_VID_USLUG_SELECT()

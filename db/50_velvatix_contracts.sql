@@ -1,5 +1,6 @@
 -- Contracts and credit agreements (DOGOVOR) of the main program: the contract list FrmDOGOVOR, the cards
--- FrmDOGOVOR_Contract / FrmDOGOVOR_Credit, the PS closing dialog FrmPS_Close and FrmMain's two PS warnings.
+-- FrmDOGOVOR_Contract / FrmDOGOVOR_Credit and the PS closing dialog FrmPS_Close (FrmMain's two PS warnings,
+-- U_WARNING_DZIO and U_WARNING_PS_TO_PEREOF, are in 58_control.sql).
 -- A contract is DOG_ID; its supplementary agreements are further rows DOG_NPP = 2, 3, ... (DOG_NPP 1 is the
 -- contract as signed). PS, IN_PART (foreign partners) and BANKS come from other files (resolved at run time).
 -- MariaDB SQL, loaded into database VK by scripts/services.sh; can be re-run.
@@ -48,8 +49,6 @@ DROP PROCEDURE IF EXISTS U_DOGOVOR_INSERT;
 DROP PROCEDURE IF EXISTS U_DOGOVOR_UPDATE;
 DROP PROCEDURE IF EXISTS U_DOGOVOR_DELETE;
 DROP PROCEDURE IF EXISTS U_PS_CLOSE;
-DROP PROCEDURE IF EXISTS U_WARNING_DZIO;
-DROP PROCEDURE IF EXISTS U_WARNING_PS_TO_PEREOF;
 
 DELIMITER $$
 
@@ -226,35 +225,6 @@ main: BEGIN
     UPDATE PS SET D_CLOSE = p_D_CLOSE, O_CLOSE = p_O_CLOSE WHERE RESIDENT_ID = p_RESIDENT_ID AND PS_ID = p_PS_ID;
   END;
   SELECT rc AS RC;
-END$$
-
--- FrmMain.CheckWarningDZIO: open PS of the user's participants (p_RESIDENT_ID 0 = all) whose contract's date of
--- completing the obligations (D_END) falls within p_DAYS_FOR_WARN days from today or has passed.
-CREATE PROCEDURE U_WARNING_DZIO(IN p_USER_ID VARCHAR(30), IN p_RESIDENT_ID INT, IN p_PS_ID INT, IN p_DAYS_FOR_WARN INT)
-BEGIN
-  SELECT s.RESIDENT_ID, s.PS_ID, s.N_PS, d.N_KONTR, d.D_KONTR, d.D_END
-    FROM PS s
-    JOIN DOGOVOR d ON d.RESIDENT_ID = s.RESIDENT_ID AND d.DOG_ID = s.DOG_ID AND d.DOG_NPP = s.DOG_NPP
-    JOIN U_USERS_RESIDENTS u ON u.RESIDENT_ID = s.RESIDENT_ID AND u.USER_ID = p_USER_ID
-   WHERE s.D_CLOSE IS NULL AND d.D_END IS NOT NULL
-     AND d.D_END <= DATE_ADD(CURDATE(), INTERVAL IFNULL(p_DAYS_FOR_WARN, 0) DAY)
-     AND (IFNULL(p_RESIDENT_ID, 0) = 0 OR s.RESIDENT_ID = p_RESIDENT_ID)
-     AND (IFNULL(p_PS_ID, 0) = 0 OR s.PS_ID = p_PS_ID);
-END$$
-
--- FrmMain.CheckWarningPS_TO_PEREOF: open PS drawn up under a contract that has a later supplement than the one
--- the PS holds, i.e. PS whose terms changed and must be re-registered.
-CREATE PROCEDURE U_WARNING_PS_TO_PEREOF(IN p_USER_ID VARCHAR(30), IN p_RESIDENT_ID INT, IN p_PS_ID INT,
-  IN p_DAYS_FOR_WARN INT)
-BEGIN
-  SELECT s.RESIDENT_ID, s.PS_ID, s.N_PS, s.DOG_ID, s.DOG_NPP, MAX(d.DOG_NPP) AS DOG_NPP_LAST
-    FROM PS s
-    JOIN DOGOVOR d ON d.RESIDENT_ID = s.RESIDENT_ID AND d.DOG_ID = s.DOG_ID AND d.DOG_NPP > s.DOG_NPP
-    JOIN U_USERS_RESIDENTS u ON u.RESIDENT_ID = s.RESIDENT_ID AND u.USER_ID = p_USER_ID
-   WHERE s.D_CLOSE IS NULL
-     AND (IFNULL(p_RESIDENT_ID, 0) = 0 OR s.RESIDENT_ID = p_RESIDENT_ID)
-     AND (IFNULL(p_PS_ID, 0) = 0 OR s.PS_ID = p_PS_ID)
-   GROUP BY s.RESIDENT_ID, s.PS_ID, s.N_PS, s.DOG_ID, s.DOG_NPP;
 END$$
 
 DELIMITER ;

@@ -357,6 +357,7 @@ END$$
 -- Changes a PS (the same parameters as U_PS_INSERT). RC as U_PS_INSERT, plus 11 the PS is not there,
 -- 12/13/14/15 the bank cannot change while payments / currency-operation certificates / supporting-document
 -- certificates / rouble certificates refer to the PS, 901 the currency cannot change while permits in it exist.
+-- A 138-I PS keeps its re-registration (N_PS_MOD, D_PS_MOD, D_PRED_PEREOF) from PS_MOD: its cards send NULL.
 DROP PROCEDURE IF EXISTS U_PS_UPDATE$$
 CREATE PROCEDURE U_PS_UPDATE(IN p_RESIDENT_ID INT, IN p_PS_ID INT, IN p_DOG_ID INT, IN p_DOG_NPP INT,
   IN p_BANK_ID INT, IN p_PARTNER_ID INT, IN p_N_PS VARCHAR(50), IN p_D_PS DATETIME, IN p_N_KONTR VARCHAR(50),
@@ -412,8 +413,9 @@ main: BEGIN
       F2_R64_USL = p_F2_R64_USL, F2_R65_MFK = p_F2_R65_MFK, F2_R65_EBRR = p_F2_R65_EBRR, F2_R65_MB = p_F2_R65_MB,
       F2_R65_DMFO = p_F2_R65_DMFO, F2_R65_KRED = p_F2_R65_KRED, F2_R66_INVEST = p_F2_R66_INVEST,
       F2_R67_SUM = p_F2_R67_SUM, F2_R8_2 = p_F2_R8_2, F2_R9_1_1 = p_F2_R9_1_1, F2_R9_1_2 = p_F2_R9_1_2,
-      D_CLOSE = p_D_CLOSE, O_CLOSE = p_O_CLOSE, N_PS_OLD = p_N_PS_OLD, N_PS_DR = p_N_PS_DR, N_PS_MOD = p_N_PS_MOD,
-      D_PS_MOD = p_D_PS_MOD, D_PRED = p_D_PRED, D_PRED_PEREOF = p_D_PRED_PEREOF, PRIM = p_PRIM,
+      D_CLOSE = p_D_CLOSE, O_CLOSE = p_O_CLOSE, N_PS_OLD = p_N_PS_OLD, N_PS_DR = p_N_PS_DR, N_PS_MOD = IF(p_PRIZ_138 = '1', N_PS_MOD, p_N_PS_MOD),
+      D_PS_MOD = IF(p_PRIZ_138 = '1', D_PS_MOD, p_D_PS_MOD), D_PRED = p_D_PRED,
+      D_PRED_PEREOF = IF(p_PRIZ_138 = '1', D_PRED_PEREOF, p_D_PRED_PEREOF), PRIM = p_PRIM,
       PRIZ_PROJECT = p_PRIZ_PROJECT, PRIZ_NOT_USE = p_PRIZ_NOT_USE, DATE_DOC_PRED = p_DATE_DOC_PRED,
       DATE_PS_NAPRAV = p_DATE_PS_NAPRAV, TYPE_DOC_PRED = p_TYPE_DOC_PRED, TYPE_PS_NAPRAV = p_TYPE_PS_NAPRAV,
       D_OFORM_PEREVOD = p_D_OFORM_PEREVOD, NAMEB_OFORM = p_NAMEB_OFORM, N_RAZR = p_N_RAZR, D_RAZR = p_D_RAZR,
@@ -517,7 +519,7 @@ END$$
 DROP PROCEDURE IF EXISTS U_PS_SELECT_BY_BANK_ID$$
 CREATE PROCEDURE U_PS_SELECT_BY_BANK_ID(IN p_RESIDENT_ID INT, IN p_BANK_ID INT, IN p_FLAG_TYPE_PS INT)
 BEGIN
-  SELECT s.PS_ID, s.N_PS, s.PRIZ_138, s.D_PS, s.D_CLOSE, s.KVALK
+  SELECT s.PS_ID, s.N_PS, s.PRIZ_138, s.D_PS, s.D_CLOSE, s.KVALK, s.N_PS_OLD, s.F1_R62_SROK, s.DOG_ID, s.DOG_NPP
     FROM PS s
    WHERE s.RESIDENT_ID = p_RESIDENT_ID AND s.BANK_ID = p_BANK_ID
      AND (IFNULL(p_FLAG_TYPE_PS, 0) = 0
@@ -1200,7 +1202,7 @@ BEGIN
 END$$
 
 -- ---------------------------------------------------------------- data sources of the PS reports
--- (named in the reports' selection formulas; the report layouts run them)
+-- (named in a report's selection formula; the report layout runs it)
 
 -- FrmOTCHET_PS (report PS_OTCHET): the PS of the user's participants, p_RESIDENT_ID / p_BANK_ID 0 = all.
 DROP PROCEDURE IF EXISTS U_CRP_PS_SELECT_ALL$$
@@ -1218,19 +1220,6 @@ BEGIN
    WHERE (IFNULL(p_RESIDENT_ID, 0) = 0 OR s.RESIDENT_ID = p_RESIDENT_ID)
      AND (IFNULL(p_BANK_ID, 0) = 0 OR s.BANK_ID = p_BANK_ID)
    ORDER BY s.RESIDENT_ID, s.N_PS;
-END$$
-
--- RAZRESH_OTCHET: open PS with a permit whose term has passed.
-DROP PROCEDURE IF EXISTS U_CRP_RAZRESH_OTCHET$$
-CREATE PROCEDURE U_CRP_RAZRESH_OTCHET(IN p_USER_ID VARCHAR(30))
-BEGIN
-  SELECT s.RESIDENT_ID, r.NAMER, s.PS_ID, s.N_PS, z.N_RAZR, z.D_RAZR, z.D_END, z.SUM_RAZR, z.VALK
-    FROM RAZRESH z
-    JOIN PS s ON s.RESIDENT_ID = z.RESIDENT_ID AND s.PS_ID = z.PS_ID
-    JOIN U_USERS_RESIDENTS u ON u.RESIDENT_ID = s.RESIDENT_ID AND u.USER_ID = p_USER_ID
-    JOIN RESIDENTS r ON r.RESIDENT_ID = s.RESIDENT_ID
-   WHERE s.D_CLOSE IS NULL AND z.D_END < CURDATE()
-   ORDER BY s.RESIDENT_ID, s.N_PS, z.D_END;
 END$$
 
 DELIMITER ;

@@ -16,13 +16,27 @@ cp "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/n
 sed -i 's|<runtime>|<runtime><legacyUnhandledExceptionPolicy enabled="1"/>|' run/xunit/xunit.console.exe.config
 RUNNER="$PWD/run/xunit/xunit.console.exe"
 export WINDIR="$PWD/run/windows" HOME="$PWD/run/home" MONO_IOMAP=all
-(cd out && timeout 3000 mono "$RUNNER" Suite.Tests.dll -parallel none -noshadow -xml ../run/tests.xml "$@")
-python3 - <<'PY'
-import xml.etree.ElementTree as ET
-a = ET.parse('run/tests.xml').getroot().find('assembly')
-total, failed, skipped, errors = (int(a.get(k, 0)) for k in ('total', 'failed', 'skipped', 'errors'))
-print(f"{total - failed - skipped} passed, {failed + errors} failed")
-raise SystemExit(1 if failed + errors or not total else 0)
+# One runner a test class, so that a class whose process dies fails alone (counted as one failed test).
+rm -f run/tests-*.xml
+for class in $(sed -n 's/^Public Class \([A-Za-z]*Tests\)\b.*/\1/p' tests/*.vb); do
+  (cd out && timeout 900 mono "$RUNNER" Suite.Tests.dll -parallel none -noshadow -class "Suite.Tests.$class" \
+    -xml "../run/tests-$class.xml" "$@") || [ -s "run/tests-$class.xml" ] || echo "$class: the test run ended without a result"
+done
+python3 - tests/*.vb <<'PY'
+import glob, re, sys, xml.etree.ElementTree as ET
+classes = [m for f in sys.argv[1:] for m in re.findall(r'^Public Class (\w+Tests)\b', open(f, encoding='utf-8-sig').read(), re.M)]
+passed = failed = 0
+for c in classes:
+    try:
+        a = ET.parse(f'run/tests-{c}.xml').getroot().find('assembly')
+    except (OSError, ET.ParseError):
+        failed += 1
+        continue
+    total, f, skipped, errors = (int(a.get(k, 0)) for k in ('total', 'failed', 'skipped', 'errors'))
+    passed += total - f - skipped
+    failed += f + errors
+print(f"{passed} passed, {failed} failed")
+raise SystemExit(1 if failed or not passed else 0)
 PY
 status=$?
 kill "$XVFB"

@@ -291,7 +291,7 @@ Public Class NsiTests
         Dim lists = {(Main.MnuBIK, "FrmBIK", "BIK"), (Main.MnuSWIFT, "FrmSWIFT", "SWIFT"), (Main.MnuVIDOP, "FrmVIDOP", "VIDOP"),
                      (Main.MnuVIDOB, "FrmVIDOB", "VIDOB"), (Main.MnuPOGASHEN, "FrmPOGASHEN", "POGASHEN"),
                      (Main.MnuConfirm_Doc, "FrmConfirm_Doc", "CONFIRM_DOC_NAMES"), (Main.MnuIZMEN_ZADOL, "FrmIZMEN_ZADOL", "IZMEN_ZADOL"),
-                     (Main.MnuLIBOR, "FrmLIBOR", "LIBOR"), (Main.MnuVID_KONTR, "FrmVID_KONTR", "VID_KONTR"), (Main.MnuVID_USLUG, "FrmVID_USLUG", "VID_USLUG")}
+                     (Main.MnuLIBOR, "FrmLIBOR", "LIBOR"), (Main.MnuVID_KONTR, "FrmVID_KONTR", "VID_KONTR WHERE TYPE IN (1, 2)"), (Main.MnuVID_USLUG, "FrmVID_USLUG", "VID_USLUG")}
         Dim counts As New List(Of Integer)
         For Each l In lists
             Open(l.Item1, l.Item2)

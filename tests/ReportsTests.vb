@@ -76,8 +76,8 @@ Public Class ReportsTests
             Assert.Same(Find(Of Control)(window, "CrystalReportViewer3"), VELVATIX.FrmReportViewer.Viewer)
             Assert.StartsWith("Report: Check_117_1_3.rpt", shown)
             Assert.Contains("@USER_ID = USER1", shown)
-            Assert.Contains("@D_BEGIN =  '20240105' ", shown)
-            Assert.Contains("@D_END =  '20240131' ", shown)
+            Assert.Contains("@D_BEGIN = " & Convert.ToString(New Date(2024, 1, 5)), shown)
+            Assert.Contains("@D_END = " & Convert.ToString(New Date(2024, 1, 31)), shown)
             Assert.Contains("@RESIDENT_ID = 0", shown)
             Assert.Contains("@PS_ID = 0", shown)
         Finally
@@ -96,7 +96,7 @@ Public Class ReportsTests
         Assert.Single(printed)
         Dim listing As String = File.ReadAllText(printed(0))
         Assert.Contains("Printed: 1 copies, pages 1-9999", listing)
-        Assert.Contains("@D_BEGIN =  '20240105' ", listing)
+        Assert.Contains("@D_BEGIN = " & Convert.ToString(New Date(2024, 1, 5)), listing)
     End Sub
 
     <Fact>

@@ -16,8 +16,8 @@ Public Class FrmCheck
     ''' Shared so the report code can read the last chosen range and filters. They are set on
     ''' Execute, only after the dates pass Check.
     ''' </summary>
-    Public Shared DBEG As String = ""
-    Public Shared DEND As String = ""
+    Public Shared DBEG As Date
+    Public Shared DEND As Date
     Public Shared Check_RESIDENT_ID As Integer = 0
     Public Shared Check_PS_ID As Integer = 0
 
@@ -83,8 +83,8 @@ Public Class FrmCheck
         If Check() Then
             ' Conversion happens only after Check has passed, so blank or reversed ranges never
             ' reach these fields.
-            DBEG = FormatDateForSQL(tbBEG.Text.Trim)
-            DEND = FormatDateForSQL(tbEND.Text.Trim)
+            DBEG = FormatDateForCrystalReports(tbBEG.Text.Trim)
+            DEND = FormatDateForCrystalReports(tbEND.Text.Trim)
 
             If cmbResidents.Text.Trim.Length <> 0 Then
                 If cmbResidents.Text = "< все >" Then

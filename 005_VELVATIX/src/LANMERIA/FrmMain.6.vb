@@ -174,6 +174,7 @@ Partial Public Class FrmMain
 
         FStatusBarPanel = StatusBarPanel1
         FStatusBar = StatusBar1
+        ShowDB()
 
         Call Load_CmbResidents()
         ' CmbRESIDENT_ID holds the IDs in the same order as the names in CmbResidents, so an index
@@ -255,7 +256,6 @@ Partial Public Class FrmMain
 
         SetMnuApp()
         SetMnuTuning()
-        ShowDB()
         AType = New AccessType(gAppUserName)
         AType.VK_Tuner_MainMenu()
         If FrmReportViewer.blnWarnAuto Then CheckWarning()

@@ -601,6 +601,14 @@ Partial Public Class FrmMain
         FrmLoad1.ShowDialog()
     End Sub
 
+    Private Sub MnuZagrFormatCB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuZagrFormatCB.Click
+        Call New FrmLoadFormatCB_138I().ShowDialog()
+    End Sub
+
+    Private Sub MnuOb_JournalUnload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuOb_JournalUnload.Click
+        Call New FrmUnload_Jour().ShowDialog()
+    End Sub
+
     Private Sub MnuOb_Popup(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuOb.Popup
         If gUserRole = "AUDIT" Then
             MnuOb_Load.Enabled = False

@@ -190,9 +190,8 @@ Partial Public Class FrmMain
     End Sub
 
     ' "печать" (hidden) under the exchange menu prints what was sent: the journal of sendings holds that print.
-    Private Sub MnuOb_JournalUnload_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuOb_JournalUnload.Click, MnuOb_print.Click
-        Dim F As New FrmUnload_Jour
-        F.ShowDialog()
+    Private Sub MnuOb_print_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuOb_print.Click
+        MnuOb_JournalUnload.PerformClick()
     End Sub
 
 #End Region
@@ -317,11 +316,6 @@ Partial Public Class FrmMain
             MnuZagrFormatCB.Enabled = False
             MnuZagrFormatVK.Enabled = False
         End If
-    End Sub
-
-    Private Sub MnuZagrFormatCB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuZagrFormatCB.Click
-        Dim F As New FrmLoadFormatCB_138I
-        F.ShowDialog()
     End Sub
 
     ''' <summary>

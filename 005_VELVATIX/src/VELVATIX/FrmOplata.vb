@@ -374,6 +374,8 @@ Public Class FrmOplata
                 ' The table style is built once, when FTS is still Nothing, and then reattached
                 ' after each DataSource change.
                 FGrid.TableStyles.Clear()
+                ' The grid is read-only: no new-row line, which Mono's DataGrid cannot place in an empty list.
+                DV.AllowNew = False
                 FGrid.DataSource = DV
                 If FTS Is Nothing Then
                     SetTSForGrids("FrmOplata", "U_OPLATA", FTS, FTSColumnsCount, gGridFrmOplata, gGridFrmOplata_Flag_User)

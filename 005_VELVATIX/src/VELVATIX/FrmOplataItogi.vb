@@ -302,6 +302,8 @@ Public Class FrmOplataItogi
 
 
             FGrid.TableStyles.Clear()
+            ' The grid is read-only: no new-row line, which Mono's DataGrid cannot place in an empty list.
+            DSet.Tables(0).DefaultView.AllowNew = False
             FGrid.DataSource = DSet.Tables(0).DefaultView
             ' The table style is built only on the first load and is then reused. The table was
             ' created as "ITOGI_OPLATA", the same name passed to SetTSForGrids.

@@ -143,7 +143,7 @@ Partial Public Class FrmPS_Contract
             gridRAZRESH.TableStyles.Add(TSGridRAZRESH)
 
             ' CurrentRowIndex is -1 when the result has no rows, and then the fields stay cleared.
-            If gridRAZRESH.CurrentRowIndex >= 0 Then
+            If gridRAZRESH.CurrentRowIndex >= 0 And DSet.Tables(0).Rows.Count > 0 Then
                 gridRAZRESH.Select(gridRAZRESH.CurrentRowIndex)
                 VELVATIX.REFRESH.PositionInGrid("FrmPS_Contract(RAZRESH)", 0, gridRAZRESH, CType(DSet.Tables(0).Rows.Count, Integer), TSGridRAZRESH, TSGridRAZRESHColumnsCount, "RAZR_ID", pID)
 

@@ -144,7 +144,7 @@ Partial Public Class FrmPS_Contract_138I
             gridPS_PEREVOD.TableStyles.Add(tsgridPS_PEREVOD)
             ' CurrentRowIndex is -1 when nothing is bound, so the edit fields are filled only when
             ' the grid has a current row.
-            If gridPS_PEREVOD.CurrentRowIndex >= 0 Then
+            If gridPS_PEREVOD.CurrentRowIndex >= 0 And ds.Tables(0).Rows.Count > 0 Then
                 gridPS_PEREVOD.Select(gridPS_PEREVOD.CurrentRowIndex)
 
                 PositionInGrid("FrmPS_Contract_138I(PS_PEREVOD)", 0, gridPS_PEREVOD, ds.Tables(0).Rows.Count, tsgridPS_PEREVOD, tsgridPS_PEREVODColumnsCount, "PEREVOD_ID", pID)

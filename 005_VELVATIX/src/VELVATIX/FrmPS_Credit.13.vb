@@ -124,7 +124,7 @@ Partial Public Class FrmPS_Credit
             gridGRAF_VOZVR.TableStyles.Clear()           'чистим все старые стили у грида
             gridGRAF_VOZVR.TableStyles.Add(tsgridGRAF_VOZVR)
 
-            If gridGRAF_VOZVR.CurrentRowIndex >= 0 Then 'проверка есть ли у нас записи в грид
+            If gridGRAF_VOZVR.CurrentRowIndex >= 0 And ds.Tables(0).Rows.Count > 0 Then 'проверка есть ли у нас записи в грид
                 gridGRAF_VOZVR.Select(gridGRAF_VOZVR.CurrentRowIndex)
                 'Позиционируемся на сохраненный ID
                 VELVATIX.REFRESH.PositionInGrid(thisFormName, 0, gridGRAF_VOZVR, ds.Tables(0).Rows.Count, tsgridGRAF_VOZVR, tsgridGRAF_VOZVRColumnsCount, "GRAF_ID", pID)

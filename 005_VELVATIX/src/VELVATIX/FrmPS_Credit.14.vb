@@ -407,7 +407,7 @@ Partial Public Class FrmPS_Credit
             gridGRAF_PLAT.TableStyles.Add(tsgridGRAF_PLAT) 'добавляем новый стиль таблицы в грид
 
             'Выделение строки
-            If gridGRAF_PLAT.CurrentRowIndex >= 0 Then
+            If gridGRAF_PLAT.CurrentRowIndex >= 0 And ds.Tables(0).Rows.Count > 0 Then
                 gridGRAF_PLAT.Select(gridGRAF_PLAT.CurrentRowIndex)
                 PositionInGrid("FrmPS_Credit(GRAF_PLAT)", 0, gridGRAF_PLAT, ds.Tables(0).Rows.Count, tsgridGRAF_PLAT, tsgridGRAF_PLATColumnsCount, "GRAF_ID", pID)
 

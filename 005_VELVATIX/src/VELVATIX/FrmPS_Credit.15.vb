@@ -315,7 +315,7 @@ Partial Public Class FrmPS_Credit
             gridZAIM.TableStyles.Clear()
             gridZAIM.TableStyles.Add(tsgridZAIM)
 
-            If gridZAIM.CurrentRowIndex >= 0 Then
+            If gridZAIM.CurrentRowIndex >= 0 And ds.Tables(0).Rows.Count > 0 Then
                 gridZAIM.Select(gridZAIM.CurrentRowIndex)
                 VELVATIX.REFRESH.PositionInGrid("FrmPS_Credit(ZAIM)", 0, gridZAIM, ds.Tables(0).Rows.Count, _
                  tsgridZAIM, tsgridZAIMColumnsCount, "ZAIM_ID", pID)

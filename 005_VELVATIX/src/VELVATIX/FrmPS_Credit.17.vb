@@ -181,7 +181,7 @@ Partial Public Class FrmPS_Credit
 
             ' CurrentRowIndex is -1 when the result has no rows. In that case nothing is selected
             ' and the fields stay cleared.
-            If gridRAZRESH.CurrentRowIndex >= 0 Then
+            If gridRAZRESH.CurrentRowIndex >= 0 And ds.Tables(0).Rows.Count > 0 Then
 
                 gridRAZRESH.Select(gridRAZRESH.CurrentRowIndex)
 

@@ -288,8 +288,8 @@ Partial Public Class FrmPS_Credit
             gConString.Close()
         End Try
 
-        ' CurrentRowIndex is -1 when the grid has no rows, so positioning is skipped.
-        If FGridZadol.CurrentRowIndex >= 0 Then
+        ' Positioning needs a row (Mono reports row 0 as current on an empty grid).
+        If FGridZadol.CurrentRowIndex >= 0 And Dataset.Tables(0).Rows.Count > 0 Then
             FGridZadol.Select(FGridZadol.CurrentRowIndex)
             VELVATIX.REFRESH.PositionInGrid("FrmPS_Credit(ZADOL)", 0, FGridZadol, Dataset.Tables(0).Rows.Count, tsgridZADOL, tsgridZADOLColumnsCount, "IZM_ID", pID)
         End If

@@ -186,7 +186,7 @@ Partial Public Class FrmPS_Credit_138I
 
             ' CurrentRowIndex is -1 when the set is empty, and the edit boxes then stay blank from
             ' the start of the method.
-            If gridGRAF_VOZVR.CurrentRowIndex >= 0 Then
+            If gridGRAF_VOZVR.CurrentRowIndex >= 0 And ds.Tables(0).Rows.Count > 0 Then
 
                 gridGRAF_VOZVR.Select(gridGRAF_VOZVR.CurrentRowIndex)
 

@@ -168,7 +168,7 @@ Partial Public Class FrmPS_Credit_138I
 
             ' With no rows, CurrentRowIndex is -1 and the detail boxes keep the empty text set at
             ' the start.
-            If gridPS_MOD.CurrentRowIndex >= 0 Then
+            If gridPS_MOD.CurrentRowIndex >= 0 And myDataSet.Tables(0).Rows.Count > 0 Then
                 ' Точка входа
                 ' Делаем текущей строку с указанным кодом
                 gridPS_MOD.Select(gridPS_MOD.CurrentRowIndex)

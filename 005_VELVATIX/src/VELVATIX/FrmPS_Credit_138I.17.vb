@@ -206,7 +206,7 @@ Partial Public Class FrmPS_Credit_138I
             gridPS_PEREVOD.TableStyles.Add(tsgridPS_PEREVOD)
             ' CurrentRowIndex is -1 when there are no rows. In that case nothing is selected and
             ' the detail boxes stay empty.
-            If gridPS_PEREVOD.CurrentRowIndex >= 0 Then
+            If gridPS_PEREVOD.CurrentRowIndex >= 0 And dbSet.Tables(0).Rows.Count > 0 Then
                 gridPS_PEREVOD.Select(Me.gridPS_PEREVOD.CurrentRowIndex)
                 'Позиционирование на заданной строке   pID
                 VELVATIX.REFRESH.PositionInGrid("FrmPS_Credit_138I(PS_PEREVOD)", 0, Me.gridPS_PEREVOD, dbSet.Tables(0).Rows.Count, _

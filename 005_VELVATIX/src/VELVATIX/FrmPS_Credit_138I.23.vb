@@ -174,7 +174,7 @@ Partial Public Class FrmPS_Credit_138I
             [GLOBAL].gConString.Close()
         End Try
         ' установка в грид текущей строки и колонки
-        If FGridZadol.CurrentRowIndex >= 0 Then
+        If FGridZadol.CurrentRowIndex >= 0 And dsData.Tables(0).Rows.Count > 0 Then
             FGridZadol.Select(FGridZadol.CurrentRowIndex)
             VELVATIX.REFRESH.PositionInGrid("FrmPS_Credit_138I(ZADOL)", 0, FGridZadol, dsData.Tables(0).Rows.Count, tsgridZADOL, tsgridZADOLColumnsCount, "IZM_ID", pID)
         End If

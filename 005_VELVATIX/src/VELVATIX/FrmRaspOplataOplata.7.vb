@@ -447,7 +447,8 @@ Partial Public Class FrmRaspOplataOplata
         Dim blnFound As Boolean = False
         Dim i As Integer
         Try
-            If pFGridRowCount > 0 Then
+            ' A grid on a tab page not shown yet has no handle, and Mono's DataGrid then refuses to move its current row.
+            If pFGridRowCount > 0 AndAlso pFGrid.IsHandleCreated Then
                 ' Either ID being 0 means no row to look for.
                 If pID = 0 Or pID2 = 0 Then
                     pFGrid.CurrentRowIndex = 0

@@ -382,7 +382,8 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
         Dim i As Integer
         Dim FoundInd As Boolean = False
         Try
-            If pFGridRowCount > 0 Then
+            ' A grid on a tab page not shown yet has no handle, and Mono's DataGrid then refuses to move its current row.
+            If pFGridRowCount > 0 AndAlso pFGrid.IsHandleCreated Then
                 If pID = 0 Or pID2 = 0 Then
                     pFGrid.CurrentRowIndex = 0
                 Else

@@ -476,7 +476,8 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
         blnFind = False
 
         Try
-            If pFGridRowCount > 0 Then
+            ' A grid on a tab page not shown yet has no handle, and Mono's DataGrid then refuses to move its current row.
+            If pFGridRowCount > 0 AndAlso pFGrid.IsHandleCreated Then
                 '--- Хотя бы один ID равен 0 ---
                 If pID = 0 Or pID2 = 0 Then
                     'ненулевое количество строк

@@ -332,8 +332,6 @@ Public Class FrmSPR_VAL_OPR
         If intStateFrm = 0 Or intStateFrm = 1 Then
 
             Try
-                [GLOBAL].gConString.Open()
-
                 da = New SqlDataAdapter("EXECUTE U_SPR_VAL_OPR_SELECT_BY_ID  " & _
                     "@RESIDENT_ID = @RESIDENT_ID, " & _
                     "@SPR_ID      = @SPR_ID", [GLOBAL].gConString)

@@ -330,7 +330,7 @@ Module REFRESH
 
         If FrmOplata.intStateFrm = FrmOplata.StForm_List _
         Or FrmOplata.intStateFrm = FrmOplata.StForm_List_choose Then
-            If FrmOplata.FGrid.CurrentRowIndex >= 0 Then
+            If FrmOplata.FGrid.CurrentRowIndex >= 0 And FrmOplata.intFGridRowCount > 0 Then
                 CurOPL_ID = FrmOplata.FGrid.Item( _
                 FrmOplata.FGrid.CurrentRowIndex _
                 , TSGrids.GetColNumberByName(FrmOplata.FTS, FrmOplata.FTSColumnsCount, "OPL_ID") + 0 _
@@ -910,7 +910,7 @@ Module REFRESH
 
         If FrmSPR_VAL_OPR.intStateFrm = FrmSPR_VAL_OPR.StForm_List _
         Or FrmSPR_VAL_OPR.intStateFrm = FrmSPR_VAL_OPR.StForm_List_choose Then
-            If FrmSPR_VAL_OPR.FGrid.CurrentRowIndex >= 0 Then
+            If FrmSPR_VAL_OPR.FGrid.CurrentRowIndex >= 0 And FrmSPR_VAL_OPR.intFGridRowCount > 0 Then
                 CurSPR_VAL_OPR_ID = FrmSPR_VAL_OPR.FGrid.Item( _
                 FrmSPR_VAL_OPR.FGrid.CurrentRowIndex _
                 , TSGrids.GetColNumberByName(FrmSPR_VAL_OPR.FTS, FrmSPR_VAL_OPR.FTSColumnsCount, "SPR_ID") + 0 _
@@ -934,7 +934,7 @@ Module REFRESH
 
         If FrmSPR_VAL_OPR.intStateFrm = FrmSPR_VAL_OPR.StForm_List _
         Or FrmSPR_VAL_OPR.intStateFrm = FrmSPR_VAL_OPR.StForm_List_choose Then
-            If FrmSPR_VAL_OPR.FGrid.CurrentRowIndex >= 0 Then
+            If FrmSPR_VAL_OPR.FGrid.CurrentRowIndex >= 0 And FrmSPR_VAL_OPR.intFGridRowCount > 0 Then
                 CurSPR_VAL_OPR_NPP = FrmSPR_VAL_OPR.FGrid.Item( _
                 FrmSPR_VAL_OPR.FGrid.CurrentRowIndex _
                 , TSGrids.GetColNumberByName(FrmSPR_VAL_OPR.FTS, FrmSPR_VAL_OPR.FTSColumnsCount, "NPP") + 0 _
@@ -958,7 +958,7 @@ Module REFRESH
 
         If FrmSPR_VAL_OPR.intStateFrm = FrmSPR_VAL_OPR.StForm_List _
         Or FrmSPR_VAL_OPR.intStateFrm = FrmSPR_VAL_OPR.StForm_List_choose Then
-            If FrmSPR_VAL_OPR.FGrid.CurrentRowIndex >= 0 Then
+            If FrmSPR_VAL_OPR.FGrid.CurrentRowIndex >= 0 And FrmSPR_VAL_OPR.intFGridRowCount > 0 Then
                 CurSPR_VAL_OPR_VO_ID = FrmSPR_VAL_OPR.FGrid.Item( _
                 FrmSPR_VAL_OPR.FGrid.CurrentRowIndex _
                 , TSGrids.GetColNumberByName(FrmSPR_VAL_OPR.FTS, FrmSPR_VAL_OPR.FTSColumnsCount, "VO_ID") + 0 _
@@ -1025,7 +1025,7 @@ Module REFRESH
 
         If FrmSPR_VAL_OPR.intStateFrm = FrmSPR_VAL_OPR.StForm_List _
         Or FrmSPR_VAL_OPR.intStateFrm = FrmSPR_VAL_OPR.StForm_List_choose Then
-            If FrmSPR_VAL_OPR.FGrid.CurrentRowIndex >= 0 Then
+            If FrmSPR_VAL_OPR.FGrid.CurrentRowIndex >= 0 And FrmSPR_VAL_OPR.intFGridRowCount > 0 Then
                 CurSPR_VAL_OPR_PRIZ_138 = FrmSPR_VAL_OPR.FGrid.Item( _
                 FrmSPR_VAL_OPR.FGrid.CurrentRowIndex _
                 , TSGrids.GetColNumberByName(FrmSPR_VAL_OPR.FTS, FrmSPR_VAL_OPR.FTSColumnsCount, "PRIZ_138") + 0 _
@@ -1303,7 +1303,7 @@ Module REFRESH
 
         If FrmSPR_RUB.intStateFrm = FrmSPR_RUB.StForm_List _
         Or FrmSPR_RUB.intStateFrm = FrmSPR_RUB.StForm_List_choose Then
-            If FrmSPR_RUB.FGrid.CurrentRowIndex >= 0 Then
+            If FrmSPR_RUB.FGrid.CurrentRowIndex >= 0 And FrmSPR_RUB.intFGridRowCount > 0 Then
                 CurSPR_RUB_ID = FrmSPR_RUB.FGrid.Item( _
                 FrmSPR_RUB.FGrid.CurrentRowIndex _
                 , TSGrids.GetColNumberByName(FrmSPR_RUB.FTS, FrmSPR_RUB.FTSColumnsCount, "SPR_ID") + 0 _
@@ -1328,7 +1328,7 @@ Module REFRESH
 
         If FrmSPR_RUB.intStateFrm = FrmSPR_RUB.StForm_List _
         Or FrmSPR_RUB.intStateFrm = FrmSPR_RUB.StForm_List_choose Then
-            If FrmSPR_RUB.FGrid.CurrentRowIndex >= 0 Then
+            If FrmSPR_RUB.FGrid.CurrentRowIndex >= 0 And FrmSPR_RUB.intFGridRowCount > 0 Then
                 CurSPR_RUB_NPP = FrmSPR_RUB.FGrid.Item( _
                 FrmSPR_RUB.FGrid.CurrentRowIndex _
                 , TSGrids.GetColNumberByName(FrmSPR_RUB.FTS, FrmSPR_RUB.FTSColumnsCount, "NPP") + 0 _
@@ -1563,7 +1563,8 @@ Module REFRESH
 
         If FrmIn_Part_Banks.intStateFrm = FrmIn_Part_Banks.StForm_List _
         Or FrmIn_Part_Banks.intStateFrm = FrmIn_Part_Banks.StForm_List_choose Then
-            If FrmIn_Part_Banks.FGrid.CurrentRowIndex >= 0 Then
+            ' A partner without banks leaves row 0 current on an empty grid (Mono): no bank then.
+            If FrmIn_Part_Banks.FGrid.CurrentRowIndex >= 0 And FrmIn_Part_Banks.intFGridRowCount > 0 Then
                 CurIN_PART_BANK_ID = FrmIn_Part_Banks.FGrid.Item( _
                 FrmIn_Part_Banks.FGrid.CurrentRowIndex _
                 , TSGrids.GetColNumberByName(FrmIn_Part_Banks.FTS, FrmIn_Part_Banks.FTSColumnsCount, "IN_PART_BANK_ID") + 0 _

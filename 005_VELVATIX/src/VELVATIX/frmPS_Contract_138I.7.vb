@@ -285,7 +285,7 @@ Partial Public Class FrmPS_Contract_138I
 
             ' CurrentRowIndex is -1 when there are no rows. The detail boxes then keep the blanks
             ' set at the start of the method.
-            If gridPS_MOD.CurrentRowIndex >= 0 Then
+            If gridPS_MOD.CurrentRowIndex >= 0 And ds.Tables(0).Rows.Count > 0 Then
 
                 gridPS_MOD.Select(gridPS_MOD.CurrentRowIndex)
                 ' pID is passed as the MOD_ID value to look for. The reads below use whatever row

@@ -146,7 +146,7 @@ Partial Public Class FrmPS_Credit_138I
 
             ' CurrentRowIndex is -1 when the list is empty. In that case the fields stay as
             ' cleared above.
-            If gridZAIM.CurrentRowIndex >= 0 Then
+            If gridZAIM.CurrentRowIndex >= 0 And ds.Tables(0).Rows.Count > 0 Then
                 gridZAIM.Select(gridZAIM.CurrentRowIndex)
 
                 VELVATIX.REFRESH.PositionInGrid("FrmPS_Credit_138I(ZAIM)", 0, gridZAIM, ds.Tables(0).Rows.Count, tsgridZAIM, tsgridZAIMColumnsCount, "ZAIM_ID", pID)

@@ -1,0 +1,115 @@
+-- To-do lists and control (Список дел) of the main program: the warnings the main window's status bar shows
+-- (FrmMain.CheckWarning, CheckWarning(RESIDENT_ID, kind), CheckWarningDZIO, CheckWarningPS_TO_PEREOF, run after
+-- FrmMain loads, after Обновить and after each list loads). Written from the callers in 005_VELVATIX/src.
+-- Each takes @USER_ID (the user whose participants are looked at), @RESIDENT_ID and @PS_ID (0/NULL = all) and
+-- @DAYS_FOR_WARN (the warning days of Сервис / Настройка); the callers count the rows.
+-- A document warns while it is not yet presented to the bank (D_PRED_BANK NULL) and its term of presentation
+-- (DATE_CHECK, as the list forms' grids give it) falls between today and today + @DAYS_FOR_WARN: the rows the
+-- lists' filter "с истекающим контрольным сроком" keeps. PS, DOGOVOR, PS_MOD (53_ps.sql,
+-- 50_velvatix_contracts.sql), SPR_VAL_OPR, SPR_RUB (55_certificates.sql), SPR_CONFIRM (56_pd.sql) are read as
+-- their files create them. Re-runnable: load it again at any time.
+
+DROP PROCEDURE IF EXISTS U_WARNING_117_1_3;
+DROP PROCEDURE IF EXISTS U_WARNING_258_2_4;
+DROP PROCEDURE IF EXISTS U_WARNING_258_2_7;
+DROP PROCEDURE IF EXISTS U_WARNING_117_4_10;
+DROP PROCEDURE IF EXISTS U_WARNING_DZIO;
+DROP PROCEDURE IF EXISTS U_WARNING_PS_TO_PEREOF;
+
+DELIMITER $$
+
+-- 117-И 1.3: lines of certificates of currency operations (FrmSPR_VAL_OPR), term 15 days after D_SPR.
+CREATE PROCEDURE U_WARNING_117_1_3(IN p_USER_ID VARCHAR(30), IN p_RESIDENT_ID INT, IN p_PS_ID INT,
+  IN p_DAYS_FOR_WARN INT)
+BEGIN
+  SELECT v.RESIDENT_ID, v.SPR_ID, v.NPP, v.PS_ID, s.N_PS, v.D_SPR, DATE(DATE_ADD(v.D_SPR, INTERVAL 15 DAY)) AS DATE_CHECK
+    FROM SPR_VAL_OPR v
+    JOIN U_USERS_RESIDENTS u ON u.RESIDENT_ID = v.RESIDENT_ID AND u.USER_ID = p_USER_ID
+    LEFT JOIN PS s ON s.RESIDENT_ID = v.RESIDENT_ID AND s.PS_ID = v.PS_ID
+   WHERE v.D_PRED_BANK IS NULL
+     AND DATE(DATE_ADD(v.D_SPR, INTERVAL 15 DAY)) BETWEEN CURDATE() AND DATE_ADD(CURDATE(), INTERVAL IFNULL(p_DAYS_FOR_WARN, 0) DAY)
+     AND (IFNULL(p_RESIDENT_ID, 0) = 0 OR v.RESIDENT_ID = p_RESIDENT_ID)
+     AND (IFNULL(p_PS_ID, 0) = 0 OR v.PS_ID = p_PS_ID)
+   ORDER BY DATE_CHECK, v.RESIDENT_ID, v.SPR_ID, v.NPP;
+END$$
+
+-- 258-П 2.4: supporting documents (FrmPD, FrmSPR_CONFIRM), term the 15th day of the month after D_DOC's month.
+CREATE PROCEDURE U_WARNING_258_2_4(IN p_USER_ID VARCHAR(30), IN p_RESIDENT_ID INT, IN p_PS_ID INT,
+  IN p_DAYS_FOR_WARN INT)
+BEGIN
+  SELECT c.RESIDENT_ID, c.PD_ID, c.SPR_ID, c.PS_ID, s.N_PS, c.KODD, c.D_DOC,
+         DATE(DATE_ADD(LAST_DAY(c.D_DOC), INTERVAL 15 DAY)) AS DATE_CHECK
+    FROM SPR_CONFIRM c
+    JOIN U_USERS_RESIDENTS u ON u.RESIDENT_ID = c.RESIDENT_ID AND u.USER_ID = p_USER_ID
+    LEFT JOIN PS s ON s.RESIDENT_ID = c.RESIDENT_ID AND s.PS_ID = c.PS_ID
+   WHERE c.D_PRED_BANK IS NULL
+     AND DATE(DATE_ADD(LAST_DAY(c.D_DOC), INTERVAL 15 DAY)) BETWEEN CURDATE() AND DATE_ADD(CURDATE(), INTERVAL IFNULL(p_DAYS_FOR_WARN, 0) DAY)
+     AND (IFNULL(p_RESIDENT_ID, 0) = 0 OR c.RESIDENT_ID = p_RESIDENT_ID)
+     AND (IFNULL(p_PS_ID, 0) = 0 OR c.PS_ID = p_PS_ID)
+   ORDER BY DATE_CHECK, c.RESIDENT_ID, c.PD_ID;
+END$$
+
+-- 258-П 2.7: lines of certificates of receipts of RF currency (FrmSPR_RUB), term 15 days after D_ZACH.
+CREATE PROCEDURE U_WARNING_258_2_7(IN p_USER_ID VARCHAR(30), IN p_RESIDENT_ID INT, IN p_PS_ID INT,
+  IN p_DAYS_FOR_WARN INT)
+BEGIN
+  SELECT r.RESIDENT_ID, r.SPR_ID, r.NPP, r.PS_ID, s.N_PS, r.D_ZACH, DATE(DATE_ADD(r.D_ZACH, INTERVAL 15 DAY)) AS DATE_CHECK
+    FROM SPR_RUB r
+    JOIN U_USERS_RESIDENTS u ON u.RESIDENT_ID = r.RESIDENT_ID AND u.USER_ID = p_USER_ID
+    LEFT JOIN PS s ON s.RESIDENT_ID = r.RESIDENT_ID AND s.PS_ID = r.PS_ID
+   WHERE r.D_PRED_BANK IS NULL
+     AND DATE(DATE_ADD(r.D_ZACH, INTERVAL 15 DAY)) BETWEEN CURDATE() AND DATE_ADD(CURDATE(), INTERVAL IFNULL(p_DAYS_FOR_WARN, 0) DAY)
+     AND (IFNULL(p_RESIDENT_ID, 0) = 0 OR r.RESIDENT_ID = p_RESIDENT_ID)
+     AND (IFNULL(p_PS_ID, 0) = 0 OR r.PS_ID = p_PS_ID)
+   ORDER BY DATE_CHECK, r.RESIDENT_ID, r.SPR_ID, r.NPP;
+END$$
+
+-- 117-И 4.10 (after the PS list loads): re-registrations of a PS (PS_MOD) whose documents, signed on D_SIGN_PEREOF,
+-- are not yet presented to the bank (D_PRED_PEREOF NULL); term 15 days after signing.
+CREATE PROCEDURE U_WARNING_117_4_10(IN p_USER_ID VARCHAR(30), IN p_RESIDENT_ID INT, IN p_PS_ID INT,
+  IN p_DAYS_FOR_WARN INT)
+BEGIN
+  SELECT m.RESIDENT_ID, m.PS_ID, s.N_PS, m.MOD_ID, m.N_DOC_PEREOF, m.D_SIGN_PEREOF,
+         DATE(DATE_ADD(m.D_SIGN_PEREOF, INTERVAL 15 DAY)) AS DATE_CHECK
+    FROM PS_MOD m
+    JOIN PS s ON s.RESIDENT_ID = m.RESIDENT_ID AND s.PS_ID = m.PS_ID
+    JOIN U_USERS_RESIDENTS u ON u.RESIDENT_ID = m.RESIDENT_ID AND u.USER_ID = p_USER_ID
+   WHERE m.D_PRED_PEREOF IS NULL AND s.D_CLOSE IS NULL
+     AND DATE(DATE_ADD(m.D_SIGN_PEREOF, INTERVAL 15 DAY)) BETWEEN CURDATE() AND DATE_ADD(CURDATE(), INTERVAL IFNULL(p_DAYS_FOR_WARN, 0) DAY)
+     AND (IFNULL(p_RESIDENT_ID, 0) = 0 OR m.RESIDENT_ID = p_RESIDENT_ID)
+     AND (IFNULL(p_PS_ID, 0) = 0 OR m.PS_ID = p_PS_ID)
+   ORDER BY DATE_CHECK, m.RESIDENT_ID, m.PS_ID, m.MOD_ID;
+END$$
+
+-- FrmMain.CheckWarningDZIO: open PS (not projects) whose date of completing the obligations (the contract's D_END,
+-- else the PS's own) falls within p_DAYS_FOR_WARN days from today or has passed.
+CREATE PROCEDURE U_WARNING_DZIO(IN p_USER_ID VARCHAR(30), IN p_RESIDENT_ID INT, IN p_PS_ID INT, IN p_DAYS_FOR_WARN INT)
+BEGIN
+  SELECT s.RESIDENT_ID, s.PS_ID, s.N_PS, COALESCE(d.N_KONTR, s.N_KONTR) AS N_KONTR,
+         COALESCE(d.D_KONTR, s.D_KONTR) AS D_KONTR, COALESCE(d.D_END, s.D_END) AS D_END
+    FROM PS s
+    LEFT JOIN DOGOVOR d ON d.RESIDENT_ID = s.RESIDENT_ID AND d.DOG_ID = s.DOG_ID AND d.DOG_NPP = s.DOG_NPP
+    JOIN U_USERS_RESIDENTS u ON u.RESIDENT_ID = s.RESIDENT_ID AND u.USER_ID = p_USER_ID
+   WHERE s.D_CLOSE IS NULL AND s.PRIZ_PROJECT IS NULL AND COALESCE(d.D_END, s.D_END) IS NOT NULL
+     AND COALESCE(d.D_END, s.D_END) <= DATE_ADD(CURDATE(), INTERVAL IFNULL(p_DAYS_FOR_WARN, 0) DAY)
+     AND (IFNULL(p_RESIDENT_ID, 0) = 0 OR s.RESIDENT_ID = p_RESIDENT_ID)
+     AND (IFNULL(p_PS_ID, 0) = 0 OR s.PS_ID = p_PS_ID)
+   ORDER BY D_END, s.RESIDENT_ID, s.PS_ID;
+END$$
+
+-- FrmMain.CheckWarningPS_TO_PEREOF: open PS drawn up under a contract that has a later supplement than the one
+-- the PS holds, i.e. PS whose terms changed and must be re-registered.
+CREATE PROCEDURE U_WARNING_PS_TO_PEREOF(IN p_USER_ID VARCHAR(30), IN p_RESIDENT_ID INT, IN p_PS_ID INT,
+  IN p_DAYS_FOR_WARN INT)
+BEGIN
+  SELECT s.RESIDENT_ID, s.PS_ID, s.N_PS, s.DOG_ID, s.DOG_NPP, MAX(d.DOG_NPP) AS DOG_NPP_LAST
+    FROM PS s
+    JOIN DOGOVOR d ON d.RESIDENT_ID = s.RESIDENT_ID AND d.DOG_ID = s.DOG_ID AND d.DOG_NPP > s.DOG_NPP
+    JOIN U_USERS_RESIDENTS u ON u.RESIDENT_ID = s.RESIDENT_ID AND u.USER_ID = p_USER_ID
+   WHERE s.D_CLOSE IS NULL
+     AND (IFNULL(p_RESIDENT_ID, 0) = 0 OR s.RESIDENT_ID = p_RESIDENT_ID)
+     AND (IFNULL(p_PS_ID, 0) = 0 OR s.PS_ID = p_PS_ID)
+   GROUP BY s.RESIDENT_ID, s.PS_ID, s.N_PS, s.DOG_ID, s.DOG_NPP;
+END$$
+
+DELIMITER ;
