@@ -2,7 +2,7 @@
 # Starts or stops what the programs need on this machine: MariaDB (data in run/mysql, 127.0.0.1:13306),
 # the SQL Server stand-in (out/SqlServerStandIn.exe, 127.0.0.1:14330), the DailyInfo stand-in when it is built,
 # and the settings folders run/windows (WINDIR, SELNEZO.INI) and run/home (HOME, SELNEZO.SET).
-# Usage: scripts/services.sh start|stop   (db/*.sql are loaded into a fresh data folder only: to load them
+# Usage: scripts/services.sh start|stop|reset   (db/*.sql are loaded into a fresh data folder only: to load them
 # anew, stop, remove run/mysql, start; stop also ends the Xvfb that scripts/run.sh started)
 set -e
 export PATH="$PATH:/usr/sbin:/sbin"
@@ -73,8 +73,16 @@ stop() {
   fi
 }
 
+# A fresh database VK from db/*.sql on the running server (the logins stay: their CREATE USER lines fail quietly).
+reset() {
+  "${MYSQL[@]}" -e "DROP DATABASE IF EXISTS VK; CREATE DATABASE VK CHARACTER SET utf8mb4 COLLATE utf8mb4_general_ci;"
+  for f in "$ROOT"/db/*.sql; do "${MYSQL[@]}" --force VK <"$f" 2>/dev/null; done
+  return 0
+}
+
 case "$1" in
   start) start ;;
   stop) stop ;;
-  *) echo "usage: $0 start|stop" >&2; exit 2 ;;
+  reset) reset ;;
+  *) echo "usage: $0 start|stop|reset" >&2; exit 2 ;;
 esac

@@ -16,9 +16,11 @@ cp "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/n
 sed -i 's|<runtime>|<runtime><legacyUnhandledExceptionPolicy enabled="1"/>|' run/xunit/xunit.console.exe.config
 RUNNER="$PWD/run/xunit/xunit.console.exe"
 export WINDIR="$PWD/run/windows" HOME="$PWD/run/home" MONO_IOMAP=all
-# One runner a test class, so that a class whose process dies fails alone (counted as one failed test).
+# One runner a test class, on a fresh database, so that a class whose process dies fails alone (counted as one
+# failed test) and no class sees the rows another left.
 rm -f run/tests-*.xml
 for class in $(sed -n 's/^Public Class \([A-Za-z]*Tests\)\b.*/\1/p' tests/*.vb); do
+  bash scripts/services.sh reset
   (cd out && timeout 900 mono "$RUNNER" Suite.Tests.dll -parallel none -noshadow -class "Suite.Tests.$class" \
     -xml "../run/tests-$class.xml" "$@") || [ -s "run/tests-$class.xml" ] || echo "$class: the test run ended without a result"
 done

@@ -483,7 +483,9 @@ Partial Public Class FrmRaspOplataOplata
         'Будем перезагружать содержимое всех Гридов
         '
         'Автоматическое распределенные (изменяющиеся)
-        If GridAutoRasp.CurrentRowIndex >= 0 Then
+        ' Mono's DataGrid keeps current row 0 on an empty list, so the row counts (before the reloads) decide.
+        Dim intRaspRows As Integer = GridsRaspRowCount, intNotRaspRows As Integer = GridsNotRaspRowCount
+        If intRaspRows > 0 AndAlso GridAutoRasp.CurrentRowIndex >= 0 Then
             Load_Grid_AutoRaspr(CInt(GridAutoRasp(GridAutoRasp.CurrentRowIndex, GetColNumberByName _
                 ( _
                     tsAutoR, tsAutoRColumnsCount, "RESIDENT_ID"))), _
@@ -495,7 +497,7 @@ Partial Public Class FrmRaspOplataOplata
         End If
         '
         'Ручное распределенные (изменяющиеся)
-        If GridHandRasp.CurrentRowIndex >= 0 Then
+        If intRaspRows > 0 AndAlso GridHandRasp.CurrentRowIndex >= 0 Then
             Load_Grid_HandRaspr(CInt(GridHandRasp(GridHandRasp.CurrentRowIndex, GetColNumberByName _
                 ( _
                     tsHandR, tsHandRColumnsCount, "RESIDENT_ID"))), _
@@ -507,7 +509,7 @@ Partial Public Class FrmRaspOplataOplata
         End If
         '
         'Автоматически нераспределённые
-        If GridAutoNotRasp.CurrentRowIndex >= 0 Then
+        If intNotRaspRows > 0 AndAlso GridAutoNotRasp.CurrentRowIndex >= 0 Then
             Load_Grid_AutoNotRaspr(CInt(GridAutoNotRasp(GridAutoNotRasp.CurrentRowIndex, GetColNumberByName _
                 ( _
                     tsAutoNR, tsAutoNRColumnsCount, "RESIDENT_ID"))), _
@@ -519,7 +521,7 @@ Partial Public Class FrmRaspOplataOplata
         End If
         '
         'Вручную нераспределённые
-        If GridHandNotRasp.CurrentRowIndex >= 0 Then
+        If intNotRaspRows > 0 AndAlso GridHandNotRasp.CurrentRowIndex >= 0 Then
             Load_Grid_HandNotRaspr(CInt(GridHandNotRasp(GridHandNotRasp.CurrentRowIndex, GetColNumberByName _
                 ( _
                     tsHandNR, tsHandNRColumnsCount, "RESIDENT_ID"))), _

@@ -414,22 +414,24 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
     ''' has no current row.
     ''' </summary>
     Private Sub ReLoad_AllGrids()
-        If GridAutoRasp.CurrentRowIndex >= 0 Then
+        ' Mono's DataGrid keeps current row 0 on an empty list, so the row counts (before the reloads) decide.
+        Dim intRaspRows As Integer = GridsRaspRowCount, intNotRaspRows As Integer = GridsNotRaspRowCount
+        If intRaspRows > 0 AndAlso GridAutoRasp.CurrentRowIndex >= 0 Then
             Load_Grid_AutoRaspr(CInt(GridAutoRasp.Item(GridAutoRasp.CurrentRowIndex, GetColNumberByName(tsAutoR, tsAutoRColumnsCount, "RESIDENT_ID"))), CInt(GridAutoRasp.Item(GridAutoRasp.CurrentRowIndex, GetColNumberByName(tsAutoR, tsAutoRColumnsCount, "PD_ID"))))
         Else
             Load_Grid_AutoRaspr(0, 0)
         End If
-        If GridHandRasp.CurrentRowIndex >= 0 Then
+        If intRaspRows > 0 AndAlso GridHandRasp.CurrentRowIndex >= 0 Then
             Load_Grid_HandRaspr(CInt(GridHandRasp.Item(GridHandRasp.CurrentRowIndex, GetColNumberByName(tsHandR, tsHandRColumnsCount, "RESIDENT_ID"))), CInt(GridHandRasp.Item(GridHandRasp.CurrentRowIndex, GetColNumberByName(tsHandR, tsHandRColumnsCount, "PD_ID"))))
         Else
             Load_Grid_HandRaspr(0, 0)
         End If
-        If GridAutoNotRasp.CurrentRowIndex >= 0 Then
+        If intNotRaspRows > 0 AndAlso GridAutoNotRasp.CurrentRowIndex >= 0 Then
             Load_Grid_AutoNotRaspr(CInt(GridAutoNotRasp.Item(GridAutoNotRasp.CurrentRowIndex, GetColNumberByName(tsAutoNR, tsAutoNRColumnsCount, "RESIDENT_ID"))), CInt(GridAutoNotRasp.Item(GridAutoNotRasp.CurrentRowIndex, GetColNumberByName(tsAutoNR, tsAutoNRColumnsCount, "PD_ID"))))
         Else
             Load_Grid_AutoNotRaspr(0, 0)
         End If
-        If GridHandNotRasp.CurrentRowIndex >= 0 Then
+        If intNotRaspRows > 0 AndAlso GridHandNotRasp.CurrentRowIndex >= 0 Then
             Load_Grid_HandNotRaspr(CInt(GridHandNotRasp.Item(GridHandNotRasp.CurrentRowIndex, GetColNumberByName(tsHandNR, tsHandNRColumnsCount, "RESIDENT_ID"))), CInt(GridHandNotRasp.Item(GridHandNotRasp.CurrentRowIndex, GetColNumberByName(tsHandNR, tsHandNRColumnsCount, "PD_ID"))))
         Else
             Load_Grid_HandNotRaspr(0, 0)

@@ -518,28 +518,30 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
 
         ' Each grid is reloaded with the RESIDENT_ID and OPL_ID of its current row. When a grid
         ' has no current row (-1), it is reloaded with 0, 0.
-        If GridAutoRasp.CurrentRowIndex >= 0 Then
+        ' Mono's DataGrid keeps current row 0 on an empty list, so the row counts (before the reloads) decide.
+        Dim intRaspRows As Integer = GridsRaspRowCount, intNotRaspRows As Integer = GridsNotRaspRowCount
+        If intRaspRows > 0 AndAlso GridAutoRasp.CurrentRowIndex >= 0 Then
             Load_Grid_AutoRaspr(CInt(GridAutoRasp(GridAutoRasp.CurrentRowIndex, TSGrids.GetColNumberByName(tsAutoR, tsAutoRColumnsCount, "RESIDENT_ID"))), _
                                 CInt(GridAutoRasp(GridAutoRasp.CurrentRowIndex, TSGrids.GetColNumberByName(tsAutoR, tsAutoRColumnsCount, "OPL_ID"))))
         Else
             Load_Grid_AutoRaspr(0, 0)
         End If
 
-        If GridHandRasp.CurrentRowIndex >= 0 Then
+        If intRaspRows > 0 AndAlso GridHandRasp.CurrentRowIndex >= 0 Then
             Load_Grid_HandRaspr(CInt(GridHandRasp(GridHandRasp.CurrentRowIndex, TSGrids.GetColNumberByName(tsHandR, tsHandRColumnsCount, "RESIDENT_ID"))), _
                                     CInt(GridHandRasp(GridHandRasp.CurrentRowIndex, TSGrids.GetColNumberByName(tsHandR, tsHandRColumnsCount, "OPL_ID"))))
         Else
             Load_Grid_HandRaspr(0, 0)
         End If
 
-        If GridAutoNotRasp.CurrentRowIndex >= 0 Then
+        If intNotRaspRows > 0 AndAlso GridAutoNotRasp.CurrentRowIndex >= 0 Then
             Load_Grid_AutoNotRaspr(CInt(GridAutoNotRasp(GridAutoNotRasp.CurrentRowIndex, TSGrids.GetColNumberByName(tsAutoNR, tsAutoNRColumnsCount, "RESIDENT_ID"))), _
                                     CInt(GridAutoNotRasp(GridAutoNotRasp.CurrentRowIndex, TSGrids.GetColNumberByName(tsAutoNR, tsAutoNRColumnsCount, "OPL_ID"))))
         Else
             Load_Grid_AutoNotRaspr(0, 0)
         End If
 
-        If GridHandNotRasp.CurrentRowIndex >= 0 Then
+        If intNotRaspRows > 0 AndAlso GridHandNotRasp.CurrentRowIndex >= 0 Then
             Load_Grid_HandNotRaspr(CInt(GridHandNotRasp(GridHandNotRasp.CurrentRowIndex, TSGrids.GetColNumberByName(tsHandNR, tsHandNRColumnsCount, "RESIDENT_ID"))), _
                                     CInt(GridHandNotRasp(GridHandNotRasp.CurrentRowIndex, TSGrids.GetColNumberByName(tsHandNR, tsHandNRColumnsCount, "OPL_ID"))))
         Else

@@ -1371,7 +1371,7 @@ Module REFRESH
 
         If FrmDOGOVOR.intStateFrm = FrmDOGOVOR.StForm_List _
         Or FrmDOGOVOR.intStateFrm = FrmDOGOVOR.StForm_List_choose Then
-            If FrmDOGOVOR.FGrid.CurrentRowIndex >= 0 Then
+            If FrmDOGOVOR.FGrid.CurrentRowIndex >= 0 And FrmDOGOVOR.intFGridRowCount > 0 Then
                 CurDOGOVOR_ID = FrmDOGOVOR.FGrid.Item( _
                 FrmDOGOVOR.FGrid.CurrentRowIndex _
                 , TSGrids.GetColNumberByName(FrmDOGOVOR.FTS, FrmDOGOVOR.FTSColumnsCount, "DOG_ID") + 0 _
@@ -1395,7 +1395,7 @@ Module REFRESH
 
         If FrmDOGOVOR.intStateFrm = FrmDOGOVOR.StForm_List _
         Or FrmDOGOVOR.intStateFrm = FrmDOGOVOR.StForm_List_choose Then
-            If FrmDOGOVOR.FGrid.CurrentRowIndex >= 0 Then
+            If FrmDOGOVOR.FGrid.CurrentRowIndex >= 0 And FrmDOGOVOR.intFGridRowCount > 0 Then
                 CurDOGOVOR_NPP = FrmDOGOVOR.FGrid.Item( _
                 FrmDOGOVOR.FGrid.CurrentRowIndex _
                 , TSGrids.GetColNumberByName(FrmDOGOVOR.FTS, FrmDOGOVOR.FTSColumnsCount, "DOG_NPP") + 0 _
@@ -1419,7 +1419,7 @@ Module REFRESH
 
         If FrmOBESPECH.intStateFrm = FrmOBESPECH.StForm_List _
         Or FrmOBESPECH.intStateFrm = FrmOBESPECH.StForm_List_choose Then
-            If FrmOBESPECH.FGrid.CurrentRowIndex >= 0 Then
+            If FrmOBESPECH.FGrid.CurrentRowIndex >= 0 And FrmOBESPECH.intFGridRowCount > 0 Then
                 CurOBESPECH_ID = FrmOBESPECH.FGrid.Item( _
                 FrmOBESPECH.FGrid.CurrentRowIndex _
                 , TSGrids.GetColNumberByName(FrmOBESPECH.FTS, FrmOBESPECH.FTSColumnsCount, "OB_ID") + 0 _
@@ -1443,7 +1443,7 @@ Module REFRESH
 
         If FrmOBESPECH.intStateFrm = FrmOBESPECH.StForm_List _
         Or FrmOBESPECH.intStateFrm = FrmOBESPECH.StForm_List_choose Then
-            If FrmOBESPECH.FGrid.CurrentRowIndex >= 0 Then
+            If FrmOBESPECH.FGrid.CurrentRowIndex >= 0 And FrmOBESPECH.intFGridRowCount > 0 Then
                 CurOBESPECH_PS_ID = FrmOBESPECH.FGrid.Item( _
                 FrmOBESPECH.FGrid.CurrentRowIndex _
                 , TSGrids.GetColNumberByName(FrmOBESPECH.FTS, FrmOBESPECH.FTSColumnsCount, "PS_ID") + 0 _
@@ -1467,7 +1467,7 @@ Module REFRESH
 
         If FrmKREDIT.intStateFrm = FrmKREDIT.StForm_List _
         Or FrmKREDIT.intStateFrm = FrmKREDIT.StForm_List_choose Then
-            If FrmKREDIT.FGrid.CurrentRowIndex >= 0 Then
+            If FrmKREDIT.FGrid.CurrentRowIndex >= 0 And FrmKREDIT.intFGridRowCount > 0 Then
                 CurKREDIT_ID = FrmKREDIT.FGrid.Item( _
                 FrmKREDIT.FGrid.CurrentRowIndex _
                 , TSGrids.GetColNumberByName(FrmKREDIT.FTS, FrmKREDIT.FTSColumnsCount, "KR_ID") + 0 _
@@ -1491,7 +1491,7 @@ Module REFRESH
 
         If FrmKREDIT.intStateFrm = FrmKREDIT.StForm_List _
         Or FrmKREDIT.intStateFrm = FrmKREDIT.StForm_List_choose Then
-            If FrmKREDIT.FGrid.CurrentRowIndex >= 0 Then
+            If FrmKREDIT.FGrid.CurrentRowIndex >= 0 And FrmKREDIT.intFGridRowCount > 0 Then
                 CurKREDIT_PS_ID = FrmKREDIT.FGrid.Item( _
                 FrmKREDIT.FGrid.CurrentRowIndex _
                 , TSGrids.GetColNumberByName(FrmKREDIT.FTS, FrmKREDIT.FTSColumnsCount, "PS_ID") + 0 _
@@ -1515,7 +1515,7 @@ Module REFRESH
 
         If FrmISPOLNEN.intStateFrm = FrmISPOLNEN.StForm_List _
         Or FrmISPOLNEN.intStateFrm = FrmISPOLNEN.StForm_List_choose Then
-            If FrmISPOLNEN.FGrid.CurrentRowIndex >= 0 Then
+            If FrmISPOLNEN.FGrid.CurrentRowIndex >= 0 And FrmISPOLNEN.intFGridRowCount > 0 Then
                 CurISPOLNEN_ID = FrmISPOLNEN.FGrid.Item( _
                  FrmISPOLNEN.FGrid.CurrentRowIndex _
                  , TSGrids.GetColNumberByName(FrmISPOLNEN.FTS, FrmISPOLNEN.FTSColumnsCount, "IS_ID") + 0 _
@@ -1539,7 +1539,7 @@ Module REFRESH
 
         If FrmISPOLNEN.intStateFrm = FrmISPOLNEN.StForm_List _
         Or FrmISPOLNEN.intStateFrm = FrmISPOLNEN.StForm_List_choose Then
-            If FrmISPOLNEN.FGrid.CurrentRowIndex >= 0 Then
+            If FrmISPOLNEN.FGrid.CurrentRowIndex >= 0 And FrmISPOLNEN.intFGridRowCount > 0 Then
                 CurISPOLNEN_PS_ID = FrmISPOLNEN.FGrid.Item( _
                 FrmISPOLNEN.FGrid.CurrentRowIndex _
                 , TSGrids.GetColNumberByName(FrmISPOLNEN.FTS, FrmISPOLNEN.FTSColumnsCount, "PS_ID") + 0 _
@@ -2081,7 +2081,7 @@ Module REFRESH
         '       - False - при прочем договоре (счете)
         Dim Is_Contract As Boolean
 
-        If FrmDOGOVOR.FGrid.CurrentRowIndex >= 0 Then
+        If FrmDOGOVOR.FGrid.CurrentRowIndex >= 0 And FrmDOGOVOR.intFGridRowCount > 0 Then
             Dim STPS As String = ""
             STPS = FrmDOGOVOR.FGrid.Item(FrmDOGOVOR.FGrid.CurrentRowIndex, TSGrids.GetColNumberByName(FrmDOGOVOR.FTS, FrmDOGOVOR.FTSColumnsCount, "VID_KONTR")).ToString
 
@@ -2116,7 +2116,7 @@ Module REFRESH
         '       - False - при прочем договоре (счете)
         Dim Is_ContractZ As Boolean
 
-        If FrmDOGOVOR.FGrid.CurrentRowIndex >= 0 Then
+        If FrmDOGOVOR.FGrid.CurrentRowIndex >= 0 And FrmDOGOVOR.intFGridRowCount > 0 Then
             Dim STPS As String = ""
             STPS = FrmDOGOVOR.FGrid.Item(FrmDOGOVOR.FGrid.CurrentRowIndex, TSGrids.GetColNumberByName(FrmDOGOVOR.FTS, FrmDOGOVOR.FTSColumnsCount, "VID_KONTR")).ToString
 
