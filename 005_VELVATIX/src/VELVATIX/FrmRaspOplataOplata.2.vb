@@ -12,6 +12,8 @@ Partial Public Class FrmRaspOplataOplata
 
     Private Sub FrmRaspOplataOplata_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
+        ' Mono shows no page when the selected one goes: the first real page is selected before.
+        TabControl1.SelectedTab = TabPageAuto
         TabPageNull.Dispose() ' удаляем пустую страницу-заглушку;
 
         ''Если на форму зашли по F5 на форме Выписки или Платежей;

@@ -274,7 +274,8 @@ Namespace VELVATIX
                 End If
 
                 'задаём полученную таблицу стилей
-                GridAutoRasp.TableStyles.Add(tsAutoR)
+                ' Mono's DataGrid refuses the same style added again on a reload.
+                If Not GridAutoRasp.TableStyles.Contains(tsAutoR) Then GridAutoRasp.TableStyles.Add(tsAutoR)
 
                 ' This runs after the data and the style are set, so positioning works on the rows
                 ' just loaded, using the parameter values rather than the saved fields.

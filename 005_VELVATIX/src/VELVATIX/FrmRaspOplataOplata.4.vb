@@ -350,7 +350,8 @@ Partial Public Class FrmRaspOplataOplata
             End If
 
             ' Runs on every load, while the style itself is built only on the first load.
-            GridAutoNotRasp.TableStyles.Add(tsAutoNR)
+            ' Mono's DataGrid refuses the same style added again on a reload.
+            If Not GridAutoNotRasp.TableStyles.Contains(tsAutoNR) Then GridAutoNotRasp.TableStyles.Add(tsAutoNR)
 
             PosInGrid2(GridAutoNotRasp, GridsNotRaspRowCount, _
                        tsAutoNR, tsAutoNRColumnsCount, _

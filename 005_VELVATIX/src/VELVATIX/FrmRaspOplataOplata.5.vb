@@ -227,7 +227,8 @@ Partial Public Class FrmRaspOplataOplata
                 Next
             End If
 
-            GridHandRasp.TableStyles.Add(tsHandR)
+            ' Mono's DataGrid refuses the same style added again on a reload.
+            If Not GridHandRasp.TableStyles.Contains(tsHandR) Then GridHandRasp.TableStyles.Add(tsHandR)
             ' Receives the names of the hidden key columns together with the parameter values to
             ' match.
             Call PosInGrid2(GridHandRasp, GridsRaspRowCount, _

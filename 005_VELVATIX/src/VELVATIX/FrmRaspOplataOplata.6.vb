@@ -269,7 +269,8 @@ Partial Public Class FrmRaspOplataOplata
             End If
             ' After the style is attached, the grid is positioned on the row matching both
             ' RESIDENT_ID and OPL_ID.
-            GridHandNotRasp.TableStyles.Add(tsHandNR)
+            ' Mono's DataGrid refuses the same style added again on a reload.
+            If Not GridHandNotRasp.TableStyles.Contains(tsHandNR) Then GridHandNotRasp.TableStyles.Add(tsHandNR)
             PosInGrid2(GridHandNotRasp, GridsNotRaspRowCount, tsHandNR, tsHandNRColumnsCount, _
                        "RESIDENT_ID", pRESIDENT_ID, "OPL_ID", pOPL_ID)
 

@@ -7,6 +7,8 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
 
     Private Sub FrmRaspOplataSPR_CONFIRM_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Disposing the tab page also removes it from its tab control, so it never shows.
+        ' Mono shows no page when the selected one goes: the first real page is selected before.
+        TabControl1.SelectedTab = TabPageAuto
         TabPageNull.Dispose()
 
         ' The shared resident ID must be set before the form is shown. A value of 0 or less closes

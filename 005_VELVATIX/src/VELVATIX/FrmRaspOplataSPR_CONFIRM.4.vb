@@ -277,7 +277,8 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
                     Next
                 End If
                 ' Runs on every load, not only when the style was just built.
-                GridAutoRasp.TableStyles.Add(tsAutoR)
+                ' Mono's DataGrid refuses the same style added again on a reload.
+                If Not GridAutoRasp.TableStyles.Contains(tsAutoR) Then GridAutoRasp.TableStyles.Add(tsAutoR)
                 ' Receives the row count and styled-column count worked out above, plus two pairs
                 ' of column name and value.
                 PosInGrid2(GridAutoRasp, GridsRaspRowCount, tsAutoR, tsAutoRColumnsCount, "RESIDENT_ID", pRESIDENT_ID, "PD_ID", pPD_ID)

@@ -321,7 +321,8 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
 
             ' The style is attached after DataSource and DataMember are set, so the mapping to
             ' U_SPR_CONFIRM applies to the bound table.
-            Me.GridAutoNotRasp.TableStyles.Add(tsAutoNR)
+            ' Mono's DataGrid refuses the same style added again on a reload.
+            If Not Me.GridAutoNotRasp.TableStyles.Contains(tsAutoNR) Then Me.GridAutoNotRasp.TableStyles.Add(tsAutoNR)
             PosInGrid2(Me.GridAutoNotRasp, Me.GridsNotRaspRowCount, _
                             tsAutoNR, _
                             Me.tsAutoNRColumnsCount, _

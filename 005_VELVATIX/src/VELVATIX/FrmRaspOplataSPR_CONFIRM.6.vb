@@ -227,7 +227,8 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
             End If
             ' The style is attached after the data is bound, so the grid maps it to the
             ' "U_SPR_CONFIRM" member set just above.
-            GridHandRasp.TableStyles.Add(tsHandR)
+            ' Mono's DataGrid refuses the same style added again on a reload.
+            If Not GridHandRasp.TableStyles.Contains(tsHandR) Then GridHandRasp.TableStyles.Add(tsHandR)
             ' Runs after the style is attached, because the key columns are found through tsHandR
             ' and tsHandRColumnsCount.
             PosInGrid2(GridHandRasp, GridsRaspRowCount, tsHandR, tsHandRColumnsCount, _

@@ -261,7 +261,8 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
 
             ' The style has to be attached before PosInGrid2 and GetColNumberByName look up
             ' columns through it.
-            GridHandNotRasp.TableStyles.Add(tsHandNR)
+            ' Mono's DataGrid refuses the same style added again on a reload.
+            If Not GridHandNotRasp.TableStyles.Contains(tsHandNR) Then GridHandNotRasp.TableStyles.Add(tsHandNR)
             PosInGrid2(GridHandNotRasp, GridsNotRaspRowCount, tsHandNR, tsHandNRColumnsCount, "RESIDENT_ID", pRESIDENT_ID, "PD_ID", pPD_ID)
 
             ' set Ostatok

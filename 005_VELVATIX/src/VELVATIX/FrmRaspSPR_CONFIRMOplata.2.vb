@@ -263,7 +263,8 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
                 Next
             End If
             ' The style is added after DataSource and DataMember are set.
-            GridAutoRasp.TableStyles.Add(tsAutoR)
+            ' Mono's DataGrid refuses the same style added again on a reload.
+            If Not GridAutoRasp.TableStyles.Contains(tsAutoR) Then GridAutoRasp.TableStyles.Add(tsAutoR)
             ' Hands over the row count, the styled column count and the key pairs
             ' RESIDENT_ID/pRESIDENT_ID and OPL_ID/pOPL_ID, so the requested payment row is
             ' selected.

@@ -243,7 +243,8 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
 
             ' The style is attached before positioning, so PosInGrid2 works with the styled,
             ' hidden-key layout.
-            Me.GridAutoNotRasp.TableStyles.Add(tsAutoNR)
+            ' Mono's DataGrid refuses the same style added again on a reload.
+            If Not Me.GridAutoNotRasp.TableStyles.Contains(tsAutoNR) Then Me.GridAutoNotRasp.TableStyles.Add(tsAutoNR)
             ' This passes the styled column count, not the dataset's, together with the two key
             ' column names and the values to return to.
             PosInGrid2(Me.GridAutoNotRasp, GridsNotRaspRowCount, tsAutoNR, tsAutoNRColumnsCount, "RESIDENT_ID", pRESIDENT_ID, "OPL_ID", pOPL_ID)

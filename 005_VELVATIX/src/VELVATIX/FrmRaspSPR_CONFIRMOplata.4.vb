@@ -245,7 +245,8 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
 
             End If
 
-            GridHandRasp.TableStyles.Add(tsHandR)
+            ' Mono's DataGrid refuses the same style added again on a reload.
+            If Not GridHandRasp.TableStyles.Contains(tsHandR) Then GridHandRasp.TableStyles.Add(tsHandR)
             ' Moves the current row to the one whose RESIDENT_ID and OPL_ID match the two
             ' parameters. The amount read below is taken from that row.
             PosInGrid2(GridHandRasp, GridsRaspRowCount, tsHandR, tsHandRColumnsCount, "RESIDENT_ID", pRESIDENT_ID, "OPL_ID", pOPL_ID)

@@ -244,7 +244,8 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
                 Next
             End If
             ' Runs on every load, including when the style was already built earlier.
-            Me.GridHandNotRasp.TableStyles.Add(tsHandNR)
+            ' Mono's DataGrid refuses the same style added again on a reload.
+            If Not Me.GridHandNotRasp.TableStyles.Contains(tsHandNR) Then Me.GridHandNotRasp.TableStyles.Add(tsHandNR)
 
             '------------------------------ Позиционируем курсор на записи не удаленной --------
             PosInGrid2(GridHandNotRasp, GridsNotRaspRowCount, tsHandNR, tsHandNRColumnsCount, "RESIDENT_ID", pRESIDENT_ID, "OPL_ID", pOPL_ID)

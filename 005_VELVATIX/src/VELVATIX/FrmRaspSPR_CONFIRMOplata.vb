@@ -7,6 +7,8 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
     Private Sub FrmRaspSPR_CONFIRMOplata_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         '-------------------------------------------------------------------------
+        ' Mono shows no page when the selected one goes: the first real page is selected before.
+        TabControl1.SelectedTab = TabPageAuto
         TabPageNull.Dispose()
         '-------------------------------------------------------------------------
         If RESIDENT_ID_Saved <= 0 Then

@@ -271,7 +271,8 @@ Public Class FrmSPR_CONFIRM
             FGrid.DataSource = Nothing
 
             Try
-                gConString.Open()
+                ' Load_Cmb calls this with the connection it opened still open (its combo selection).
+                If gConString.State <> ConnectionState.Open Then gConString.Open()
 
                 da = New SqlClient.SqlDataAdapter("EXECUTE U_SPR_CONFIRM_SELECT_BY_ID  @RESIDENT_ID  = @RESIDENT_ID" + _
                                                   ", @PS_ID        = @PS_ID" + _

@@ -121,9 +121,9 @@ Public Class FrmUnload_Jour
             ' 12". An empty result shows "0 / 0".
             LbCount.Text = IIf(intGridRowCount = 0, "0 / 0", (FGrid.CurrentRowIndex + 1).ToString() + " / " + intGridRowCount.ToString())
 
-            ' CurrentRowIndex is -1 when there is no current row, so the select and reposition
-            ' step is skipped.
-            If FGrid.CurrentRowIndex >= 0 Then
+            ' With no rows (Mono's grid keeps CurrentRowIndex 0 then) or no current row the select and
+            ' reposition step is skipped.
+            If intGridRowCount > 0 AndAlso FGrid.CurrentRowIndex >= 0 Then
                 FGrid.Select(FGrid.CurrentRowIndex)
                 '-- сбросить выделеные в гриде colorGraySmall (gray) записи
                 Call VELVATIX.REFRESH.PositionInGrid3_str("FrmUnload_Jour", 0, FGrid, intGridRowCount, tsGrid, tsGridColumnsCount, _
