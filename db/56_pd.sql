@@ -128,24 +128,25 @@ END$$
 -- The documents of a participant: PS_ID 0 of all its PS; SPR_ID -1 all documents, in certificates or not (FrmPD, the
 -- contract cards), 0 those in the PS's certificates, else those of that certificate (FrmSPR_CONFIRM). The columns of
 -- TSGrids' PD and SPR_CONFIRM grids and those the filters, the contract cards (DOG_ID: the document's contract, else
--- its PS's) and the print path (PRIZ_138) read.
+-- its PS's) and the print path (PRIZ_138) read: the SPR_CONFIRM grid's columns first, then the rest of the PD grid's,
+-- then the others (Mono's DataGrid lays a table style out in the table's order, and the forms look a column up among
+-- the first ones their style defines).
 DROP PROCEDURE IF EXISTS U_SPR_CONFIRM_SELECT_BY_ID$$
 CREATE PROCEDURE U_SPR_CONFIRM_SELECT_BY_ID(IN p_RESIDENT_ID INT, IN p_PS_ID INT, IN p_SPR_ID INT)
 BEGIN
   CALL SPR_CONFIRM_RASP_SUMS(p_RESIDENT_ID);
-  SELECT d.VID_KONTR AS VID_KONTR_DOG, d.N_KONTR AS N_KONTR_DOG, d.D_KONTR AS D_KONTR_DOG, pd.NAMEP AS NAMEP_DOG,
-         s.N_PS, c.SPR_ID, c.D_PRED, c.NPP, c.KODD, c.DIRECTION, c.D_DOC, c.N_GTD, c.VALP, c.SUMP, c.SUMK, c.KKURS,
-         c.KOR, c.VALK, c.`TYPE`, c.PRIZ_POST, c.D_OZHID, c.KODS, c.PRIM_VBK, c.PRIM, c.KONTR_SROK,
-         c.OT_NAME_TOV, c.OT_KOD_TNVED, c.OT_ED_IZM, c.OT_VES, c.OT_UCH_NUMBER, c.OT_OS_OTM, c.OT_PRIM,
-         c.D_PRED_BANK, c.D_ACCEPT,
+  SELECT c.PD_ID, c.SPR_ID, c.D_PRED, c.NPP, c.KODD, c.D_DOC, c.N_GTD, c.VALP, c.SUMP, c.SUMK, c.KKURS, c.KOR, c.VALK,
+         c.`TYPE`, c.PRIZ_POST, c.D_OZHID, c.KODS, c.PRIM_VBK, c.PRIM, c.DIRECTION, c.KONTR_SROK, c.OT_UCH_NUMBER,
+         c.OT_NAME_TOV, c.OT_VES, c.OT_ED_IZM, c.OT_KOD_TNVED, c.OT_OS_OTM, c.OT_PRIM, c.D_PRED_BANK, c.D_ACCEPT,
          ub.FIO AS FIO_BANK, ub.DOL AS DOL_BANK, r1.FIO AS FIO_RES_1, r1.DOL AS DOL_RES_1,
          r2.FIO AS FIO_RES_2, r2.DOL AS DOL_RES_2, c.RESIDENT_ID, b.NAMEB, b.NAMEB_S, c.PS_ID,
          IFNULL(r.SUMK_RASP, 0) AS SUMK_RASP, k.DATE_CHECK,
          IF(c.D_PRED_BANK IS NULL AND CURDATE() <= k.DATE_CHECK, DATEDIFF(k.DATE_CHECK, CURDATE()), NULL) AS DAYS_BEFORE_DATE_CHECK,
          IF(IFNULL(c.D_PRED_BANK, CURDATE()) > k.DATE_CHECK, DATEDIFF(IFNULL(c.D_PRED_BANK, CURDATE()), k.DATE_CHECK), NULL) AS DAYS_AFTER_DATE_CHECK,
-         c.D_LOAD, c.SRC_LOAD, c.SPR_ID_BANK, c.NPP_BANK, c.FLAG_READY_TO_BANK, c.D_UNLOAD, c.FILE_UNLOAD, c.PD_ID,
-         c.PR_NOT_CALC, c.GID, c.NPP_VBK, c.PRIZ_138, c.D_IZM_FOR_KOR, COALESCE(c.DOG_ID, s.DOG_ID) AS DOG_ID,
-         c.BANK_ID, b.REGNB, c.UPOLNOMB_ID, c.UPOLNOMR_ID1, c.UPOLNOMR_ID2
+         c.D_LOAD, c.SRC_LOAD, c.SPR_ID_BANK, c.NPP_BANK, c.FLAG_READY_TO_BANK, c.D_UNLOAD, c.FILE_UNLOAD,
+         c.PR_NOT_CALC, c.GID, c.NPP_VBK, d.VID_KONTR AS VID_KONTR_DOG, c.PRIZ_138, c.D_IZM_FOR_KOR,
+         d.N_KONTR AS N_KONTR_DOG, d.D_KONTR AS D_KONTR_DOG, pd.NAMEP AS NAMEP_DOG, s.N_PS,
+         COALESCE(c.DOG_ID, s.DOG_ID) AS DOG_ID, c.BANK_ID, b.REGNB, c.UPOLNOMB_ID, c.UPOLNOMR_ID1, c.UPOLNOMR_ID2
     FROM SPR_CONFIRM c
     JOIN (SELECT x.PD_ID, DATE_ADD(LAST_DAY(x.D_DOC), INTERVAL 15 DAY) AS DATE_CHECK FROM SPR_CONFIRM x
            WHERE x.RESIDENT_ID = p_RESIDENT_ID) k ON k.PD_ID = c.PD_ID

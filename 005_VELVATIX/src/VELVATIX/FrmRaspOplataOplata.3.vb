@@ -38,7 +38,8 @@ Namespace VELVATIX
                 ' This assumes the first table in the DataSet is the one just filled.
                 GridsRaspRowCount = DS_AutoRasp.Tables(0).Rows.Count
 
-                GridAutoRasp.DataSource = DS_AutoRasp
+                ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
+                If GridAutoRasp.DataSource IsNot DS_AutoRasp Then GridAutoRasp.DataSource = DS_AutoRasp
                 GridAutoRasp.DataMember = "U_OPLATA"
 
                 ' RowNumber is zero-based, hence the +1: the third of 12 rows shows "3 / 12", and

@@ -32,7 +32,8 @@ Partial Public Class FrmRaspOplataOplata
             ' Tables(0) is "U_OPLATA", the only table filled into this DataSet here.
             GridsNotRaspRowCount = DS_AutoNotRasp.Tables(0).Rows.Count
 
-            GridAutoNotRasp.DataSource = DS_AutoNotRasp
+            ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
+            If GridAutoNotRasp.DataSource IsNot DS_AutoNotRasp Then GridAutoNotRasp.DataSource = DS_AutoNotRasp
             GridAutoNotRasp.DataMember = "U_OPLATA"
 
             ' Shows the 1-based current row over the row count. For example, row index 2 of 12

@@ -33,7 +33,8 @@ Partial Public Class FrmRaspOplataOplata
             MySQLAdapter.Fill(DS_HandRasp, "U_OPLATA")
             ' The table name here, in Fill and in tsHandR.MappingName must all be "U_OPLATA", or
             ' the style is not applied.
-            GridHandRasp.DataSource = DS_HandRasp
+            ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
+            If GridHandRasp.DataSource IsNot DS_HandRasp Then GridHandRasp.DataSource = DS_HandRasp
             GridHandRasp.DataMember = "U_OPLATA"
             ' Example: with 5 rows and the cursor on row index 2, the label reads "3 / 5".
             LbCountHandRasp.Text = IIf(GridsRaspRowCount = 0, "0", CStr(GridHandRasp.CurrentCell.RowNumber + 1)) & _

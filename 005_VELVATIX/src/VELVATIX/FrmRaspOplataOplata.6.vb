@@ -25,7 +25,8 @@ Partial Public Class FrmRaspOplataOplata
 
             ' The DataMember must match the style's MappingName "U_OPLATA", or the grid ignores
             ' the style.
-            GridHandNotRasp.DataSource = DS_HandNotRasp
+            ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
+            If GridHandNotRasp.DataSource IsNot DS_HandNotRasp Then GridHandNotRasp.DataSource = DS_HandNotRasp
             GridHandNotRasp.DataMember = "U_OPLATA"
 
             ' IIf evaluates both of its branches, so CurrentCell is read even when the count is 0.

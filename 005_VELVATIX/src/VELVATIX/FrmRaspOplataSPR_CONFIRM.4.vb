@@ -32,7 +32,8 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
                 ' The count is read from the first table, so U_SPR_CONFIRM must be the first table
                 ' in DS_AutoRasp.
                 GridsRaspRowCount = DS_AutoRasp.Tables(0).Rows.Count
-                GridAutoRasp.DataSource = DS_AutoRasp
+                ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
+                If GridAutoRasp.DataSource IsNot DS_AutoRasp Then GridAutoRasp.DataSource = DS_AutoRasp
                 GridAutoRasp.DataMember = "U_SPR_CONFIRM"
 
                 ' RowNumber is zero-based, hence +1: the third of 12 rows shows "3 / 12". IIf

@@ -36,7 +36,8 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
             ' Tables(0) is taken as the U_SPR_CONFIRM table, so this DataSet is expected to hold
             ' that table first.
             Me.GridsNotRaspRowCount = DS_AutoNotRasp.Tables(0).Rows.Count
-            Me.GridAutoNotRasp.DataSource = DS_AutoNotRasp
+            ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
+            If Me.GridAutoNotRasp.DataSource IsNot DS_AutoNotRasp Then Me.GridAutoNotRasp.DataSource = DS_AutoNotRasp
             ' DataMember has to equal the table style's MappingName, or the grid ignores the style
             ' and falls back to default columns.
             Me.GridAutoNotRasp.DataMember = "U_SPR_CONFIRM"

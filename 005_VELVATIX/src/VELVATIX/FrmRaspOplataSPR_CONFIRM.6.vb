@@ -19,7 +19,8 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
             ' the previous load.
             DS_HandRasp.Clear()
             DA_HandRaspr.Fill(DS_HandRasp, "U_SPR_CONFIRM")
-            GridHandRasp.DataSource = DS_HandRasp
+            ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
+            If GridHandRasp.DataSource IsNot DS_HandRasp Then GridHandRasp.DataSource = DS_HandRasp
             GridHandRasp.DataMember = "U_SPR_CONFIRM"
             ' Shows a one-based position, e.g. the third of ten rows reads "3 / 10". With no rows
             ' it shows "0 / 0".

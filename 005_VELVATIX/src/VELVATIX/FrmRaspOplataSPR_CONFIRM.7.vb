@@ -23,7 +23,8 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
             ' this result.
             DS_HandNotRasp.Clear()
             conU_SPR_CONFIRM_SELECT_NOTRASPRED.Fill(DS_HandNotRasp, "U_SPR_CONFIRM")
-            GridHandNotRasp.DataSource = DS_HandNotRasp
+            ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
+            If GridHandNotRasp.DataSource IsNot DS_HandNotRasp Then GridHandNotRasp.DataSource = DS_HandNotRasp
             GridHandNotRasp.DataMember = "U_SPR_CONFIRM"
             '------- set Count -------
             LbCountHandNotRasp.Text = _

@@ -38,7 +38,8 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
             ' other table ahead of it.
             GridsRaspRowCount = DS_AutoRasp.Tables(0).Rows.Count
             ' Grid 
-            GridAutoRasp.DataSource = DS_AutoRasp
+            ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
+            If GridAutoRasp.DataSource IsNot DS_AutoRasp Then GridAutoRasp.DataSource = DS_AutoRasp
             ' Must equal the style's MappingName "U_OPLATA", or the grid ignores tsAutoR and shows
             ' raw columns.
             GridAutoRasp.DataMember = "U_OPLATA"

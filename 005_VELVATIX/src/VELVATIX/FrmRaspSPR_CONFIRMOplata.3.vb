@@ -17,7 +17,8 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
             ' Tables(0) is read as the "U_OPLATA" table. This holds only while the dataset
             ' contains no other table ahead of it.
             GridsNotRaspRowCount = DS_AutoNotRasp.Tables(0).Rows.Count
-            Me.GridAutoNotRasp.DataSource = DS_AutoNotRasp
+            ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
+            If Me.GridAutoNotRasp.DataSource IsNot DS_AutoNotRasp Then Me.GridAutoNotRasp.DataSource = DS_AutoNotRasp
             Me.GridAutoNotRasp.DataMember = "U_OPLATA"
             ' RowNumber is zero-based, so the first of 12 rows shows "1 / 12". An empty result
             ' shows "0 / 0".

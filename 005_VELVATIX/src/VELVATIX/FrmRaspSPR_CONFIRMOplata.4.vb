@@ -29,7 +29,8 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
             ' from stacking results. The table schema is kept.
             DS_HandRasp.Clear()
             cmd_HandRaspr.Fill(DS_HandRasp, "U_OPLATA")
-            GridHandRasp.DataSource = DS_HandRasp
+            ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
+            If GridHandRasp.DataSource IsNot DS_HandRasp Then GridHandRasp.DataSource = DS_HandRasp
             GridHandRasp.DataMember = "U_OPLATA"
 
             ' RowNumber is zero-based, so one is added. For example, RowNumber 2 with 7 rows shows

@@ -35,7 +35,8 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
             daSelDoc.Fill(DS_HandNotRasp, "U_OPLATA")
 
             ' Настроить состав колонок грида
-            Me.GridHandNotRasp.DataSource = DS_HandNotRasp
+            ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
+            If Me.GridHandNotRasp.DataSource IsNot DS_HandNotRasp Then Me.GridHandNotRasp.DataSource = DS_HandNotRasp
             ' The table name "U_OPLATA" here, in Fill and in the style's MappingName must be
             ' identical, or the grid binds to nothing or ignores the style.
             Me.GridHandNotRasp.DataMember = "U_OPLATA"
