@@ -495,6 +495,14 @@ main: BEGIN
 END$$
 
 -- ------------------------------------------------------------------ filter lists, search, reports
+-- Every kind of supporting document (CONFIRM_DOC_NAMES, 30_nsi.sql), whatever its dates: the kind lists of the report
+-- forms FrmOTCHET_SPR (certificates), FrmOTCHET_SPR_CONFIRM and FrmOTCHET_CONFIRM_DOC.
+DROP PROCEDURE IF EXISTS U_CONFIRM_DOC_SELECT$$
+CREATE PROCEDURE U_CONFIRM_DOC_SELECT()
+BEGIN
+  SELECT c.KOD, c.NAMED, c.D_BEGIN, c.D_END, c.TYPE_PS FROM CONFIRM_DOC_NAMES c ORDER BY c.KOD;
+END$$
+
 -- The values of one column over a participant's documents (PS_ID 0: all its PS), for the extended filters' lists.
 DROP PROCEDURE IF EXISTS U_SPR_CONFIRM_SELECT_FOR_EFILTR$$
 CREATE PROCEDURE U_SPR_CONFIRM_SELECT_FOR_EFILTR(IN p_RESIDENT_ID INT, IN p_PS_ID INT, IN p_NAME_COLUMN VARCHAR(30))

@@ -38,8 +38,9 @@ Namespace VELVATIX
                 ' This assumes the first table in the DataSet is the one just filled.
                 GridsRaspRowCount = DS_AutoRasp.Tables(0).Rows.Count
 
-                ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
-                If GridAutoRasp.DataSource IsNot DS_AutoRasp Then GridAutoRasp.DataSource = DS_AutoRasp
+                ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
+                ' only for a new source: the grid is bound anew straight to the table.
+                GridAutoRasp.DataSource = Nothing : GridAutoRasp.SetDataBinding(DS_AutoRasp, "U_OPLATA")
                 GridAutoRasp.DataMember = "U_OPLATA"
 
                 ' RowNumber is zero-based, hence the +1: the third of 12 rows shows "3 / 12", and
@@ -275,7 +276,7 @@ Namespace VELVATIX
                 End If
 
                 'задаём полученную таблицу стилей
-                ' Mono's DataGrid refuses the same style added again on a reload.
+                ' Mono's DataGrid refuses a style added twice: it is added on the first load only.
                 If Not GridAutoRasp.TableStyles.Contains(tsAutoR) Then GridAutoRasp.TableStyles.Add(tsAutoR)
 
                 ' This runs after the data and the style are set, so positioning works on the rows

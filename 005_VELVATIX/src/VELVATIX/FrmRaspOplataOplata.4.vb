@@ -32,8 +32,9 @@ Partial Public Class FrmRaspOplataOplata
             ' Tables(0) is "U_OPLATA", the only table filled into this DataSet here.
             GridsNotRaspRowCount = DS_AutoNotRasp.Tables(0).Rows.Count
 
-            ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
-            If GridAutoNotRasp.DataSource IsNot DS_AutoNotRasp Then GridAutoNotRasp.DataSource = DS_AutoNotRasp
+            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
+            ' only for a new source: the grid is bound anew straight to the table.
+            GridAutoNotRasp.DataSource = Nothing : GridAutoNotRasp.SetDataBinding(DS_AutoNotRasp, "U_OPLATA")
             GridAutoNotRasp.DataMember = "U_OPLATA"
 
             ' Shows the 1-based current row over the row count. For example, row index 2 of 12
@@ -351,7 +352,7 @@ Partial Public Class FrmRaspOplataOplata
             End If
 
             ' Runs on every load, while the style itself is built only on the first load.
-            ' Mono's DataGrid refuses the same style added again on a reload.
+            ' Mono's DataGrid refuses a style added twice: it is added on the first load only.
             If Not GridAutoNotRasp.TableStyles.Contains(tsAutoNR) Then GridAutoNotRasp.TableStyles.Add(tsAutoNR)
 
             PosInGrid2(GridAutoNotRasp, GridsNotRaspRowCount, _

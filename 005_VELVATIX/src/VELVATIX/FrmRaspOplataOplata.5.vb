@@ -33,8 +33,9 @@ Partial Public Class FrmRaspOplataOplata
             MySQLAdapter.Fill(DS_HandRasp, "U_OPLATA")
             ' The table name here, in Fill and in tsHandR.MappingName must all be "U_OPLATA", or
             ' the style is not applied.
-            ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
-            If GridHandRasp.DataSource IsNot DS_HandRasp Then GridHandRasp.DataSource = DS_HandRasp
+            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
+            ' only for a new source: the grid is bound anew straight to the table.
+            GridHandRasp.DataSource = Nothing : GridHandRasp.SetDataBinding(DS_HandRasp, "U_OPLATA")
             GridHandRasp.DataMember = "U_OPLATA"
             ' Example: with 5 rows and the cursor on row index 2, the label reads "3 / 5".
             LbCountHandRasp.Text = IIf(GridsRaspRowCount = 0, "0", CStr(GridHandRasp.CurrentCell.RowNumber + 1)) & _
@@ -228,7 +229,7 @@ Partial Public Class FrmRaspOplataOplata
                 Next
             End If
 
-            ' Mono's DataGrid refuses the same style added again on a reload.
+            ' Mono's DataGrid refuses a style added twice: it is added on the first load only.
             If Not GridHandRasp.TableStyles.Contains(tsHandR) Then GridHandRasp.TableStyles.Add(tsHandR)
             ' Receives the names of the hidden key columns together with the parameter values to
             ' match.

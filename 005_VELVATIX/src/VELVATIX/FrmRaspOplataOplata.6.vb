@@ -25,8 +25,9 @@ Partial Public Class FrmRaspOplataOplata
 
             ' The DataMember must match the style's MappingName "U_OPLATA", or the grid ignores
             ' the style.
-            ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
-            If GridHandNotRasp.DataSource IsNot DS_HandNotRasp Then GridHandNotRasp.DataSource = DS_HandNotRasp
+            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
+            ' only for a new source: the grid is bound anew straight to the table.
+            GridHandNotRasp.DataSource = Nothing : GridHandNotRasp.SetDataBinding(DS_HandNotRasp, "U_OPLATA")
             GridHandNotRasp.DataMember = "U_OPLATA"
 
             ' IIf evaluates both of its branches, so CurrentCell is read even when the count is 0.
@@ -270,7 +271,7 @@ Partial Public Class FrmRaspOplataOplata
             End If
             ' After the style is attached, the grid is positioned on the row matching both
             ' RESIDENT_ID and OPL_ID.
-            ' Mono's DataGrid refuses the same style added again on a reload.
+            ' Mono's DataGrid refuses a style added twice: it is added on the first load only.
             If Not GridHandNotRasp.TableStyles.Contains(tsHandNR) Then GridHandNotRasp.TableStyles.Add(tsHandNR)
             PosInGrid2(GridHandNotRasp, GridsNotRaspRowCount, tsHandNR, tsHandNRColumnsCount, _
                        "RESIDENT_ID", pRESIDENT_ID, "OPL_ID", pOPL_ID)

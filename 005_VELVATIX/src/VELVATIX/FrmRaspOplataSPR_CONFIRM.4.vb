@@ -32,8 +32,9 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
                 ' The count is read from the first table, so U_SPR_CONFIRM must be the first table
                 ' in DS_AutoRasp.
                 GridsRaspRowCount = DS_AutoRasp.Tables(0).Rows.Count
-                ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
-                If GridAutoRasp.DataSource IsNot DS_AutoRasp Then GridAutoRasp.DataSource = DS_AutoRasp
+                ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
+                ' only for a new source: the grid is bound anew straight to the table.
+                GridAutoRasp.DataSource = Nothing : GridAutoRasp.SetDataBinding(DS_AutoRasp, "U_SPR_CONFIRM")
                 GridAutoRasp.DataMember = "U_SPR_CONFIRM"
 
                 ' RowNumber is zero-based, hence +1: the third of 12 rows shows "3 / 12". IIf
@@ -278,7 +279,7 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
                     Next
                 End If
                 ' Runs on every load, not only when the style was just built.
-                ' Mono's DataGrid refuses the same style added again on a reload.
+                ' Mono's DataGrid refuses a style added twice: it is added on the first load only.
                 If Not GridAutoRasp.TableStyles.Contains(tsAutoR) Then GridAutoRasp.TableStyles.Add(tsAutoR)
                 ' Receives the row count and styled-column count worked out above, plus two pairs
                 ' of column name and value.

@@ -36,8 +36,9 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
             ' Tables(0) is taken as the U_SPR_CONFIRM table, so this DataSet is expected to hold
             ' that table first.
             Me.GridsNotRaspRowCount = DS_AutoNotRasp.Tables(0).Rows.Count
-            ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
-            If Me.GridAutoNotRasp.DataSource IsNot DS_AutoNotRasp Then Me.GridAutoNotRasp.DataSource = DS_AutoNotRasp
+            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
+            ' only for a new source: the grid is bound anew straight to the table.
+            Me.GridAutoNotRasp.DataSource = Nothing : Me.GridAutoNotRasp.SetDataBinding(DS_AutoNotRasp, "U_SPR_CONFIRM")
             ' DataMember has to equal the table style's MappingName, or the grid ignores the style
             ' and falls back to default columns.
             Me.GridAutoNotRasp.DataMember = "U_SPR_CONFIRM"
@@ -322,7 +323,7 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
 
             ' The style is attached after DataSource and DataMember are set, so the mapping to
             ' U_SPR_CONFIRM applies to the bound table.
-            ' Mono's DataGrid refuses the same style added again on a reload.
+            ' Mono's DataGrid refuses a style added twice: it is added on the first load only.
             If Not Me.GridAutoNotRasp.TableStyles.Contains(tsAutoNR) Then Me.GridAutoNotRasp.TableStyles.Add(tsAutoNR)
             PosInGrid2(Me.GridAutoNotRasp, Me.GridsNotRaspRowCount, _
                             tsAutoNR, _

@@ -19,8 +19,9 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
             ' the previous load.
             DS_HandRasp.Clear()
             DA_HandRaspr.Fill(DS_HandRasp, "U_SPR_CONFIRM")
-            ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
-            If GridHandRasp.DataSource IsNot DS_HandRasp Then GridHandRasp.DataSource = DS_HandRasp
+            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
+            ' only for a new source: the grid is bound anew straight to the table.
+            GridHandRasp.DataSource = Nothing : GridHandRasp.SetDataBinding(DS_HandRasp, "U_SPR_CONFIRM")
             GridHandRasp.DataMember = "U_SPR_CONFIRM"
             ' Shows a one-based position, e.g. the third of ten rows reads "3 / 10". With no rows
             ' it shows "0 / 0".
@@ -228,7 +229,7 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
             End If
             ' The style is attached after the data is bound, so the grid maps it to the
             ' "U_SPR_CONFIRM" member set just above.
-            ' Mono's DataGrid refuses the same style added again on a reload.
+            ' Mono's DataGrid refuses a style added twice: it is added on the first load only.
             If Not GridHandRasp.TableStyles.Contains(tsHandR) Then GridHandRasp.TableStyles.Add(tsHandR)
             ' Runs after the style is attached, because the key columns are found through tsHandR
             ' and tsHandRColumnsCount.

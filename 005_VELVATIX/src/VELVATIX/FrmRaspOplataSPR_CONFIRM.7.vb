@@ -23,8 +23,9 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
             ' this result.
             DS_HandNotRasp.Clear()
             conU_SPR_CONFIRM_SELECT_NOTRASPRED.Fill(DS_HandNotRasp, "U_SPR_CONFIRM")
-            ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
-            If GridHandNotRasp.DataSource IsNot DS_HandNotRasp Then GridHandNotRasp.DataSource = DS_HandNotRasp
+            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
+            ' only for a new source: the grid is bound anew straight to the table.
+            GridHandNotRasp.DataSource = Nothing : GridHandNotRasp.SetDataBinding(DS_HandNotRasp, "U_SPR_CONFIRM")
             GridHandNotRasp.DataMember = "U_SPR_CONFIRM"
             '------- set Count -------
             LbCountHandNotRasp.Text = _
@@ -262,7 +263,7 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
 
             ' The style has to be attached before PosInGrid2 and GetColNumberByName look up
             ' columns through it.
-            ' Mono's DataGrid refuses the same style added again on a reload.
+            ' Mono's DataGrid refuses a style added twice: it is added on the first load only.
             If Not GridHandNotRasp.TableStyles.Contains(tsHandNR) Then GridHandNotRasp.TableStyles.Add(tsHandNR)
             PosInGrid2(GridHandNotRasp, GridsNotRaspRowCount, tsHandNR, tsHandNRColumnsCount, "RESIDENT_ID", pRESIDENT_ID, "PD_ID", pPD_ID)
 

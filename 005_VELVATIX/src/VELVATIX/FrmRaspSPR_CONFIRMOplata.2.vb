@@ -38,8 +38,9 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
             ' other table ahead of it.
             GridsRaspRowCount = DS_AutoRasp.Tables(0).Rows.Count
             ' Grid 
-            ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
-            If GridAutoRasp.DataSource IsNot DS_AutoRasp Then GridAutoRasp.DataSource = DS_AutoRasp
+            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
+            ' only for a new source: the grid is bound anew straight to the table.
+            GridAutoRasp.DataSource = Nothing : GridAutoRasp.SetDataBinding(DS_AutoRasp, "U_OPLATA")
             ' Must equal the style's MappingName "U_OPLATA", or the grid ignores tsAutoR and shows
             ' raw columns.
             GridAutoRasp.DataMember = "U_OPLATA"
@@ -264,7 +265,7 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
                 Next
             End If
             ' The style is added after DataSource and DataMember are set.
-            ' Mono's DataGrid refuses the same style added again on a reload.
+            ' Mono's DataGrid refuses a style added twice: it is added on the first load only.
             If Not GridAutoRasp.TableStyles.Contains(tsAutoR) Then GridAutoRasp.TableStyles.Add(tsAutoR)
             ' Hands over the row count, the styled column count and the key pairs
             ' RESIDENT_ID/pRESIDENT_ID and OPL_ID/pOPL_ID, so the requested payment row is

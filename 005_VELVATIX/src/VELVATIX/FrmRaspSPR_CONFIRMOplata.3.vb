@@ -17,8 +17,9 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
             ' Tables(0) is read as the "U_OPLATA" table. This holds only while the dataset
             ' contains no other table ahead of it.
             GridsNotRaspRowCount = DS_AutoNotRasp.Tables(0).Rows.Count
-            ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
-            If Me.GridAutoNotRasp.DataSource IsNot DS_AutoNotRasp Then Me.GridAutoNotRasp.DataSource = DS_AutoNotRasp
+            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
+            ' only for a new source: the grid is bound anew straight to the table.
+            Me.GridAutoNotRasp.DataSource = Nothing : Me.GridAutoNotRasp.SetDataBinding(DS_AutoNotRasp, "U_OPLATA")
             Me.GridAutoNotRasp.DataMember = "U_OPLATA"
             ' RowNumber is zero-based, so the first of 12 rows shows "1 / 12". An empty result
             ' shows "0 / 0".
@@ -244,7 +245,7 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
 
             ' The style is attached before positioning, so PosInGrid2 works with the styled,
             ' hidden-key layout.
-            ' Mono's DataGrid refuses the same style added again on a reload.
+            ' Mono's DataGrid refuses a style added twice: it is added on the first load only.
             If Not Me.GridAutoNotRasp.TableStyles.Contains(tsAutoNR) Then Me.GridAutoNotRasp.TableStyles.Add(tsAutoNR)
             ' This passes the styled column count, not the dataset's, together with the two key
             ' column names and the values to return to.

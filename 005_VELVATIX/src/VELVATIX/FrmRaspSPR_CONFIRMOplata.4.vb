@@ -29,8 +29,9 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
             ' from stacking results. The table schema is kept.
             DS_HandRasp.Clear()
             cmd_HandRaspr.Fill(DS_HandRasp, "U_OPLATA")
-            ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
-            If GridHandRasp.DataSource IsNot DS_HandRasp Then GridHandRasp.DataSource = DS_HandRasp
+            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
+            ' only for a new source: the grid is bound anew straight to the table.
+            GridHandRasp.DataSource = Nothing : GridHandRasp.SetDataBinding(DS_HandRasp, "U_OPLATA")
             GridHandRasp.DataMember = "U_OPLATA"
 
             ' RowNumber is zero-based, so one is added. For example, RowNumber 2 with 7 rows shows
@@ -246,7 +247,7 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
 
             End If
 
-            ' Mono's DataGrid refuses the same style added again on a reload.
+            ' Mono's DataGrid refuses a style added twice: it is added on the first load only.
             If Not GridHandRasp.TableStyles.Contains(tsHandR) Then GridHandRasp.TableStyles.Add(tsHandR)
             ' Moves the current row to the one whose RESIDENT_ID and OPL_ID match the two
             ' parameters. The amount read below is taken from that row.

@@ -35,8 +35,9 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
             daSelDoc.Fill(DS_HandNotRasp, "U_OPLATA")
 
             ' Настроить состав колонок грида
-            ' Mono's DataGrid drops the columns of its table style when the source is set again; the rows follow the DataSet.
-            If Me.GridHandNotRasp.DataSource IsNot DS_HandNotRasp Then Me.GridHandNotRasp.DataSource = DS_HandNotRasp
+            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
+            ' only for a new source: the grid is bound anew straight to the table.
+            Me.GridHandNotRasp.DataSource = Nothing : Me.GridHandNotRasp.SetDataBinding(DS_HandNotRasp, "U_OPLATA")
             ' The table name "U_OPLATA" here, in Fill and in the style's MappingName must be
             ' identical, or the grid binds to nothing or ignores the style.
             Me.GridHandNotRasp.DataMember = "U_OPLATA"
@@ -245,7 +246,7 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
                 Next
             End If
             ' Runs on every load, including when the style was already built earlier.
-            ' Mono's DataGrid refuses the same style added again on a reload.
+            ' Mono's DataGrid refuses a style added twice: it is added on the first load only.
             If Not Me.GridHandNotRasp.TableStyles.Contains(tsHandNR) Then Me.GridHandNotRasp.TableStyles.Add(tsHandNR)
 
             '------------------------------ Позиционируем курсор на записи не удаленной --------
