@@ -583,14 +583,15 @@ BEGIN
 END$$
 
 -- FrmStreamPrintPSandVBK: PS to print in a row. p_TYPE kind ('' / NULL = all), number and date ranges,
--- p_TYPE_CLOSE NULL all, 1 closed only, 2 open only. MARK starts unticked.
+-- p_TYPE_CLOSE NULL all, 1 closed only, 2 open only. MARK starts unticked; it is the third column, where the
+-- form's "select all" buttons tick it (column 2 of the grid).
 DROP PROCEDURE IF EXISTS U_PS_LIST_PRINT$$
 CREATE PROCEDURE U_PS_LIST_PRINT(IN p_USER_ID VARCHAR(30), IN p_RESIDENT_ID INT, IN p_BANK_ID INT, IN p_TYPE VARCHAR(2),
   IN p_N_PS_BEG VARCHAR(8), IN p_N_PS_END VARCHAR(8), IN p_D_KONTR_BEG DATETIME, IN p_D_KONTR_END DATETIME,
   IN p_D_CLOSE_BEG DATETIME, IN p_D_CLOSE_END DATETIME, IN p_TYPE_CLOSE INT)
 BEGIN
   DECLARE v_mark BOOLEAN DEFAULT FALSE;
-  SELECT v_mark AS MARK, s.RESIDENT_ID, s.PS_ID, s.N_PS, s.N_KONTR, s.D_KONTR, s.KVALK, s.SUMK, s.D_CLOSE, s.BANK_ID,
+  SELECT s.RESIDENT_ID, s.PS_ID, v_mark AS MARK, s.N_PS, s.N_KONTR, s.D_KONTR, s.KVALK, s.SUMK, s.D_CLOSE, s.BANK_ID,
          b.REGNB, s.INN
     FROM PS s JOIN U_USERS_RESIDENTS u ON u.RESIDENT_ID = s.RESIDENT_ID AND u.USER_ID = p_USER_ID
     LEFT JOIN BANKS b ON b.BANK_ID = s.BANK_ID

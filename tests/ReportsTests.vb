@@ -8,38 +8,14 @@ Imports System.Reflection
 ''' The user is USER1 of db/00_base.sql, logged on as FrmPassword does, without its window.
 ''' </summary>
 Public Class ReportsTests
-    Private Shared ReadOnly App As Assembly = GetType(VELVATIX.FrmReportViewer).Assembly
     Private Shared started As Boolean
 
     Public Sub New()
         If Not started Then
-            SetGlobal("gCCFEAINIFileName", CStr(Run("VELVATIX.INIFILES", "WindowsDirectory")) & "\SELNEZO.INI")
-            SetGlobal("gAppUserName", "USER1")
-            SetGlobal("gAppUserPassword", "user1")
-            Assert.Equal(0, CInt(Run("Common", "ReadCCFEAINI")))
-            Assert.Equal(0, CInt(Run("Common", "CheckSecurity")))
-            Run("Common", "MakeConnectionString")
+            Logon("USER1", "user1")
             started = True
         End If
     End Sub
-
-    ' The program's modules are not public: their members are reached by name.
-    Private Shared Function Run(moduleName As String, method As String) As Object
-        Return App.GetType(moduleName, True).GetMethod(method).Invoke(Nothing, Nothing)
-    End Function
-
-    Private Shared Sub SetGlobal(name As String, value As Object)
-        App.GetType("GLOBAL", True).GetField(name).SetValue(Nothing, value)
-    End Sub
-
-    Private Shared Function Find(Of T As Control)(form As Form, name As String) As T
-        Return CType(form.Controls.Find(name, True)(0), T)
-    End Function
-
-    ' What the report window with this caption shows.
-    Private Shared Function ReportWindow(caption As String) As Form
-        Return Application.OpenForms.Cast(Of Form)().Last(Function(f) TypeOf f Is VELVATIX.FrmReportViewer AndAlso f.Text = caption)
-    End Function
 
     <Fact>
     Public Sub ListOfBanksMenuShowsTheBanksReport()

@@ -13,66 +13,24 @@ Imports System.Reflection
 ''' after a passed check.
 ''' </summary>
 Public Class VelvatixCertificatesTests
-    Private Shared ReadOnly App As Assembly = GetType(VELVATIX.FrmMain).Assembly
     Private Shared main As VELVATIX.FrmMain
     Private Shared ReadOnly Today As String = Format(Date.Now, "dd.MM.yyyy")
 
     Public Sub New()
         If main Is Nothing Then
-            SetGlobal("gCCFEAINIFileName", CStr(Run("VELVATIX.INIFILES", "WindowsDirectory")) & "\SELNEZO.INI")
             ' The settings file is this run's own (a child run of ExitKeepsPrintSettings is handed the parent's).
             Dim setFile As String = Environment.GetEnvironmentVariable("CERT_TESTS_SET")
             If setFile Is Nothing Then setFile = Path.Combine(Path.GetTempPath(), "velvatix_spr_" & Guid.NewGuid().ToString("N") & ".SET")
-            SetGlobal("gCCFEASETFileName", setFile)
-            SetGlobal("gAppUserName", "USER1")
-            SetGlobal("gAppUserPassword", "user1")
-            Assert.Equal(0, CInt(Run("Common", "ReadCCFEAINI")))
-            Run("Common", "ReadCCFEASET")
-            Assert.Equal(0, CInt(Run("Common", "CheckSecurity")))
-            Run("Common", "MakeConnectionString")
-            Assert.True(CBool(Run("Common", "CheckNumbersOptions")))
+            Logon("USER1", "user1", setFile, numbers:=True)
             ' The deadline warnings (Сервис -> Контроль сроков, issue 20) are the user's choice: off here.
             VELVATIX.FrmReportViewer.blnWarnAuto = False
-            main = New VELVATIX.FrmMain
-            Using New DialogAnswer()
-                main.Show()
-                Application.DoEvents()
-            End Using
+            main = ShowMain()
         End If
         SetGlobal("gUserRole", "USER")
         Using New DialogAnswer()
-            VELVATIX.FrmMain.FCmbResidents.Items.Clear()
-            VELVATIX.FrmMain.FCmbRESIDENT_ID.Items.Clear()
-            VELVATIX.FrmMain.FCmbResidents.Items.Add("ООО ""Первый экспортёр""")
-            VELVATIX.FrmMain.FCmbRESIDENT_ID.Items.Add(1)
-            VELVATIX.FrmMain.FCmbResidents.SelectedIndex = 0
-            VELVATIX.FrmMain.FCmbRESIDENT_ID.SelectedIndex = 0
+            ChooseParticipant()
         End Using
     End Sub
-
-    ' The program's modules are not public: their members are reached by name.
-    Private Shared Function Run(moduleName As String, method As String, ParamArray args() As Object) As Object
-        Return App.GetType(moduleName, True).GetMethod(method).Invoke(Nothing, args)
-    End Function
-
-    Private Shared Sub SetGlobal(name As String, value As Object)
-        App.GetType("GLOBAL", True).GetField(name).SetValue(Nothing, value)
-    End Sub
-
-    Private Shared Function GetGlobal(name As String) As Object
-        Return App.GetType("GLOBAL", True).GetField(name).GetValue(Nothing)
-    End Function
-
-    Private Shared Function Find(Of T As Control)(form As Control, name As String) As T
-        Return CType(form.Controls.Find(name, True)(0), T)
-    End Function
-
-    ' A menu item of a form (the designer's WithEvents members are properties).
-    Private Shared Function Menu(form As Form, name As String) As MenuItem
-        Dim p As PropertyInfo = form.GetType().GetProperty(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance)
-        If p IsNot Nothing Then Return CType(p.GetValue(form), MenuItem)
-        Return CType(form.GetType().GetField(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), MenuItem)
-    End Function
 
     ' An action on a dialog, run from the dialog's own message loop so that the boxes it opens are answered.
     Private Shared Function Later(ByVal act As Action(Of Form)) As Action(Of Form)
@@ -134,20 +92,6 @@ Public Class VelvatixCertificatesTests
 
     Private Shared Function Rows(grid As DataGrid) As DataView
         Return CType(grid.DataSource, DataView)
-    End Function
-
-    Private Shared Function Query(sql As String, ParamArray args() As Object) As DataTable
-        Dim cmd As New SqlCommand(sql, CType(GetGlobal("gConString"), SqlConnection))
-        For i As Integer = 0 To args.Length - 1
-            cmd.Parameters.AddWithValue("@p" & i, args(i))
-        Next
-        Dim t As New DataTable
-        Try
-            Call New SqlDataAdapter(cmd).Fill(t)
-        Finally
-            cmd.Connection.Close()
-        End Try
-        Return t
     End Function
 
     ' Fills the 138-И card for a new certificate: bank 1, its account, credited today, code 10010, 1000 USD.

@@ -13,7 +13,6 @@ Imports System.Reflection
 ''' </summary>
 Public Class VelvatixContractsTests
     Implements IDisposable
-    Private Shared ReadOnly App As Assembly = GetType(VELVATIX.FrmMain).Assembly
     ' The program reads dates and sums the Russian way (dd.MM.yyyy, decimal comma), as on its users' machines.
     Private ReadOnly culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
     Private ReadOnly separators As Object() = {CommonField("strDecimalSymbol"), CommonField("strDigitGroupingSymbol")}
@@ -26,29 +25,13 @@ Public Class VelvatixContractsTests
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
         Run("Common", "ReadRegionalOptions")   ' as VK.AppMain's CheckNumbersOptions does
         If main Is Nothing Then
-            SetGlobal("gCCFEAINIFileName", CStr(Run("VELVATIX.INIFILES", "WindowsDirectory")) & "\SELNEZO.INI")
-            SetGlobal("gCCFEASETFileName", Path.Combine(Path.GetTempPath(), "velvatix_dog_" & Guid.NewGuid().ToString("N") & ".SET"))
-            SetGlobal("gAppUserName", "USER1")
-            SetGlobal("gAppUserPassword", "user1")
-            Assert.Equal(0, CInt(Run("Common", "ReadCCFEAINI")))
-            Run("Common", "ReadCCFEASET")
-            Assert.Equal(0, CInt(Run("Common", "CheckSecurity")))
-            Run("Common", "MakeConnectionString")
+            Logon("USER1", "user1", Path.Combine(Path.GetTempPath(), "velvatix_dog_" & Guid.NewGuid().ToString("N") & ".SET"))
             ' FrmMain loads as the program shows it: its licence check refuses both participants (each refusal a
             ' message box, answered here) and it stays without a participant.
-            main = New VELVATIX.FrmMain
-            Using answer As New DialogAnswer()
-                main.Show()
-                Application.DoEvents()
-            End Using
+            main = ShowMain()
         End If
         SetGlobal("gUserRole", "USER")
-        VELVATIX.FrmMain.FCmbResidents.Items.Clear()
-        VELVATIX.FrmMain.FCmbRESIDENT_ID.Items.Clear()
-        VELVATIX.FrmMain.FCmbResidents.Items.Add("ООО ""Первый экспортёр""")
-        VELVATIX.FrmMain.FCmbRESIDENT_ID.Items.Add(1)
-        VELVATIX.FrmMain.FCmbResidents.SelectedIndex = 0
-        VELVATIX.FrmMain.FCmbRESIDENT_ID.SelectedIndex = 0
+        ChooseParticipant()
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -59,23 +42,6 @@ Public Class VelvatixContractsTests
 
     Private Shared Function CommonField(name As String) As Object
         Return GetGlobal(name)
-    End Function
-
-    ' The program's modules are not public: their members are reached by name.
-    Private Shared Function Run(moduleName As String, method As String, ParamArray args() As Object) As Object
-        Return App.GetType(moduleName, True).GetMethod(method).Invoke(Nothing, args)
-    End Function
-
-    Private Shared Sub SetGlobal(name As String, value As Object)
-        App.GetType("GLOBAL", True).GetField(name).SetValue(Nothing, value)
-    End Sub
-
-    Private Shared Function GetGlobal(name As String) As Object
-        Return App.GetType("GLOBAL", True).GetField(name).GetValue(Nothing)
-    End Function
-
-    Private Shared Function Find(Of T As Control)(form As Control, name As String) As T
-        Return CType(form.Controls.Find(name, True)(0), T)
     End Function
 
     Private Shared Function Member(owner As Object, name As String) As Object
@@ -147,20 +113,6 @@ Public Class VelvatixContractsTests
             rows = t.Rows.Cast(Of DataRow)()
         End If
         Return rows.Select(Function(r) r(name).ToString()).ToList()
-    End Function
-
-    Private Shared Function Query(sql As String, ParamArray args() As Object) As DataTable
-        Dim cmd As New SqlCommand(sql, CType(GetGlobal("gConString"), SqlConnection))
-        For i As Integer = 0 To args.Length - 1
-            cmd.Parameters.AddWithValue("@p" & i, args(i))
-        Next
-        Dim t As New DataTable
-        Try
-            Call New SqlDataAdapter(cmd).Fill(t)
-        Finally
-            cmd.Connection.Close()
-        End Try
-        Return t
     End Function
 
     Private Shared Function Unique(prefix As String) As String

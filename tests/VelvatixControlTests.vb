@@ -11,14 +11,12 @@ Imports System.Reflection
 ''' </summary>
 Public Class VelvatixControlTests
     Implements IDisposable
-    Private Shared ReadOnly App As Assembly = GetType(VELVATIX.FrmMain).Assembly
     Private Const WarnText As String = " Внимание! Есть документы с истекающим контрольным сроком"
     ' The main window's shared controls and the warning settings as they were before the test.
     Private ReadOnly saved As New Dictionary(Of FieldInfo, Object)
     Private ReadOnly main As VELVATIX.FrmMain
 
     Public Sub New()
-        SetGlobal("gCCFEAINIFileName", CStr(Run("VELVATIX.INIFILES", "WindowsDirectory")) & "\SELNEZO.INI")
         Logon("USER1", "user1")
         Sql("INSERT IGNORE INTO U_USERS (USER_ID, USER_PW, `ROLE`, `NAME`, SQL_UNAME, SQL_PW) VALUES ('USER9', 'user9', 'USER', 'Контролёр', 'USERSQL2', 'usersql2')")
         Sql("INSERT IGNORE INTO RESIDENTS (RESIDENT_ID, NAMER, INN, KEY_PRG) VALUES (9901, 'ООО ""Контроль""', '5036009901', '00000000000000000000')")
@@ -59,33 +57,6 @@ Public Class VelvatixControlTests
         Logon("USER1", "user1")
     End Sub
 
-    Private Shared Sub Logon(user As String, password As String)
-        SetGlobal("gAppUserName", user)
-        SetGlobal("gAppUserPassword", password)
-        Assert.Equal(0, CInt(Run("Common", "ReadCCFEAINI")))
-        Assert.Equal(0, CInt(Run("Common", "CheckSecurity")))
-        Run("Common", "MakeConnectionString")
-    End Sub
-
-    ' The program's modules are not public: their members are reached by name.
-    Private Shared Function Run(moduleName As String, method As String) As Object
-        Return App.GetType(moduleName, True).GetMethod(method).Invoke(Nothing, Nothing)
-    End Function
-
-    Private Shared Sub SetGlobal(name As String, value As Object)
-        App.GetType("GLOBAL", True).GetField(name).SetValue(Nothing, value)
-    End Sub
-
-    Private Shared Sub Sql(text As String)
-        Dim con As SqlClient.SqlConnection = CType(App.GetType("GLOBAL", True).GetField("gConString").GetValue(Nothing), SqlClient.SqlConnection)
-        Try
-            con.Open()
-            Call New SqlClient.SqlCommand(text, con).ExecuteNonQuery()
-        Finally
-            con.Close()
-        End Try
-    End Sub
-
     ''' <summary>Today plus n days, as SQL date text.</summary>
     Private Shared Function Day(n As Integer) As String
         Return Date.Today.AddDays(n).ToString("yyyy-MM-dd")
@@ -94,10 +65,6 @@ Public Class VelvatixControlTests
     ''' <summary>A menu item or control of the main window (its WithEvents field).</summary>
     Private Function Item(name As String) As MenuItem
         Return CType(GetType(VELVATIX.FrmMain).GetField("_" & name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(main), MenuItem)
-    End Function
-
-    Private Shared Function Find(Of T As Control)(form As Control, name As String) As T
-        Return CType(form.Controls.Find(name, True)(0), T)
     End Function
 
     ''' <summary>The listing of the last report window showing this report; the window is closed.</summary>

@@ -7,42 +7,14 @@ Imports System.Reflection
 ''' button opens it. The user is USER1 of db/00_base.sql, logged on as FrmPassword does.
 ''' </summary>
 Public Class VelvatixFormsTests
-    Private Shared ReadOnly App As Assembly = GetType(VELVATIX.FrmPodpisVBK).Assembly
     Private Shared started As Boolean
 
     Public Sub New()
         If Not started Then
-            SetGlobal("gCCFEAINIFileName", CStr(Run("VELVATIX.INIFILES", "WindowsDirectory")) & "\SELNEZO.INI")
-            SetGlobal("gAppUserName", "USER1")
-            SetGlobal("gAppUserPassword", "user1")
-            Assert.Equal(0, CInt(Run("Common", "ReadCCFEAINI")))
-            Assert.Equal(0, CInt(Run("Common", "CheckSecurity")))
-            Run("Common", "MakeConnectionString")
+            Logon("USER1", "user1")
             started = True
         End If
     End Sub
-
-    ' The program's modules are not public: their members are reached by name.
-    Private Shared Function Run(moduleName As String, method As String, ParamArray args() As Object) As Object
-        Return App.GetType(moduleName, True).GetMethod(method).Invoke(Nothing, args)
-    End Function
-
-    Private Shared Sub SetGlobal(name As String, value As Object)
-        App.GetType("GLOBAL", True).GetField(name).SetValue(Nothing, value)
-    End Sub
-
-    Private Shared Function GetGlobal(name As String) As Object
-        Return App.GetType("GLOBAL", True).GetField(name).GetValue(Nothing)
-    End Function
-
-    ' An action on a dialog run from the dialog's own message loop, so that the message boxes it opens are answered.
-    Private Shared Function Later(ByVal act As Action(Of Form)) As Action(Of Form)
-        Return Sub(f As Form) f.BeginInvoke(New MethodInvoker(Sub() act(f)))
-    End Function
-
-    Private Shared Function Find(Of T As Control)(form As Form, name As String) As T
-        Return CType(form.Controls.Find(name, True)(0), T)
-    End Function
 
     <Fact>
     Public Sub VbkSignerConfirmedBeforePrintingIsKeptInTheSetFile()

@@ -9,7 +9,6 @@ Imports System.Reflection
 ''' </summary>
 Public Class VelvatixMainTests
     Implements IDisposable
-    Private Shared ReadOnly App As Assembly = GetType(VELVATIX.FrmMain).Assembly
     ' The main window's shared controls (FCmbResidents, FStatusBar, ...) as they were before the test: its Load
     ' points them at its own controls, given back afterwards to the other tests.
     Private ReadOnly sharedControls As New Dictionary(Of FieldInfo, Object)
@@ -18,7 +17,6 @@ Public Class VelvatixMainTests
 
     Public Sub New()
         If Not started Then
-            SetGlobal("gCCFEAINIFileName", CStr(Run("VELVATIX.INIFILES", "WindowsDirectory")) & "\SELNEZO.INI")
             Logon("USER1", "user1")
             started = True
         End If
@@ -38,27 +36,7 @@ Public Class VelvatixMainTests
         Next
     End Sub
 
-    Private Shared Sub Logon(user As String, password As String)
-        SetGlobal("gAppUserName", user)
-        SetGlobal("gAppUserPassword", password)
-        Assert.Equal(0, CInt(Run("Common", "ReadCCFEAINI")))
-        Assert.Equal(0, CInt(Run("Common", "CheckSecurity")))
-        Run("Common", "MakeConnectionString")
-    End Sub
-
-    ' The program's modules and the form's handlers are not public: they are reached by name.
-    Private Shared Function Run(moduleName As String, method As String, ParamArray args() As Object) As Object
-        Return App.GetType(moduleName, True).GetMethod(method).Invoke(Nothing, args)
-    End Function
-
-    Private Shared Sub SetGlobal(name As String, value As Object)
-        App.GetType("GLOBAL", True).GetField(name).SetValue(Nothing, value)
-    End Sub
-
-    Private Shared Function GetGlobal(name As String) As Object
-        Return App.GetType("GLOBAL", True).GetField(name).GetValue(Nothing)
-    End Function
-
+    ' The form's handlers are not public: they are reached by name.
     Private Shared Function Call_(target As Object, method As String, ParamArray args() As Object) As Object
         Return target.GetType().GetMethod(method, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance Or BindingFlags.Static).Invoke(target, args)
     End Function
@@ -66,20 +44,6 @@ Public Class VelvatixMainTests
     ''' <summary>A control or menu item of the form (its WithEvents field).</summary>
     Private Shared Function Item(Of T)(form As Object, name As String) As T
         Return CType(form.GetType().GetField("_" & name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), T)
-    End Function
-
-    Private Shared Function Find(Of T As Control)(form As Form, name As String) As T
-        Return CType(form.Controls.Find(name, True)(0), T)
-    End Function
-
-    Private Shared Function Sql(text As String) As Integer
-        Dim con As SqlClient.SqlConnection = CType(GetGlobal("gConString"), SqlClient.SqlConnection)
-        Try
-            con.Open()
-            Return New SqlClient.SqlCommand(text, con).ExecuteNonQuery()
-        Finally
-            con.Close()
-        End Try
     End Function
 
     ''' <summary>

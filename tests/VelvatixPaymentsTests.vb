@@ -12,7 +12,6 @@ Imports System.Reflection
 Public Class VelvatixPaymentsTests
     Implements IDisposable
 
-    Private Shared ReadOnly App As Assembly = GetType(VELVATIX.FrmMain).Assembly
     Private Shared main As VELVATIX.FrmMain
     ' Contract PS of participant 1 (kind 1 at the 20th character), signed 10.01.2024, 1000 USD.
     Private Const PS_ID As Integer = 1601
@@ -20,20 +19,8 @@ Public Class VelvatixPaymentsTests
 
     Public Sub New()
         If main Is Nothing Then
-            SetGlobal("gCCFEAINIFileName", CStr(Run("VELVATIX.INIFILES", "WindowsDirectory")) & "\SELNEZO.INI")
-            SetGlobal("gCCFEASETFileName", Path.Combine(Path.GetTempPath(), "velvatix_pay_" & Guid.NewGuid().ToString("N") & ".SET"))
-            SetGlobal("gAppUserName", "USER1")
-            SetGlobal("gAppUserPassword", "user1")
-            Assert.Equal(0, CInt(Run("Common", "ReadCCFEAINI")))
-            Run("Common", "ReadCCFEASET")
-            Assert.Equal(0, CInt(Run("Common", "CheckSecurity")))
-            Run("Common", "MakeConnectionString")
-            Assert.True(CBool(Run("Common", "CheckNumbersOptions")))
-            main = New VELVATIX.FrmMain
-            Using answer As New DialogAnswer()
-                main.Show()
-                Application.DoEvents()
-            End Using
+            Logon("USER1", "user1", Path.Combine(Path.GetTempPath(), "velvatix_pay_" & Guid.NewGuid().ToString("N") & ".SET"), numbers:=True)
+            main = ShowMain()
         End If
         SetGlobal("gUserRole", "USER")
         Dispose()
@@ -41,13 +28,8 @@ Public Class VelvatixPaymentsTests
               "VALUES (1, @P0, 1, '1', 'К-16/2024', '2024-01-05', 1, '840', 1000, '2026-12-31')", PS_ID)
         Query("INSERT INTO PS (RESIDENT_ID, PS_ID, DOG_ID, DOG_NPP, N_PS, D_PS, PRIZ_138, KVALK, SUMK, BANK_ID, PARTNER_ID, D_END) " &
               "VALUES (1, @P0, @P0, 1, @P1, '2024-01-10', '1', '840', 1000, 1, 1, '2026-12-31')", PS_ID, N_PS)
-        VELVATIX.FrmMain.FCmbResidents.Items.Clear()
-        VELVATIX.FrmMain.FCmbRESIDENT_ID.Items.Clear()
-        VELVATIX.FrmMain.FCmbResidents.Items.Add("ООО ""Первый экспортёр""")
-        VELVATIX.FrmMain.FCmbRESIDENT_ID.Items.Add(1)
         Using answer As New DialogAnswer()
-            VELVATIX.FrmMain.FCmbResidents.SelectedIndex = 0
-            VELVATIX.FrmMain.FCmbRESIDENT_ID.SelectedIndex = 0
+            ChooseParticipant()
             VELVATIX.FrmMain.Load_CmbPS(PS_ID)
         End Using
     End Sub
@@ -64,19 +46,6 @@ Public Class VelvatixPaymentsTests
         Query("DELETE FROM DOGOVOR WHERE RESIDENT_ID = 1 AND DOG_ID = @P0", PS_ID)
     End Sub
 
-    ' The program's modules are not public: their members are reached by name.
-    Private Shared Function Run(moduleName As String, method As String, ParamArray args() As Object) As Object
-        Return App.GetType(moduleName, True).GetMethod(method).Invoke(Nothing, args)
-    End Function
-
-    Private Shared Sub SetGlobal(name As String, value As Object)
-        App.GetType("GLOBAL", True).GetField(name).SetValue(Nothing, value)
-    End Sub
-
-    Private Shared Function GetGlobal(name As String) As Object
-        Return App.GetType("GLOBAL", True).GetField(name).GetValue(Nothing)
-    End Function
-
     Private Shared Function Query(ByVal sql As String, ByVal ParamArray values() As Object) As DataTable
         Using cn As New SqlConnection("database=" & CStr(GetGlobal("gDataBaseName")) & "; server=" & CStr(GetGlobal("gSQLServerName")) &
                                       "; uid=" & CStr(GetGlobal("gSQLUserName")) & "; pwd=" & CStr(GetGlobal("gSQLUserPassword")))
@@ -88,10 +57,6 @@ Public Class VelvatixPaymentsTests
             Call New SqlDataAdapter(cmd).Fill(t)
             Return t
         End Using
-    End Function
-
-    Private Shared Function Find(Of T As Control)(form As Control, name As String) As T
-        Return CType(form.Controls.Find(name, True)(0), T)
     End Function
 
     ' Presses a button after the answering timer's tick is over, so that the dialogs it opens are answered too.
@@ -110,18 +75,6 @@ Public Class VelvatixPaymentsTests
         Loop
         b.PerformClick()
     End Sub
-
-    ' A menu item of a form (the designer's WithEvents members are properties).
-    Private Shared Function Menu(form As Form, name As String) As MenuItem
-        Dim p As PropertyInfo = form.GetType().GetProperty(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance)
-        If p IsNot Nothing Then Return CType(p.GetValue(form), MenuItem)
-        Return CType(form.GetType().GetField(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), MenuItem)
-    End Function
-
-    ' An action on a dialog, run from the dialog's own message loop so that the boxes it opens are answered.
-    Private Shared Function Later(ByVal act As Action(Of Form)) As Action(Of Form)
-        Return Sub(f As Form) f.BeginInvoke(New MethodInvoker(Sub() act(f)))
-    End Function
 
     ' The payments list, opened from FrmMain's Документы → Платежи; it is then the active list.
     Private Shared Function ShowList() As VELVATIX.FrmOplata

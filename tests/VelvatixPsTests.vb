@@ -9,7 +9,6 @@ Imports System.Reflection
 ''' Each test makes its own bank, partner, contracts and PS (numbers unique to the run).
 ''' </summary>
 Public Class VelvatixPsTests
-    Private Shared ReadOnly App As Assembly = GetType(VELVATIX.FrmListPS).Assembly
     Private Shared started As Boolean
     Private Shared ReadOnly Rnd As New Random()
     Private Shared bankId, partnerId As Integer
@@ -17,14 +16,8 @@ Public Class VelvatixPsTests
 
     Public Sub New()
         If Not started Then
-            SetGlobal("gCCFEAINIFileName", CStr(Run("VELVATIX.INIFILES", "WindowsDirectory")) & "\SELNEZO.INI")
             SetGlobal("gCCFEASETFileName", Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments) & "\SELNEZO.SET")
-            SetGlobal("gAppUserName", "USER1")
-            SetGlobal("gAppUserPassword", "user1")
-            Assert.Equal(0, CInt(Run("Common", "ReadCCFEAINI")))
-            Assert.Equal(0, CInt(Run("Common", "CheckSecurity")))
-            Run("Common", "MakeConnectionString")
-            Assert.True(CBool(Run("Common", "CheckNumbersOptions")))
+            Logon("USER1", "user1", numbers:=True)
             ' A bank (registration number NNNN/0000) and a foreign partner of this run.
             Dim regn As String
             Dim t As DataTable
@@ -42,29 +35,11 @@ Public Class VelvatixPsTests
             started = True
         End If
         ' As Load_CmbResidents fills them for a participant whose key passed the check.
-        VELVATIX.FrmMain.FCmbResidents.Items.Clear()
-        VELVATIX.FrmMain.FCmbRESIDENT_ID.Items.Clear()
-        VELVATIX.FrmMain.FCmbResidents.Items.Add("Общество с ограниченной ответственностью ""Первый экспортёр""")
-        VELVATIX.FrmMain.FCmbRESIDENT_ID.Items.Add(1)
-        VELVATIX.FrmMain.FCmbResidents.SelectedIndex = 0
-        VELVATIX.FrmMain.FCmbRESIDENT_ID.SelectedIndex = 0
+        ChooseParticipant("Общество с ограниченной ответственностью ""Первый экспортёр""")
         SetGlobal("strLastMDIForm", "FrmListPS")
     End Sub
 
     ' ----------------------------------------------------------------------------------------------- helpers
-    ' The program's modules are not public: their members are reached by name.
-    Private Shared Function Run(moduleName As String, method As String, ParamArray args() As Object) As Object
-        Return App.GetType(moduleName, True).GetMethod(method).Invoke(Nothing, args)
-    End Function
-
-    Private Shared Sub SetGlobal(name As String, value As Object)
-        App.GetType("GLOBAL", True).GetField(name).SetValue(Nothing, value)
-    End Sub
-
-    Private Shared Function GetGlobal(name As String) As Object
-        Return App.GetType("GLOBAL", True).GetField(name).GetValue(Nothing)
-    End Function
-
     ' A statement run as the program runs its own, with the user's SQL login (@p0, @p1 ... take the values).
     Private Shared Function Exec(sql As String, ParamArray values() As Object) As DataTable
         Dim cs As String = "server=" & CStr(GetGlobal("gSQLServerName")) & ";database=" & CStr(GetGlobal("gDataBaseName")) &
@@ -114,10 +89,6 @@ Public Class VelvatixPsTests
     Private Shared Function PsRow(psId As Integer) As DataRow
         Dim t As DataTable = Exec("EXECUTE U_PS_SELECT_BY_ID @RESIDENT_ID = 1, @PS_ID = @p0", psId)
         Return If(t.Rows.Count = 0, Nothing, t.Rows(0))
-    End Function
-
-    Private Shared Function Find(Of T As Control)(form As Control, name As String) As T
-        Return CType(form.Controls.Find(name, True)(0), T)
     End Function
 
     ' The tab pages holding a control are shown, as a user opens them before filling it.
@@ -172,11 +143,6 @@ Public Class VelvatixPsTests
         Next
         Throw New Xunit.Sdk.XunitException(column & " = " & value.ToString & " is not in the grid")
     End Sub
-
-    ' The last report window with this caption.
-    Private Shared Function ReportWindow(caption As String) As Form
-        Return Application.OpenForms.Cast(Of Form)().Last(Function(f) TypeOf f Is VELVATIX.FrmReportViewer AndAlso f.Text = caption)
-    End Function
 
     Private Shared Function MessageText(f As Form) As String
         Dim field As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)

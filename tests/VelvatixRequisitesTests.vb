@@ -11,48 +11,18 @@ Imports System.Reflection
 ''' participant 1 is put into FrmMain's participant combos the way Load_CmbResidents does after a passed check.
 ''' </summary>
 Public Class VelvatixRequisitesTests
-    Private Shared ReadOnly App As Assembly = GetType(VELVATIX.FrmMain).Assembly
     Private Shared main As VELVATIX.FrmMain
 
     Public Sub New()
         If main Is Nothing Then
-            SetGlobal("gCCFEAINIFileName", CStr(Run("VELVATIX.INIFILES", "WindowsDirectory")) & "\SELNEZO.INI")
-            SetGlobal("gCCFEASETFileName", Path.Combine(Path.GetTempPath(), "velvatix_req_" & Guid.NewGuid().ToString("N") & ".SET"))
-            SetGlobal("gAppUserName", "USER1")
-            SetGlobal("gAppUserPassword", "user1")
-            Assert.Equal(0, CInt(Run("Common", "ReadCCFEAINI")))
-            Run("Common", "ReadCCFEASET")
-            Assert.Equal(0, CInt(Run("Common", "CheckSecurity")))
-            Run("Common", "MakeConnectionString")
+            Logon("USER1", "user1", Path.Combine(Path.GetTempPath(), "velvatix_req_" & Guid.NewGuid().ToString("N") & ".SET"))
             ' FrmMain loads as the program shows it: its licence check refuses both participants (each refusal a
             ' message box, answered here) and it stays without a participant.
-            main = New VELVATIX.FrmMain
-            Using answer As New DialogAnswer()
-                main.Show()
-                Application.DoEvents()
-            End Using
+            main = ShowMain()
         End If
         SetGlobal("gUserRole", "USER")
-        VELVATIX.FrmMain.FCmbResidents.Items.Clear()
-        VELVATIX.FrmMain.FCmbRESIDENT_ID.Items.Clear()
-        VELVATIX.FrmMain.FCmbResidents.Items.Add("ООО ""Первый экспортёр""")
-        VELVATIX.FrmMain.FCmbRESIDENT_ID.Items.Add(1)
-        VELVATIX.FrmMain.FCmbResidents.SelectedIndex = 0
-        VELVATIX.FrmMain.FCmbRESIDENT_ID.SelectedIndex = 0
+        ChooseParticipant()
     End Sub
-
-    ' The program's modules are not public: their members are reached by name.
-    Private Shared Function Run(moduleName As String, method As String, ParamArray args() As Object) As Object
-        Return App.GetType(moduleName, True).GetMethod(method).Invoke(Nothing, args)
-    End Function
-
-    Private Shared Sub SetGlobal(name As String, value As Object)
-        App.GetType("GLOBAL", True).GetField(name).SetValue(Nothing, value)
-    End Sub
-
-    Private Shared Function GetGlobal(name As String) As Object
-        Return App.GetType("GLOBAL", True).GetField(name).GetValue(Nothing)
-    End Function
 
     Private Shared Function LastAdded(field As String) As Integer
         Dim last As Object = GetGlobal("gLastAddedID")
@@ -68,17 +38,6 @@ Public Class VelvatixRequisitesTests
         Return CType(ListField(form, "FGrid"), DataGrid)
     End Function
 
-    Private Shared Function Find(Of T As Control)(form As Control, name As String) As T
-        Return CType(form.Controls.Find(name, True)(0), T)
-    End Function
-
-    ' A menu item of a form (the designer's WithEvents members are properties).
-    Private Shared Function Menu(form As Form, name As String) As MenuItem
-        Dim p As PropertyInfo = form.GetType().GetProperty(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance)
-        If p IsNot Nothing Then Return CType(p.GetValue(form), MenuItem)
-        Return CType(form.GetType().GetField(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), MenuItem)
-    End Function
-
     ' A list opened from FrmMain's Реквизиты menu; the click runs FrmMain's RunFrmX.
     Private Shared Function OpenList(menuName As String, field As String) As Form
         Menu(main, menuName).PerformClick()
@@ -90,11 +49,6 @@ Public Class VelvatixRequisitesTests
         ' The list is the active one, as its Activated makes it (not raised without a window manager under Xvfb).
         SetGlobal("strLastMDIForm", CStr(list.Tag))
         Return list
-    End Function
-
-    ' An action on a dialog, run from the dialog's own message loop so that the boxes it opens are answered.
-    Private Shared Function Later(ByVal act As Action(Of Form)) As Action(Of Form)
-        Return Sub(f As Form) f.BeginInvoke(New MethodInvoker(Sub() act(f)))
     End Function
 
     ' Fills an editor, presses its save button, then closes it.
@@ -109,20 +63,6 @@ Public Class VelvatixRequisitesTests
     Private Shared Function Column(grid As DataGrid, name As String) As List(Of String)
         Dim t As DataTable = CType(grid.DataSource, DataSet).Tables(grid.DataMember)
         Return t.Rows.Cast(Of DataRow)().Select(Function(r) r(name).ToString()).ToList()
-    End Function
-
-    Private Shared Function Query(sql As String, ParamArray args() As Object) As DataTable
-        Dim cmd As New SqlCommand(sql, CType(GetGlobal("gConString"), SqlConnection))
-        For i As Integer = 0 To args.Length - 1
-            cmd.Parameters.AddWithValue("@p" & i, args(i))
-        Next
-        Dim t As New DataTable
-        Try
-            Call New SqlDataAdapter(cmd).Fill(t)
-        Finally
-            cmd.Connection.Close()
-        End Try
-        Return t
     End Function
 
     <Fact>

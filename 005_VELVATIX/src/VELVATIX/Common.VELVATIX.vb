@@ -110,6 +110,8 @@ Partial Module Common
         FrmPDD.Priz_Clear_Fields = ReadFlagSET("Clear_PD", FrmPDD.Priz_Clear_Fields)
         FrmSPR_VAL_OPRD.Priz_Clear_Fields = ReadFlagSET("Clear_Spr_VO", FrmSPR_VAL_OPRD.Priz_Clear_Fields)
         FrmSPR_CONFIRMD.Priz_Clear_Fields = ReadFlagSET("Clear_Spr_PD", FrmSPR_CONFIRMD.Priz_Clear_Fields)
+        ' The 138-И card has no key of its own: FrmClear_Tuning sets it from the same box.
+        FrmSPR_CONFIRMD_138I.Priz_Clear_Fields = FrmSPR_CONFIRMD.Priz_Clear_Fields
         FrmSPR_RUBD.Priz_Clear_Fields = ReadFlagSET("Clear_Spr_RUB", FrmSPR_RUBD.Priz_Clear_Fields)
         FrmOBESPECHD.Priz_Clear_Fields = ReadFlagSET("Clear_Obespech", FrmOBESPECHD.Priz_Clear_Fields)
         FrmKREDITD.Priz_Clear_Fields = ReadFlagSET("Clear_Kredit", FrmKREDITD.Priz_Clear_Fields)

@@ -83,6 +83,7 @@ Partial Public Class FrmMain
                 FrmSPR_CONFIRMD_138I.PD_ID_Saved = VELVATIX.REFRESH.GetCurSPR_CONFIRM_PD_ID
                 FrmSPR_CONFIRMD_138I.PS_ID_Saved = VELVATIX.REFRESH.GetCurPS_ID_From_Cmb
                 FrmSPR_CONFIRMD_138I.SPR_ID_Saved = VELVATIX.REFRESH.GetCurSPR_CONFIRM_ID
+                FrmSPR_CONFIRMD.NPP_Saved = VELVATIX.REFRESH.GetCurSPR_CONFIRM_NPP ' the card finds its line by SPR_ID + NPP
                 F.ShowDialog()
             Case "FrmPD".ToUpper
                 Dim F As New FrmPDD

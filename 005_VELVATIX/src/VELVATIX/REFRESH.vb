@@ -305,7 +305,7 @@ Module REFRESH
 
         If FrmFiles.intStateFrm = FrmFiles.StForm_List _
         Or FrmFiles.intStateFrm = FrmFiles.StForm_List_choose Then
-            If FrmFiles.FGrid.CurrentRowIndex >= 0 Then
+            If FrmFiles.FGrid.CurrentRowIndex >= 0 And FrmFiles.intFGridRowCount > 0 Then
                 CurFiles_ID = FrmFiles.FGrid.Item( _
                 FrmFiles.FGrid.CurrentRowIndex _
                 , TSGrids.GetColNumberByName(FrmFiles.FTS, FrmFiles.FTSColumnsCount, "FILES_ID") + 0 _
