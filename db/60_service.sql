@@ -64,14 +64,13 @@ main: BEGIN
 END$$
 
 -- ------------------------------------------------------------------ document images
--- The links of one document (the key of its TYPE_DOC; FrmFiles grid "U_FILES"). FILE_NOT_FOUND is filled in by
--- FrmFiles.CheckExistsFiles ('*' for a path that is not there).
+-- The links of one document (the key of its TYPE_DOC; FrmFiles grid "U_FILES", exactly the columns of its table
+-- style). FILE_NOT_FOUND is filled in by FrmFiles.CheckExistsFiles ('*' for a path that is not there).
 DROP PROCEDURE IF EXISTS U_GRAFIC_FILES_SELECT$$
 CREATE PROCEDURE U_GRAFIC_FILES_SELECT(IN p_TYPE_DOC VARCHAR(20), IN p_RESIDENT_ID INT, IN p_PS_ID INT, IN p_OPL_ID INT,
   IN p_SPR_ID INT, IN p_NPP INT, IN p_PD_ID INT, IN p_VO_ID INT)
 BEGIN
-  SELECT f.TYPE_DOC, f.RESIDENT_ID, f.FILES_ID, f.PS_ID, f.OPL_ID, f.SPR_ID, f.NPP, f.PD_ID, f.VO_ID,
-         f.PATH, f.NAME_DOC, f.D_DOC,
+  SELECT f.TYPE_DOC, f.RESIDENT_ID, f.FILES_ID, f.PS_ID, f.OPL_ID, f.SPR_ID, f.NPP, f.PATH, f.NAME_DOC, f.D_DOC,
          CASE f.TYPE_DOC WHEN 'PS' THEN 'Паспорт сделки' WHEN 'OPLATA' THEN 'Платёж'
                          WHEN 'SPR_CONFIRM' THEN 'Подтверждающий документ' WHEN 'SPR_VAL_OPR' THEN 'Справка о валютных операциях'
                          WHEN 'SPR_RUB' THEN 'Справка о поступлении валюты РФ' WHEN 'DOGOVOR' THEN 'Договор' END AS DOP_INFO,

@@ -3,7 +3,8 @@
 #   scripts/run.sh <ADMIN|Query|NSI|TUNING|VELVATIX> [args]     (start scripts/services.sh start first)
 # WINDIR=run/windows (SELNEZO.INI), HOME=run/home (SELNEZO.SET); its own Xvfb when there is no DISPLAY.
 ROOT="$(cd "$(dirname "$0")/.." && pwd)"
-export WINDIR="$ROOT/run/windows" HOME="$ROOT/run/home" MONO_IOMAP=all
+# The programs expect Russian regional settings (decimal comma, dd.MM.yyyy), as on the machines they were written for.
+export WINDIR="$ROOT/run/windows" HOME="$ROOT/run/home" MONO_IOMAP=all LANG=ru_RU.UTF-8
 mkdir -p "$WINDIR" "$HOME"
 if [ -z "$DISPLAY" ]; then
   # Our own Xvfb on the first free display, kept for the next run (run/xvfb.pid, run/xvfb.display).
