@@ -1,6 +1,4 @@
-Imports System.Data.SqlClient
 Imports System.IO
-Imports System.Reflection
 
 ''' <summary>
 ''' VELVATIX's exchange with the bank (issue 21): the unload of PS projects and certificates into the .oub file
@@ -12,7 +10,6 @@ Imports System.Reflection
 ''' each test loads a copy. Opening a protocol starts notepad.exe, which this machine lacks: the program says so.
 ''' </summary>
 Public Class VelvatixExchangeTests
-    Private Shared ReadOnly App As Assembly = GetType(VELVATIX.FrmMain).Assembly
     Private Shared main As VELVATIX.FrmMain
     Private Shared work As String
     Private Const Ivanov As String = "Индивидуальный предприниматель Иванов Иван Иванович"
@@ -27,14 +24,7 @@ Public Class VelvatixExchangeTests
             Dim setFile As String = Path.Combine(work, "SELNEZO.SET")
             File.WriteAllText(setFile, "[PATHWORKDIR]" & vbCrLf & "PathProtokol=" & Path.Combine(work, "prot") & vbCrLf &
                               "PathToBanks=" & Path.Combine(work, "banks") & vbCrLf & "PathTemp=" & Path.Combine(work, "temp") & vbCrLf)
-            SetGlobal("gCCFEAINIFileName", CStr(Run("VELVATIX.INIFILES", "WindowsDirectory")) & "\SELNEZO.INI")
-            SetGlobal("gCCFEASETFileName", setFile)
-            SetGlobal("gAppUserName", "USER1")
-            SetGlobal("gAppUserPassword", "user1")
-            Assert.Equal(0, CInt(Run("Common", "ReadCCFEAINI")))
-            Run("Common", "ReadCCFEASET")
-            Assert.Equal(0, CInt(Run("Common", "CheckSecurity")))
-            Run("Common", "MakeConnectionString")
+            Logon("USER1", "user1", setFile)
             ' FrmMain is made, not shown: its menu items start the forms, and its Load (the licence check) does not run.
             main = New VELVATIX.FrmMain
             ' The bank of the files in tests/data.
@@ -43,40 +33,8 @@ Public Class VelvatixExchangeTests
             End If
         End If
         SetGlobal("gUserRole", "USER")
-        VELVATIX.FrmMain.FCmbResidents.Items.Clear()
-        VELVATIX.FrmMain.FCmbRESIDENT_ID.Items.Clear()
-        VELVATIX.FrmMain.FCmbResidents.Items.Add("Общество с ограниченной ответственностью ""Первый экспортёр""")
-        VELVATIX.FrmMain.FCmbRESIDENT_ID.Items.Add(1)
-        VELVATIX.FrmMain.FCmbResidents.SelectedIndex = 0
-        VELVATIX.FrmMain.FCmbRESIDENT_ID.SelectedIndex = 0
+        ChooseParticipant("Общество с ограниченной ответственностью ""Первый экспортёр""")
     End Sub
-
-    ' ----------------------------------------------------------------------------------------------- helpers
-    Private Shared Function Run(moduleName As String, method As String, ParamArray args() As Object) As Object
-        Return App.GetType(moduleName, True).GetMethod(method).Invoke(Nothing, args)
-    End Function
-
-    Private Shared Sub SetGlobal(name As String, value As Object)
-        App.GetType("GLOBAL", True).GetField(name).SetValue(Nothing, value)
-    End Sub
-
-    Private Shared Function Query(sql As String, ParamArray args() As Object) As DataTable
-        Dim cmd As New SqlCommand(sql, CType(App.GetType("GLOBAL", True).GetField("gConString").GetValue(Nothing), SqlConnection))
-        For i As Integer = 0 To args.Length - 1
-            cmd.Parameters.AddWithValue("@p" & i, If(args(i), DBNull.Value))
-        Next
-        Dim t As New DataTable
-        Try
-            Call New SqlDataAdapter(cmd).Fill(t)
-        Finally
-            cmd.Connection.Close()
-        End Try
-        Return t
-    End Function
-
-    Private Shared Function Find(Of T As Control)(form As Control, name As String) As T
-        Return CType(form.Controls.Find(name, True)(0), T)
-    End Function
 
     Private Shared Sub Pick(form As Control, combo As String, text As String)
         Dim c As ComboBox = Find(Of ComboBox)(form, combo)
@@ -95,13 +53,6 @@ Public Class VelvatixExchangeTests
                                                                   act(f)
                                                                   f.Close()
                                                               End Sub))
-    End Function
-
-    Private Shared Function Menu(name As String) As MenuItem
-        Dim flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance
-        Dim p As PropertyInfo = main.GetType().GetProperty(name, flags)
-        If p IsNot Nothing Then Return CType(p.GetValue(main), MenuItem)
-        Return CType(main.GetType().GetField(name, flags).GetValue(main), MenuItem)
     End Function
 
     ' A bank of this run and a PS project of participant 1 there with a two-line PD certificate ready for the bank.
@@ -153,7 +104,7 @@ Public Class VelvatixExchangeTests
                                                    Click(f, "btnSelectAll")
                                                    Click(f, "btnLoad")
                                                End Sub), DialogResult.OK, DialogResult.OK, DialogResult.OK, DialogResult.OK, DialogResult.OK)
-            Menu(menuName).PerformClick()
+            Menu(main, menuName).PerformClick()
             Return answer.Texts
         End Using
     End Function
@@ -180,7 +131,7 @@ Public Class VelvatixExchangeTests
                                                    Click(f, "btnClose")
                                                    closed = Not f.Visible
                                                End Sub), DialogResult.OK, DialogResult.OK, DialogResult.OK)
-            Menu("MnuOb_Unload").PerformClick()
+            Menu(main, "MnuOb_Unload").PerformClick()
             Assert.Equal("Передача информации в Банк", answer.Texts(0))
             Assert.StartsWith("Выбрана опция", answer.Texts(1))
             Assert.StartsWith("Формирование файлов для передачи в Банк завершено.", answer.Texts(2))
@@ -249,7 +200,7 @@ Public Class VelvatixExchangeTests
                                                    listed.Add(CType(grid.DataSource, DataSet).Tables(0).Rows.Count)
                                                End Sub), DialogResult.OK, DialogResult.OK, DialogResult.OK, DialogResult.OK, DialogResult.OK,
                                                DialogResult.OK, DialogResult.OK, DialogResult.OK)
-            Menu("MnuOb_JournalUnload").PerformClick()
+            Menu(main, "MnuOb_JournalUnload").PerformClick()
             Assert.Equal(New String() {"Журнал передачи информации в Банк", NoNotepad & Path.Combine(work, "prot") & "\j.txt"},
                          {answer.Texts(0), answer.Texts(1).Split(ChrW(13))(0)})
             Assert.StartsWith("При подготовке информации для повторной передачи в Банк", answer.Texts(2))
@@ -278,7 +229,7 @@ Public Class VelvatixExchangeTests
                                                    Click(f, "btnPrint")
                                                    shown.AddRange(Application.OpenForms.Cast(Of Form)().Where(Function(w) TypeOf w Is VELVATIX.FrmReportViewer AndAlso w.Text.StartsWith(f.Text)).Select(Function(w) w.Text))
                                                End Sub), DialogResult.OK)
-            Menu("MnuOb_Stat").PerformClick()
+            Menu(main, "MnuOb_Stat").PerformClick()
             Assert.Equal("Выберите Уполномоченный Банк.", answer.Texts(1))
         End Using
         Assert.Equal({"Сводная статистика: АСВКБ - ВК УВЭД (общая)", "Сводная статистика: АСВКБ - ВК УВЭД (по ПС)"}, shown.Skip(shown.Count - 2).ToArray())

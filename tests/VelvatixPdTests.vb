@@ -1,4 +1,3 @@
-Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Reflection
 
@@ -11,7 +10,6 @@ Imports System.Reflection
 ''' Load_CmbResidents fills them after a passed check; its PS and documents are written here as the cards write them.
 ''' </summary>
 Public Class VelvatixPdTests
-    Private Shared ReadOnly App As Assembly = GetType(VELVATIX.FrmMain).Assembly
     Private Shared main As VELVATIX.FrmMain
     Private Shared ReadOnly Today As String = Format(Date.Now, "dd.MM.yyyy")
     ' Contract PS of kind 1 (20th character) identified by 258-П, 1000 USD until 31.12.2026; and one by 138-И.
@@ -20,20 +18,9 @@ Public Class VelvatixPdTests
 
     Public Sub New()
         If main Is Nothing Then
-            SetGlobal("gCCFEAINIFileName", CStr(Run("VELVATIX.INIFILES", "WindowsDirectory")) & "\SELNEZO.INI")
-            SetGlobal("gCCFEASETFileName", Path.Combine(Path.GetTempPath(), "velvatix_pd_" & Guid.NewGuid().ToString("N") & ".SET"))
-            SetGlobal("gAppUserName", "USER1")
-            SetGlobal("gAppUserPassword", "user1")
-            Assert.Equal(0, CInt(Run("Common", "ReadCCFEAINI")))
-            Run("Common", "ReadCCFEASET")
+            Logon("USER1", "user1", Path.Combine(Path.GetTempPath(), "velvatix_pd_" & Guid.NewGuid().ToString("N") & ".SET"))
             Run("Common", "ReadRegionalOptions")   ' as VK.AppMain's CheckNumbersOptions does
-            Assert.Equal(0, CInt(Run("Common", "CheckSecurity")))
-            Run("Common", "MakeConnectionString")
-            main = New VELVATIX.FrmMain
-            Using New DialogAnswer()
-                main.Show()
-                Application.DoEvents()
-            End Using
+            main = ShowMain()
         End If
         SetGlobal("gUserRole", "USER")
         ' The warnings after each reload (U_WARNING_*) are issue 20's: not asked for here.
@@ -58,45 +45,11 @@ Public Class VelvatixPdTests
               "(1, @p0, NULL, 1, '0', 1, '01_3', '2024-03-01', 'GTD-2', '840', 50, '840', 50, 1, NULL), " &
               "(1, NULL, NULL, NULL, '0', NULL, '03_3', '2024-03-05', NULL, '978', 30, '978', 30, 1, NULL), " &
               "(1, @p1, 1, 1, '1', 1, '01_3', '2024-04-01', 'GTD-3', '840', 70, '840', 70, 1, '2024-04-10')", PS_ID, PS_138)
-        VELVATIX.FrmMain.FCmbResidents.Items.Clear()
-        VELVATIX.FrmMain.FCmbRESIDENT_ID.Items.Clear()
-        VELVATIX.FrmMain.FCmbResidents.Items.Add("ООО ""Первый экспортёр""")
-        VELVATIX.FrmMain.FCmbRESIDENT_ID.Items.Add(1)
-        VELVATIX.FrmMain.FCmbResidents.SelectedIndex = 0
-        VELVATIX.FrmMain.FCmbRESIDENT_ID.SelectedIndex = 0
+        ChooseParticipant()
         Using New DialogAnswer()
             VELVATIX.FrmMain.Load_CmbPS(PS_ID)
         End Using
     End Sub
-
-    ' The program's modules are not public: their members are reached by name.
-    Private Shared Function Run(moduleName As String, method As String, ParamArray args() As Object) As Object
-        Return App.GetType(moduleName, True).GetMethod(method).Invoke(Nothing, args)
-    End Function
-
-    Private Shared Sub SetGlobal(name As String, value As Object)
-        App.GetType("GLOBAL", True).GetField(name).SetValue(Nothing, value)
-    End Sub
-
-    Private Shared Function GetGlobal(name As String) As Object
-        Return App.GetType("GLOBAL", True).GetField(name).GetValue(Nothing)
-    End Function
-
-    Private Shared Function Find(Of T As Control)(form As Control, name As String) As T
-        Return CType(form.Controls.Find(name, True)(0), T)
-    End Function
-
-    ' A menu item of a form (the designer's WithEvents members are properties).
-    Private Shared Function Menu(form As Form, name As String) As MenuItem
-        Dim p As PropertyInfo = form.GetType().GetProperty(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance)
-        If p IsNot Nothing Then Return CType(p.GetValue(form), MenuItem)
-        Return CType(form.GetType().GetField(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), MenuItem)
-    End Function
-
-    ' An action on a dialog, run from the dialog's own message loop so that the boxes it opens are answered.
-    Private Shared Function Later(ByVal act As Action(Of Form)) As Action(Of Form)
-        Return Sub(f As Form) f.BeginInvoke(New MethodInvoker(Sub() act(f)))
-    End Function
 
     ' Presses a button of a dialog (a button on a tab page clicks only while its page is shown, as for a user).
     Private Shared Sub Press(f As Control, name As String)
@@ -154,20 +107,6 @@ Public Class VelvatixPdTests
         Next
         Throw New Exception("PD " & pd & " not in the grid")
     End Sub
-
-    Private Shared Function Query(sql As String, ParamArray args() As Object) As DataTable
-        Dim cmd As New SqlCommand(sql, CType(GetGlobal("gConString"), SqlConnection))
-        For i As Integer = 0 To args.Length - 1
-            cmd.Parameters.AddWithValue("@p" & i, args(i))
-        Next
-        Dim t As New DataTable
-        Try
-            Call New SqlDataAdapter(cmd).Fill(t)
-        Finally
-            cmd.Connection.Close()
-        End Try
-        Return t
-    End Function
 
     Private Shared Function PdId(ps As Object, spr As Object, npp As Integer) As Integer
         Return CInt(Query("SELECT PD_ID FROM SPR_CONFIRM WHERE RESIDENT_ID = 1 AND PS_ID <=> @p0 AND SPR_ID <=> @p1 AND NPP = @p2",

@@ -1,4 +1,3 @@
-Imports System.Data.SqlClient
 Imports System.IO
 Imports System.Reflection
 
@@ -14,7 +13,6 @@ Imports System.Reflection
 Public Class VelvatixRaspredTests
     Implements IDisposable
 
-    Private Shared ReadOnly App As Assembly = GetType(VELVATIX.FrmMain).Assembly
     Private Shared main As VELVATIX.FrmMain
     Private Const DOG_ID As Integer = 901
     Private Const PS_ID As Integer = 1901
@@ -25,20 +23,8 @@ Public Class VelvatixRaspredTests
 
     Public Sub New()
         If main Is Nothing Then
-            SetGlobal("gCCFEAINIFileName", CStr(Run("VELVATIX.INIFILES", "WindowsDirectory")) & "\SELNEZO.INI")
-            SetGlobal("gCCFEASETFileName", Path.Combine(Path.GetTempPath(), "velvatix_rasp_" & Guid.NewGuid().ToString("N") & ".SET"))
-            SetGlobal("gAppUserName", "USER1")
-            SetGlobal("gAppUserPassword", "user1")
-            Assert.Equal(0, CInt(Run("Common", "ReadCCFEAINI")))
-            Run("Common", "ReadCCFEASET")
-            Assert.Equal(0, CInt(Run("Common", "CheckSecurity")))
-            Run("Common", "MakeConnectionString")
-            Assert.True(CBool(Run("Common", "CheckNumbersOptions")))
-            main = New VELVATIX.FrmMain
-            Using New DialogAnswer()
-                main.Show()
-                Application.DoEvents()
-            End Using
+            Logon("USER1", "user1", Path.Combine(Path.GetTempPath(), "velvatix_rasp_" & Guid.NewGuid().ToString("N") & ".SET"), numbers:=True)
+            main = ShowMain()
         End If
         SetGlobal("gUserRole", "USER")
         Clear()
@@ -56,12 +42,7 @@ Public Class VelvatixRaspredTests
               "(@p0, 1, @p3, 1, 1, '1', 1, '01', '2', '2024-03-01', 'GTD-19-1', '840', 400, '840', 400, 1, '2024-03-10'), " &
               "(@p1, 1, @p3, 1, 2, '1', 1, '01', '2', '2024-03-05', 'GTD-19-2', '840', 350, '840', 350, 1, '2024-03-10'), " &
               "(@p2, 1, @p3, NULL, 1, '1', 1, '01', '2', '2024-03-07', 'GTD-19-3', '978', 200, '978', 200, 1, NULL)", PD1, PD2, PD_EUR, PS_ID)
-        VELVATIX.FrmMain.FCmbResidents.Items.Clear()
-        VELVATIX.FrmMain.FCmbRESIDENT_ID.Items.Clear()
-        VELVATIX.FrmMain.FCmbResidents.Items.Add("ООО ""Первый экспортёр""")
-        VELVATIX.FrmMain.FCmbRESIDENT_ID.Items.Add(1)
-        VELVATIX.FrmMain.FCmbResidents.SelectedIndex = 0
-        VELVATIX.FrmMain.FCmbRESIDENT_ID.SelectedIndex = 0
+        ChooseParticipant()
         VELVATIX.FrmMain.Load_CmbPS(PS_ID)
     End Sub
 
@@ -82,33 +63,6 @@ Public Class VelvatixRaspredTests
         Clear()
     End Sub
 
-    ' The program's modules are not public: their members are reached by name.
-    Private Shared Function Run(moduleName As String, method As String, ParamArray args() As Object) As Object
-        Return App.GetType(moduleName, True).GetMethod(method).Invoke(Nothing, args)
-    End Function
-
-    Private Shared Sub SetGlobal(name As String, value As Object)
-        App.GetType("GLOBAL", True).GetField(name).SetValue(Nothing, value)
-    End Sub
-
-    Private Shared Function GetGlobal(name As String) As Object
-        Return App.GetType("GLOBAL", True).GetField(name).GetValue(Nothing)
-    End Function
-
-    Private Shared Function Query(sql As String, ParamArray args() As Object) As DataTable
-        Dim cmd As New SqlCommand(sql, CType(GetGlobal("gConString"), SqlConnection))
-        For i As Integer = 0 To args.Length - 1
-            cmd.Parameters.AddWithValue("@p" & i, args(i))
-        Next
-        Dim t As New DataTable
-        Try
-            Call New SqlDataAdapter(cmd).Fill(t)
-        Finally
-            cmd.Connection.Close()
-        End Try
-        Return t
-    End Function
-
     ' The sum payment opl has distributed onto document pd (Nothing: no distribution between them).
     Private Shared Function Distributed(opl As Integer, pd As Integer) As Object
         Dim t As DataTable = Query("SELECT SUMK FROM OPLATA_SPR_CONFIRM WHERE RESIDENT_ID = 1 AND OPL_ID = @p0 AND PD_ID = @p1", opl, pd)
@@ -119,17 +73,6 @@ Public Class VelvatixRaspredTests
     Private Shared Function Returned(opl As Integer) As Object
         Dim t As DataTable = Query("SELECT SUMK FROM OPLATA_OPLATA WHERE RESIDENT_ID = 1 AND OPL_ID = @p0 AND OPL_ID2 = @p1", VOZV, opl)
         Return If(t.Rows.Count = 0, Nothing, CObj(CDec(t.Rows(0)(0))))
-    End Function
-
-    Private Shared Function Find(Of T As Control)(form As Control, name As String) As T
-        Return CType(form.Controls.Find(name, True)(0), T)
-    End Function
-
-    ' A menu item of a form (the designer's WithEvents members are properties).
-    Private Shared Function Menu(form As Form, name As String) As MenuItem
-        Dim p As PropertyInfo = form.GetType().GetProperty(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance)
-        If p IsNot Nothing Then Return CType(p.GetValue(form), MenuItem)
-        Return CType(form.GetType().GetField(name, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form), MenuItem)
     End Function
 
     ' Presses a button (a button on a tab page clicks only while its page is shown, as for a user).
