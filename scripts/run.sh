@@ -5,6 +5,9 @@
 ROOT="$(cd "$(dirname "$0")/.." && pwd)"
 # The programs expect Russian regional settings (decimal comma, dd.MM.yyyy), as on the machines they were written for.
 export WINDIR="$ROOT/run/windows" HOME="$ROOT/run/home" MONO_IOMAP=all LANG=ru_RU.UTF-8
+# The main program starts the others as "<folder>\Query.exe": Mono takes the folder above as their application base,
+# so their libraries (System.Resources.Extensions and what it needs) are looked up in out/ by MONO_PATH.
+export MONO_PATH="$ROOT/out"
 mkdir -p "$WINDIR" "$HOME"
 if [ -z "$DISPLAY" ]; then
   # Our own Xvfb on the first free display, kept for the next run (run/xvfb.pid, run/xvfb.display).

@@ -15,7 +15,7 @@ mkdir -p run/xunit
 cp "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9.3/tools/net48/* run/xunit/
 sed -i 's|<runtime>|<runtime><legacyUnhandledExceptionPolicy enabled="1"/>|' run/xunit/xunit.console.exe.config
 RUNNER="$PWD/run/xunit/xunit.console.exe"
-export WINDIR="$PWD/run/windows" HOME="$PWD/run/home" MONO_IOMAP=all
+export WINDIR="$PWD/run/windows" HOME="$PWD/run/home" MONO_IOMAP=all MONO_PATH="$PWD/out"
 # One runner a test class, on a fresh database, so that a class whose process dies fails alone (counted as one
 # failed test) and no class sees the rows another left.
 rm -f run/tests-*.xml

@@ -407,6 +407,25 @@ Public Class AdminTests
         Next
     End Sub
 
+    ' Управление доступом from the main window's menu (with a type to show), left with "Выход": the main window works
+    ' again, and so does the next form it opens.
+    <Fact>
+    Public Sub AccessTypesLeftReturnToAWorkingMainWindow()
+        LogInAdmin()
+        Dim id As Object = Query("EXECUTE U_ACCESS_TYPES_INSERT @TYPE_NOTES = @P0, @TYPE_ID = 0, @RC = 0", NewId("Тип В ")).Rows(0)("TYPE_ID")
+        Dim main As New FrmUSER_ADM
+        opened.Add(main)
+        main.Show()
+        Using New DialogAnswer(Later(Sub(f As Form) CType(f, FrmAccessTypeTuner).btnExit.PerformClick()))
+            main.MnuDost.PerformClick()
+        End Using
+        Query("EXECUTE U_ACCESS_TYPES_DELETE @TYPE_ID = @P0, @TYPE_DEL = 1, @RC = 0", id)
+        Assert.True(main.Enabled)
+        main.mnuChange.PerformClick()
+        Application.DoEvents()
+        Assert.True(main.MdiChildren(0).Enabled)
+    End Sub
+
     ' ---- 6. menu permissions, with the check that no two types withhold the same ----
 
     <Fact>

@@ -136,6 +136,17 @@ Public Class TunerTests
         End Using
     End Sub
 
+    ' At start the participants tab shows its own buttons, not the other tabs' "Записать" in Добавить's place.
+    <Fact>
+    Public Sub Participants_TabShowsItsOwnButtonsAtStart()
+        LogIn()
+        Using f As FrmTuner = OpenTuner(0)
+            Assert.True(f.btnAddBank.Visible)
+            Assert.False(f.btnSaveConnectBase.Visible)
+            Assert.False(f.btnSavePathDir.Visible)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Participants_MissingInnRefused()
         LogIn()

@@ -257,6 +257,31 @@ Public Class VelvatixMainTests
         End Try
     End Sub
 
+    ' The real Query.exe from the program folder, started by the menu as "<folder>\Query.exe USER1 user1": it is still
+    ' running a while later (it loads its resources and logs the user in).
+    <Fact>
+    Public Sub QueryStartedFromTheMenuKeepsRunning()
+        Dim f As VELVATIX.FrmMain = MainWindowBehindTheCheck()
+        Dim savedPath As Object = GetGlobal("gAppSELNEZOPath")
+        Try
+            SetGlobal("gAppSELNEZOPath", Path.GetDirectoryName(GetType(VELVATIX.FrmMain).Assembly.Location))
+            Call_(f, "SetMnuApp")
+            Item(Of MenuItem)(f, "MnuAрр_Query").PerformClick()
+            Threading.Thread.Sleep(6000)
+            Dim child As Process = Nothing
+            For Each p As Process In Process.GetProcesses()
+                Try
+                    If File.ReadAllText("/proc/" & p.Id & "/cmdline").Replace(vbNullChar, " ").Contains("\Query.exe USER1 user1") Then child = p
+                Catch ex As IOException
+                End Try
+            Next
+            Assert.NotNull(child)
+            child.Kill()
+        Finally
+            SetGlobal("gAppSELNEZOPath", savedPath)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub AboutShowsTheKeysOfTheUsersParticipants()
         Dim f As VELVATIX.FrmMain = MainWindowBehindTheCheck()

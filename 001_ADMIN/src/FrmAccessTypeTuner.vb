@@ -245,15 +245,6 @@ Public Class FrmAccessTypeTuner
 
     End Sub
 
-    ''' <summary>
-    ''' Closing is always cancelled and the form is only hidden, so the instance and its state live
-    ''' on for the next show. This also applies to the Close call in Load.
-    ''' </summary>
-    Private Sub FrmAccessTypeTuner_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        e.Cancel = True
-        Me.Hide()
-    End Sub
-
     Private Sub btnDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDelete.Click
         DeleteAccessTypes()
     End Sub

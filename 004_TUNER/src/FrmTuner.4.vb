@@ -40,6 +40,8 @@ Partial Public Class FrmTuner
         ' through FGrid.
         FGrid = grdBANKS
         Load_Grid(Me)
+        ' The buttons of the tab shown first, as on a change of tab.
+        tabTuner_SelectedIndexChanged(tabTuner, EventArgs.Empty)
         ' UCase makes "d" and "D" both select the restricted mode.
         If UCase(gChkType) = "D" Then
             Me.LblKey1.Visible = False
