@@ -196,6 +196,8 @@ Public Class TunerTests
                 Assert.Equal("Информация удалена из базы данных.", answer.Texts(1))
             End Using
             Assert.Equal(0, Query("SELECT 1 FROM RESIDENTS WHERE RESIDENT_ID = @P0", id).Rows.Count)
+            ' The grid keeps its columns through the reloads (issue 27).
+            Assert.Equal("Идентификационный номер налогоплательщика (ИНН)", FrmTuner.FTS.GridColumnStyles("INN").HeaderText)
         End Using
     End Sub
 

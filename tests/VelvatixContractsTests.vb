@@ -424,6 +424,19 @@ Public Class VelvatixContractsTests
         End Using
     End Sub
 
+    ' Issue 27: the sections of the bank control sheet open on a PS without records in the shown main window (the
+    ' empty grid takes the focus as each one becomes the active list), and the program goes on.
+    <Fact>
+    Public Sub EmptyControlSheetListsOpenAndTheProgramGoesOn()
+        NewPS(NewContract("1", Unique("Пс-")), "1")
+        For Each list As String In {"MenuKREDIT FFrmKREDIT", "MnuISPOLNEN FFrmISPOLNEN", "MnuOBESPECH FFrmOBESPECH"}
+            Dim f As Form = OpenList(list.Split(" "c)(0), list.Split(" "c)(1))
+            Assert.Same(f, main.ActiveMdiChild)
+            Assert.True(main.Enabled And f.Enabled)
+        Next
+        Assert.Equal(0, VELVATIX.FrmOBESPECH.intFGridRowCount)
+    End Sub
+
     ' Job 5: credit given as prepayment or deferral, under a contract PS, filled from the pickers over
     ' sections II and III of the bank control sheet (operation 21030 reserves 10 % for 180 days).
     <Fact>

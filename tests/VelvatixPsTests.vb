@@ -278,6 +278,18 @@ Public Class VelvatixPsTests
         End Using
     End Sub
 
+    ' Issue 27: a reload (Обновить, a filter, after add, edit or delete) keeps the list's table style: its key
+    ' columns hidden, its own headers.
+    <Fact>
+    Public Sub PsListKeepsItsColumnsAfterAReload()
+        ShowList(NewPs("1", "1", Date.Today, 105.55D))
+        VELVATIX.FrmListPS.SetFiltrPS_Open()
+        Dim style As DataGridTableStyle = VELVATIX.FrmListPS.FTS
+        Assert.Same(style, VELVATIX.FrmListPS.FGrid.TableStyles("U_PS"))
+        Assert.Equal(0, style.GridColumnStyles("RESIDENT_ID").Width)
+        Assert.Equal("Номер" & vbCrLf & "Паспорта сделки", style.GridColumnStyles("N_PS").HeaderText)
+    End Sub
+
     <Fact>
     Public Sub NewPsIsAddedThroughTheKindQuestionAndTheCardThenEditedWithItsGrids()
         Dim dog As Integer = NewContract("1", 777.77D)

@@ -347,7 +347,9 @@ Public Class VelvatixRequisitesTests
         Dim ts As DataGridTableStyle = CType(ListField("FrmBanks", "FTS"), DataGridTableStyle)
         Assert.Equal(0, ts.GridColumnStyles("OKATO").Width)
 
-        ' On leaving the program (SaveAndExit) the layout goes to the SET file, section [GRID], and comes back from it.
+        ' A reload (Обновить) keeps it (issue 27). On leaving the program (SaveAndExit) the layout goes to the SET
+        ' file, section [GRID], and comes back from it.
+        App.GetType("VELVATIX.FrmBanks", True).GetMethod("Load_Grid").Invoke(Nothing, {0})
         Dim setFile As String = CStr(GetGlobal("gCCFEASETFileName"))
         Run("VELVATIX.TSGrids", "SaveTuningForGridsBeforeExit")
         Assert.Equal("0", CStr(Run("VELVATIX.INIFILES", "GetPrivateIni", "GRID", "FrmBanksOKATO.W", setFile)))

@@ -81,8 +81,9 @@ Partial Public Class FrmTuner
             ADAPTER.Fill(ds, "U_RESIDENTS")
 
             'Связываем грид с DataSet
-            FGrid.TableStyles.Clear()
-            ' Styles are cleared before binding and added again after it. The stored style is
+            ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+            FGrid.TableStyles.Remove(FTS)
+            ' The style is taken out before binding and added again after it. The stored style is
             ' mapped to "U_RESIDENTS" by name.
             FGrid.DataSource = ds
             FGrid.DataMember = "U_RESIDENTS"

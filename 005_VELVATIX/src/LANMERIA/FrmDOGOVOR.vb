@@ -303,7 +303,8 @@ Public Class FrmDOGOVOR
                 End Select
                 ' The old style is removed before rebinding and added again after, so the new view
                 ' is shown with the shared FTS.
-                FGrid.TableStyles.Clear()
+                ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+                FGrid.TableStyles.Remove(FTS)
                 FGrid.DataSource = DV
 
                 '************** оптимизация настройки грида пользователя

@@ -272,8 +272,9 @@ Public Class FrmOBESPECH
                 sqlAdapterU_OBESPECH = New SqlClient.SqlDataAdapter(sSQL, gConString)
                 sqlAdapterU_OBESPECH.Fill(sqldsU_OBESPECH, "U_OBESPECH")
 
-                ' Clear styles before rebinding so the old style is not applied during the bind.
-                FGrid.TableStyles.Clear()
+                ' The style is taken out before rebinding so that it is not applied during the bind.
+                ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+                FGrid.TableStyles.Remove(FTS)
                 FGrid.DataSource = sqldsU_OBESPECH
                 FGrid.DataMember = "U_OBESPECH"
 

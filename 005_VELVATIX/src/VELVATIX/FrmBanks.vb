@@ -218,7 +218,8 @@ Partial Class FrmBanks
             Try
                 da = New SqlDataAdapter("EXECUTE U_BANKS_SELECT", gConString)
                 da.Fill(ds, "U_BANKS")
-                FGrid.TableStyles.Clear()
+                ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+                FGrid.TableStyles.Remove(FTS)
                 FGrid.DataSource = ds
                 FGrid.DataMember = "U_BANKS"
                 ' The table style is built once and then reused on every later load, keeping the

@@ -253,7 +253,8 @@ Public Class FrmDOGOVOR_Contract
                     DV.RowFilter = "1 = 0"
                 End If
             End If
-            pGrid.TableStyles.Clear()
+            ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+            pGrid.TableStyles.Remove(pTS)
             pGrid.DataSource = DV
             If pTS Is Nothing Then TSGrids.SetTSForGrids(pFrm, pTable, pTS, pTSCount, pGridFrm, pFlag_User)
             pGrid.TableStyles.Clear()

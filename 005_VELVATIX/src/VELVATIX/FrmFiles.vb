@@ -659,7 +659,8 @@ Public Class FrmFiles
                     ComSQL.Fill(DSet, "U_FILES")
 
                     REM Очищаем грид от предыдущих значений
-                    FGrid.TableStyles.Clear()
+                    ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+                    FGrid.TableStyles.Remove(FTS)
 
                     REM Для грида свойство DataSource устанавливаем на DataSet
                     FGrid.DataSource = DSet

@@ -206,7 +206,8 @@ Partial Public Class FrmISPOLNEN
                 SDA_GRID.SelectCommand.Parameters.AddWithValue("@RESIDENT_ID", VELVATIX.REFRESH.GetCurRESIDENT_ID)
                 SDA_GRID.SelectCommand.Parameters.AddWithValue("@PS_ID", VELVATIX.REFRESH.GetCurPS_ID_From_Cmb)
                 SDA_GRID.Fill(DS_GRID, "U_ISPOLNEN")
-                FGrid.TableStyles.Clear()
+                ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+                FGrid.TableStyles.Remove(FTS)
                 FGrid.DataSource = DS_GRID
                 FGrid.DataMember = "U_ISPOLNEN"
                 ' The table style is built once and reused on later loads, so layout changes made

@@ -178,7 +178,8 @@ Public Class FrmIn_Part_Banks
                 MyDaGrid = New SqlDataAdapter("EXECUTE U_IN_PART_BANKS_SELECT @PARTNER_ID = " & VELVATIX.REFRESH.GetCurPARTNER_ID_From_Cmb.ToString, gConString) 'в глобале
                 MyDaGrid.SelectCommand.CommandTimeout = 300
                 MyDaGrid.Fill(MyDs, "U_IN_PART_BANKS")
-                FGrid.TableStyles.Clear()
+                ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+                FGrid.TableStyles.Remove(FTS)
                 FGrid.DataSource = MyDs
                 FGrid.DataMember = "U_IN_PART_BANKS"
 

@@ -195,9 +195,10 @@ Partial Public Class FrmIn_Partner
                 da = New SqlClient.SqlDataAdapter("EXECUTE U_IN_PART_SELECT", gConString)
                 da.SelectCommand.CommandTimeout = 300
                 da.Fill(ds, "U_IN_PART")
-                ' Styles are cleared before rebinding. The table style is built only once, then
+                ' The style is taken out before rebinding. The table style is built only once, then
                 ' re-added after every fill.
-                FGrid.TableStyles.Clear()
+                ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+                FGrid.TableStyles.Remove(FTS)
                 FGrid.DataSource = ds
                 FGrid.DataMember = "U_IN_PART"
                 If FTS Is Nothing Then

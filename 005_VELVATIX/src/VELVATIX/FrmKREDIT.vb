@@ -166,7 +166,8 @@ Public Class FrmKREDIT
                                          ", @PS_ID       = " & GetCurPS_ID_From_Cmb().ToString, gConString)
                 sda.Fill(dts, "U_KREDIT")
                 'настроиваем вид таблицы
-                FGrid.TableStyles.Clear()
+                ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+                FGrid.TableStyles.Remove(FTS)
                 FGrid.DataSource = dts
                 FGrid.DataMember = "U_KREDIT"
                 If (FTS Is Nothing) Then

@@ -373,7 +373,8 @@ Public Class FrmOplata
 
                 ' The table style is built once, when FTS is still Nothing, and then reattached
                 ' after each DataSource change.
-                FGrid.TableStyles.Clear()
+                ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+                FGrid.TableStyles.Remove(FTS)
                 ' The grid is read-only: no new-row line, which Mono's DataGrid cannot place in an empty list.
                 DV.AllowNew = False
                 FGrid.DataSource = DV

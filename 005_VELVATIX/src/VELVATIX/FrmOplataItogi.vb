@@ -301,7 +301,8 @@ Public Class FrmOplataItogi
             Next
 
 
-            FGrid.TableStyles.Clear()
+            ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+            FGrid.TableStyles.Remove(FTS)
             ' The grid is read-only: no new-row line, which Mono's DataGrid cannot place in an empty list.
             DSet.Tables(0).DefaultView.AllowNew = False
             FGrid.DataSource = DSet.Tables(0).DefaultView

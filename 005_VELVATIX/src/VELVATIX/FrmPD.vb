@@ -381,7 +381,8 @@ Public Class FrmPD
                 End Select
                 '==================================Filtr==========================
 
-                FGrid.TableStyles.Clear()
+                ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+                FGrid.TableStyles.Remove(FTS)
                 ' The grid is bound before the TYPE loop below; that loop edits the same rows, so
                 ' the grid shows the translated values.
                 FGrid.DataSource = dv

@@ -220,7 +220,8 @@ Partial Public Class FrmPS_Contract_138I
             SQLdr.Fill(DS, "U_OPLATA_VBK")
 
             ' Грид OPLATA -  Платежи другого банка  -------------
-            FGridOPLATA.TableStyles.Clear()
+            ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+            FGridOPLATA.TableStyles.Remove(tsGridOPLATA)
 
             FGridOPLATA.DataSource = DS
             FGridOPLATA.DataMember = "U_OPLATA_VBK"
@@ -388,7 +389,8 @@ Partial Public Class FrmPS_Contract_138I
             SQLdr.Fill(DS, "U_SPR_CONFIRM_VBK")
 
             ' Грид SPR_CONFIRM - справки о подтверждении -------------
-            FGridSPR_CONFIRM.TableStyles.Clear()
+            ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+            FGridSPR_CONFIRM.TableStyles.Remove(tsGridSPR_CONFIRM)
 
             FGridSPR_CONFIRM.DataSource = DS
             FGridSPR_CONFIRM.DataMember = "U_SPR_CONFIRM_VBK"

@@ -117,9 +117,10 @@ Partial Public Class FrmPS_Credit_138I
 
             daGLOBAL.Fill(dsGLOBAL, "U_OPLATA_VBK")
 
-            ' Old styles are cleared before rebinding. Once the style exists it is cleared again
+            ' The style is taken out before rebinding. Once the style exists the styles are cleared
             ' and re-added, so the grid holds exactly one style.
-            FGridOPLATA.TableStyles.Clear()
+            ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+            FGridOPLATA.TableStyles.Remove(tsGridOPLATA)
             FGridOPLATA.DataSource = dsGLOBAL
             FGridOPLATA.DataMember = "U_OPLATA_VBK"
             ' The style fields are Shared, so the style is built on the first load only and reused
@@ -245,7 +246,8 @@ Partial Public Class FrmPS_Credit_138I
 
             daGLOBAL.Fill(dsGLOBAL, "U_SPR_CONFIRM_VBK")
 
-            FGridSPR_CONFIRM.TableStyles.Clear()
+            ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+            FGridSPR_CONFIRM.TableStyles.Remove(tsGridSPR_CONFIRM)
             FGridSPR_CONFIRM.DataSource = dsGLOBAL
             FGridSPR_CONFIRM.DataMember = "U_SPR_CONFIRM_VBK"
             If (tsGridSPR_CONFIRM Is Nothing) Then

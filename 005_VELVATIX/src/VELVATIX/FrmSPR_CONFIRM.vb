@@ -267,7 +267,8 @@ Public Class FrmSPR_CONFIRM
 
         If intStateFrm = 0 Or intStateFrm = 1 Then
 
-            FGrid.TableStyles.Clear()
+            ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+            FGrid.TableStyles.Remove(FTS)
             FGrid.DataSource = Nothing
 
             Try

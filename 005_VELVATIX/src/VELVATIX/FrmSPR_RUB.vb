@@ -297,7 +297,8 @@ Public Class FrmSPR_RUB
                         dv.RowFilter = "D_PRED_BANK is null and D_UNLOAD is not null"
                 End Select
 
-                FGrid.TableStyles.Clear()
+                ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+                FGrid.TableStyles.Remove(FTS)
                 FGrid.DataSource = dv
 
                 ' The table style is built only on the first load. Later loads reuse FTS, and the

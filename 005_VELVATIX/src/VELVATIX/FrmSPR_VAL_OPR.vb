@@ -398,7 +398,8 @@ Public Class FrmSPR_VAL_OPR
 
                 End Select
 
-                FGrid.TableStyles.Clear()
+                ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+                FGrid.TableStyles.Remove(FTS)
                 FGrid.DataSource = DV
 
                 ' The table style is built only on the first load. After that the menu handlers

@@ -216,10 +216,11 @@ Public Class FrmScheta
 
                 Schet_adp.Fill(Schet_ds, "U_SCHET")
 
-                ' Styles are cleared before binding, and FTS is built only on the first load and
+                ' The style is taken out before binding, and FTS is built only on the first load and
                 ' reused afterwards. Clearing again before adding keeps exactly one table style on
                 ' the grid.
-                FGrid.TableStyles.Clear()
+                ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+                FGrid.TableStyles.Remove(FTS)
                 FGrid.DataSource = Schet_ds
                 FGrid.DataMember = "U_SCHET"
 

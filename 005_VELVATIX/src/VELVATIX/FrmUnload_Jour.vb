@@ -101,7 +101,8 @@ Public Class FrmUnload_Jour
             cmd.Fill(DS, "U_JOURNAL_UNLOAD")
 
             ' удаляем стиль грида
-            FGrid.TableStyles.Clear()
+            ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+            FGrid.TableStyles.Remove(tsGrid)
             ' *** подключаем таблицу к гриду
             FGrid.DataSource = DS
             FGrid.DataMember = "U_JOURNAL_UNLOAD"

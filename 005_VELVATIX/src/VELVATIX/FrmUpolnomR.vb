@@ -191,7 +191,8 @@ Public Class FrmUpolnomR
                 da.SelectCommand.Parameters.AddWithValue("@RESIDENT_ID", GetCurRESIDENT_ID)
                 da.SelectCommand.CommandTimeout = 300
                 da.Fill(ds, "U_UPOLNOMR")
-                FGrid.TableStyles.Clear()
+                ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+                FGrid.TableStyles.Remove(FTS)
                 FGrid.DataSource = ds
                 FGrid.DataMember = "U_UPOLNOMR"
                 ' The table style is built only on the first load and reused afterwards.

@@ -1601,6 +1601,10 @@ Module REFRESH
         Dim i As Integer
 
         Try
+            ' A shown read-only list takes no new row: Mono's DataGrid would edit one in an empty list when it gets the focus.
+            If pStateFrm = FrmScheta.StForm_List Or pStateFrm = FrmScheta.StForm_List_choose Then
+                CType(CType(pFGrid.BindingContext(pFGrid.DataSource, pFGrid.DataMember), CurrencyManager).List, DataView).AllowNew = False
+            End If
             If (pStateFrm = FrmScheta.StForm_List Or pStateFrm = FrmScheta.StForm_List_choose) _
             AndAlso pFGridRowCount > 0 _
             Then
@@ -1717,6 +1721,10 @@ Module REFRESH
         Dim i As Integer
 
         Try
+            ' No new row in a read-only list, as in PositionInGrid.
+            If pStateFrm = FrmScheta.StForm_List Or pStateFrm = FrmScheta.StForm_List_choose Then
+                CType(CType(pFGrid.BindingContext(pFGrid.DataSource, pFGrid.DataMember), CurrencyManager).List, DataView).AllowNew = False
+            End If
             If (pStateFrm = FrmScheta.StForm_List Or pStateFrm = FrmScheta.StForm_List_choose) _
             AndAlso pFGridRowCount > 0 _
             Then
@@ -1795,6 +1803,10 @@ Module REFRESH
         Dim i As Integer
 
         Try
+            ' No new row in a read-only list, as in PositionInGrid.
+            If pStateFrm = FrmScheta.StForm_List Or pStateFrm = FrmScheta.StForm_List_choose Then
+                CType(CType(pFGrid.BindingContext(pFGrid.DataSource, pFGrid.DataMember), CurrencyManager).List, DataView).AllowNew = False
+            End If
             If (pStateFrm = FrmScheta.StForm_List Or pStateFrm = FrmScheta.StForm_List_choose) _
             AndAlso pFGridRowCount > 0 _
             Then
@@ -1879,6 +1891,10 @@ Module REFRESH
         Dim i As Integer
 
         Try
+            ' No new row in a read-only list, as in PositionInGrid.
+            If pStateFrm = FrmScheta.StForm_List Or pStateFrm = FrmScheta.StForm_List_choose Then
+                CType(CType(pFGrid.BindingContext(pFGrid.DataSource, pFGrid.DataMember), CurrencyManager).List, DataView).AllowNew = False
+            End If
             If (pStateFrm = FrmScheta.StForm_List Or pStateFrm = FrmScheta.StForm_List_choose) _
             AndAlso pFGridRowCount > 0 _
             Then
@@ -1964,6 +1980,10 @@ Module REFRESH
         Dim i As Integer
 
         Try
+            ' No new row in a read-only list, as in PositionInGrid.
+            If pStateFrm = FrmScheta.StForm_List Or pStateFrm = FrmScheta.StForm_List_choose Then
+                CType(CType(pFGrid.BindingContext(pFGrid.DataSource, pFGrid.DataMember), CurrencyManager).List, DataView).AllowNew = False
+            End If
             If (pStateFrm = FrmScheta.StForm_List Or pStateFrm = FrmScheta.StForm_List_choose) _
             AndAlso pFGridRowCount > 0 _
             Then

@@ -156,6 +156,12 @@ Partial Module TSGrids
             ' 0..8 plus one 11 give N4 = 9, so the warning appears. The style is still kept and
             ' used with the columns that were added.
             If N4 <> UBound(pGridFrm) Then MsgBox("Ошибка! Не все колонки добавились в таблицу стилей! Работа приложения не может быть корректной!")
+            ' A style already shown goes back into its grid: Mono's DataGrid binds new columns only then.
+            If pFTS.DataGrid IsNot Nothing Then
+                Dim tmpGrid As DataGrid = pFTS.DataGrid
+                tmpGrid.TableStyles.Remove(pFTS)
+                tmpGrid.TableStyles.Add(pFTS)
+            End If
         Catch ex As Exception
             ' On an exception the style may hold only some columns, and pFTSColumnsCount keeps its
             ' earlier value.

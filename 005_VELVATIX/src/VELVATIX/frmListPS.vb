@@ -403,8 +403,9 @@ Public Class FrmListPS
                     Case 7 'Проекты ПС, переданные в Банк
                         DV.RowFilter = "PRIZ_PROJECT is not null and D_UNLOAD is not null"
                 End Select
-                ' Empty collection of the TableStyle instances and then bind GridPS to DV.
-                FGrid.TableStyles.Clear()
+                ' Take the TableStyle out and then bind GridPS to DV.
+                ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
+                FGrid.TableStyles.Remove(FTS)
                 FGrid.DataSource = DV
                 ' Add the TableStyle for Grid and set it to gGrid general module object.
                 If FTS Is Nothing Then Call SetTSForGrids("FrmListPS", "U_PS", FTS, FTSColumnsCount, gGridFrmListPS, gGridFrmListPS_Flag_User)
