@@ -346,6 +346,8 @@ Public Class VelvatixRequisitesTests
         End Using
         Dim ts As DataGridTableStyle = CType(ListField("FrmBanks", "FTS"), DataGridTableStyle)
         Assert.Equal(0, ts.GridColumnStyles("OKATO").Width)
+        ' The list shows the new layout at once: its columns are bound to the data (issue 27).
+        Assert.NotNull(ts.GridColumnStyles("NAMEB").PropertyDescriptor)
 
         ' A reload (Обновить) keeps it (issue 27). On leaving the program (SaveAndExit) the layout goes to the SET
         ' file, section [GRID], and comes back from it.
