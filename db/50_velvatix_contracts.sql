@@ -86,10 +86,11 @@ BEGIN
 END$$
 
 -- One contract or supplement, as the cards and the PS cards read it (NAMEVID as the payment card reads it: the kind's
--- code first).
+-- code first; N_DOG and D_DOG as the header of the document images reads them).
 CREATE PROCEDURE U_DOGOVOR_SELECT_BY_NPP(IN p_RESIDENT_ID INT, IN p_DOG_ID INT, IN p_DOG_NPP INT)
 BEGIN
-  SELECT d.*, p.NAMEP, CONCAT(d.VID_KONTR, '-', v.NAMEVID) AS NAMEVID, v.NAMEVID AS DESCR_VID_KONTR
+  SELECT d.*, p.NAMEP, CONCAT(d.VID_KONTR, '-', v.NAMEVID) AS NAMEVID, v.NAMEVID AS DESCR_VID_KONTR,
+         d.N_KONTR AS N_DOG, d.D_KONTR AS D_DOG
     FROM DOGOVOR d
     LEFT JOIN IN_PART p ON p.PARTNER_ID = d.PARTNER_ID
     LEFT JOIN VID_KONTR v ON v.KOD = d.VID_KONTR

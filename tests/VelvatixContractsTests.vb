@@ -282,6 +282,22 @@ Public Class VelvatixContractsTests
         Assert.Equal("5", Query("SELECT VID_KONTR FROM DOGOVOR WHERE RESIDENT_ID = 1 AND N_KONTR = @p0", credit).Rows(0)(0))
     End Sub
 
+    ' Issue 28: the document images opened from the contract list are headed with the contract chosen there.
+    <Fact>
+    Public Sub DocumentImagesOfAContractAreHeadedWithIt()
+        Dim number As String = Unique("Об-")
+        NewContract("1", number)
+        OpenList("MnuDOGOVOR", "FFrmDOGOVOR")
+        Click(main, "MnFiltrDOGOVOR_All")
+        VELVATIX.FrmDOGOVOR.FGrid.CurrentRowIndex = Contracts().IndexOf(number)
+        Using answer As New DialogAnswer()
+            Click(main, "MnuGraficFiles")
+            Assert.Empty(answer.Texts)
+        End Using
+        Assert.Equal(" Договор № " & number & "  от 10.01.2010  с Maschinenbau Müller GmbH", VELVATIX.FrmFiles.FGrid.CaptionText)
+        VELVATIX.FrmMain.FFrmFiles.Close()
+    End Sub
+
     ' The card's checks: the number is required and the end of the obligations may not precede the contract.
     <Fact>
     Public Sub ContractCardRefusesAMissingNumberAndDatesOutOfOrder()
