@@ -174,7 +174,8 @@ Public Class VelvatixServiceTests
         Return seen
     End Function
 
-    ' Job 3: stream printing for the current PS prints its PS, VBK and the certificates ticked.
+    ' Job 3: stream printing for the current PS prints its PS, VBK (its section II given the PS) and the certificates
+    ' ticked.
     <Fact>
     Public Sub StreamPrintOfTheCurrentPsPrintsItsDocuments()
         Dim ps As Integer = NewPs("SVC-PRINT-" & Tag)
@@ -199,6 +200,8 @@ Public Class VelvatixServiceTests
         For Each report As String In {"PS_Contract_", "VBK_1_", "SPR_CONFIRM_", "SPR_VAL_OPR_"}
             Assert.Contains(files, Function(n) n.StartsWith(report))
         Next
+        Dim vbk As String = File.ReadAllText(Path.Combine(Path.GetTempPath(), files.First(Function(n) n.StartsWith("VBK_1_"))))
+        Assert.Contains("@RESIDENT_ID [Раздел_II] = 1" & vbCrLf & "  @PS_ID [Раздел_II] = " & ps & vbCrLf, vbk)
     End Sub
 
     ' FrmFindInCmb, shown again after each search until it is closed: searches down for each text in turn, then

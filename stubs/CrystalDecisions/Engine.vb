@@ -112,14 +112,30 @@ Namespace CrystalDecisions.CrystalReports.Engine
 
         ' A report's parameters are defined in its .rpt layout; the typed report class mirrors them
         ' as properties Parameter_<name> returning ParameterFields(<index>). With no layout at hand,
-        ' the parameter list is read back from those properties.
+        ' the parameter list is read back from those properties. A subreport's name may hold "_"
+        ' ("Раздел_II_RESIDENT_ID"): the subreports are the prefixes standing before a parameter of
+        ' the main report, and a name is split at the longest of them.
         Private Sub NameParameterFields()
+            Dim fields As New Dictionary(Of String, ParameterFieldDefinition)
             For Each p As PropertyInfo In Me.GetType().GetProperties(BindingFlags.Public Or BindingFlags.Instance)
                 If p.PropertyType Is GetType(IParameterField) AndAlso p.Name.StartsWith("Parameter_") _
                         AndAlso p.GetIndexParameters().Length = 0 Then
                     Dim field As ParameterFieldDefinition = TryCast(p.GetValue(Me, Nothing), ParameterFieldDefinition)
-                    If field IsNot Nothing Then field.NameFrom(p.Name.Substring("Parameter_".Length))
+                    If field IsNot Nothing Then
+                        fields(p.Name.Substring("Parameter_".Length)) = field
+                        field.NameFrom(p.Name.Substring("Parameter_".Length), New List(Of String))
+                    End If
                 End If
+            Next
+            Dim subreports As New List(Of String)
+            For Each main As ParameterFieldDefinition In fields.Values
+                Dim bare As String = "_" & main.Name.TrimStart("@"c)
+                For Each suffix As String In fields.Keys
+                    If main.ReportName.Length = 0 AndAlso suffix.EndsWith(bare) Then subreports.Add(suffix.Substring(0, suffix.Length - bare.Length))
+                Next
+            Next
+            For Each pair As KeyValuePair(Of String, ParameterFieldDefinition) In fields
+                pair.Value.NameFrom(pair.Key, subreports)
             Next
         End Sub
 
@@ -293,7 +309,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
 
         ''' <summary>From a typed property name: "D_BEGIN" is @D_BEGIN of the main report,
         ''' "SUB_PS_RAZRESHENrpt_PS_ID" is @PS_ID of subreport SUB_PS_RAZRESHENrpt.</summary>
-        Friend Sub NameFrom(ByVal propertySuffix As String)
+        Friend Sub NameFrom(ByVal propertySuffix As String, ByVal subreports As List(Of String))
             Dim m As Match = Regex.Match(propertySuffix, "^(.*?)_*([A-Z][A-Z0-9]*(?:_[A-Z0-9]+)*)$")
             If Not m.Success Then
                 mName = propertySuffix
@@ -301,6 +317,12 @@ Namespace CrystalDecisions.CrystalReports.Engine
             End If
             ReportName = m.Groups(1).Value.Trim("_"c)
             mName = m.Groups(2).Value
+            For Each s As String In subreports
+                If propertySuffix.StartsWith(s & "_") AndAlso s.Trim("_"c).Length > ReportName.Length Then
+                    ReportName = s.Trim("_"c)
+                    mName = propertySuffix.Substring(s.Length + 1)
+                End If
+            Next
             If Array.IndexOf(PromptNames, mName) < 0 Then mName = "@" & mName
         End Sub
 
