@@ -690,7 +690,7 @@ END$$
 
 -- A payment of a bank control sheet (section II). One registered by another bank (p_REGNB not the PS's bank) goes to
 -- OPLATA_VBK, the participant's own to OPLATA. RC 0, 2 no such PS, 10 write failed, 40 payment currency unknown,
--- 45 contract currency unknown, 50 operation code unknown, 91/93 partner (EXCH_PARTNER).
+-- 45 contract currency unknown, 50 operation code unknown, 71/73 partner (EXCH_PARTNER's 91/93).
 DROP PROCEDURE IF EXISTS U_OPLATA_LOAD_XML_CB$$
 CREATE PROCEDURE U_OPLATA_LOAD_XML_CB(OUT p_RC INT, IN p_RESIDENT_ID INT, IN p_BANK_ID INT, IN p_PS_ID INT,
   IN p_IN_PART__NAMEP VARCHAR(250), IN p_IN_PART__KODS VARCHAR(3), IN p_REGNB VARCHAR(9), IN p_NPP_VBK VARCHAR(10),
@@ -718,7 +718,7 @@ main: BEGIN
     LEAVE main;
   END IF;
   CALL EXCH_PARTNER(p_IN_PART__NAMEP, p_IN_PART__KODS, partner, p_RC);
-  IF p_RC <> 0 THEN LEAVE main; END IF;
+  IF p_RC <> 0 THEN SET p_RC = CASE p_RC WHEN 91 THEN 71 ELSE 73 END; LEAVE main; END IF;
   INSERT INTO OPLATA (RESIDENT_ID, NPP, DIRECTION, BANK_ID, KODOP, VALP, SUMP, VALK, SUMK, KKURS, KODS, PS_ID, D_REFER, PRIZ_OUT,
                       PRIZ_138, KOR, D_OZHID, PRIM, `TYPE`, TYPE_99010, KODS_IN_BANK, PARTNER_ID, D_LOAD, SRC_LOAD, NPP_VBK, USER_ID)
     SELECT p_RESIDENT_ID, IFNULL(MAX(o.NPP), 0) + 1, p_DIRECTION, p_BANK_ID, p_KODOP, p_VALP, p_SUMP, p_VALK, p_SUMK, p_KKURS,

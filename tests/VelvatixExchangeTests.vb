@@ -277,6 +277,18 @@ Public Class VelvatixExchangeTests
     End Sub
 
     <Fact>
+    Public Sub PaymentWhosePartnerCountryIsUnknownIsAnsweredWithTheLoadersMessage()
+        Const name As String = "VBK24020001_3333_0003_1_1_3333_0003.xml"
+        Load("MnuZagrFormatCB", Folder(name, name))
+        Dim dir As String = Folder(name, name)
+        Dim xml As String = Path.Combine(dir, name)
+        File.WriteAllText(xml, File.ReadAllText(xml).Replace("<D103>276</D103>", "<D103>999</D103>"))
+        Load("MnuZagrFormatCB", dir)
+        Dim protocol As String = LatestProtocol("*_Load_VBK_xml_CB_RF.txt")
+        Assert.Contains("Загрузка Платежа: код страны Иностранного контрагента отсутствует в справочнике: 999", protocol)
+    End Sub
+
+    <Fact>
     Public Sub EmptyFolderHasNothingToLoad()
         Dim texts As List(Of String) = Load("MnuOb_Load", Folder())
         Assert.Equal("Не выбраны XML-файлы для загрузки.", texts(2))
