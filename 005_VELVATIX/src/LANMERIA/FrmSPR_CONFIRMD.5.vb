@@ -17,8 +17,12 @@ Partial Public Class FrmSPR_CONFIRMD
     ''' </summary>
     Private Function Check() As Boolean
         Check = False
+        ' A document outside any certificate (corrected with certificate number 0) has no certificate number or
+        ' date to check.
+        Dim blnInSPR As Boolean = Priz_ADD_Spr Or Priz_ADD_Opr Or SPR_ID_Saved > 0
         ' проверка номера справки 
-        If tbNumberSpravki.Text.Trim.Length = 0 Then
+        If Not blnInSPR Then
+        ElseIf tbNumberSpravki.Text.Trim.Length = 0 Then
             Beep()
             MsgBox("Отсутствует номер справки о подтверждающих документах.", 48, Me.Text)
             tbNumberSpravki.Focus()
@@ -43,7 +47,8 @@ Partial Public Class FrmSPR_CONFIRMD
             End Try
         End If
         ' проверка даты заполнения справки 
-        If tbD_PRED.Text.Trim.Length = 0 Then
+        If Not blnInSPR Then
+        ElseIf tbD_PRED.Text.Trim.Length = 0 Then
             Beep()
             MsgBox("Некорректное значение даты.", 48, Me.Text)
             tbD_PRED.Focus()
@@ -130,7 +135,7 @@ Partial Public Class FrmSPR_CONFIRMD
             tbD_DOC.Focus()
             Exit Function
             ' по заявке 588 от 15.09.2008 добавлен контроль даты документа
-        ElseIf Me.chkKOR.Checked = False AndAlso FormatDateForEqual(Me.tbD_DOC.Text.Trim) > FormatDateForEqual(Me.tbD_PRED.Text.Trim) Then
+        ElseIf Me.chkKOR.Checked = False AndAlso blnInSPR AndAlso FormatDateForEqual(Me.tbD_DOC.Text.Trim) > FormatDateForEqual(Me.tbD_PRED.Text.Trim) Then
             Beep()
             MsgBox("Дата оформления подтверждающего документа превышает дату заполнения справки.", 48, Me.Text)
             Me.TabControl1.SelectedTab = TabPageGeneral

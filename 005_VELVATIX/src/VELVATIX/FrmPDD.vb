@@ -34,6 +34,9 @@ Public Class FrmPDD
             Dim v As Object = FrmPD.FGrid.Item(FrmPD.FGrid.CurrentRowIndex, TSGrids.GetColNumberByName(FrmPD.FTS, FrmPD.FTSColumnsCount, "NPP"))
             If Not IsDBNull(v) Then FrmSPR_CONFIRMD.NPP_Saved = CInt(v)
         End If
+        ' A document outside any certificate (number 0) has no certificate dates to give.
+        tbD_PRED.Enabled = FrmSPR_CONFIRMD.SPR_ID_Saved > 0
+        tbD_PRED_BANK.Enabled = tbD_PRED.Enabled
         MyBase.OnLoad(e)
     End Sub
 
