@@ -201,6 +201,23 @@ Public Class VelvatixPdTests
     End Sub
 
     <Fact>
+    Public Sub PdOutsideACertificateIsCorrectedInItsCard()
+        OpenPD()
+        Dim pd As Integer = PdId(PS_ID, Nothing, 1)
+        GoRow(VELVATIX.FrmPD.FGrid, pd)
+        Using answer As New DialogAnswer(Save(Sub(f)
+                                                  Find(Of TextBox)(f, "tbSUMP").Text = "60"
+                                                  Find(Of TextBox)(f, "tbSUMK").Text = "60"
+                                              End Sub), DialogResult.OK)
+            VELVATIX.FrmMain.ButtonEditClick()
+            Console.WriteLine("TEXTS: " & String.Join(" | ", answer.Texts))
+        End Using
+        Dim t As DataTable = Query("SELECT SUMK, SPR_ID, D_PRED FROM SPR_CONFIRM WHERE PD_ID = @p0", pd)
+        Assert.Equal(60D, CDec(t.Rows(0)("SUMK")))
+        Assert.True(IsDBNull(t.Rows(0)("SPR_ID")) AndAlso IsDBNull(t.Rows(0)("D_PRED")))
+    End Sub
+
+    <Fact>
     Public Sub PdIsIncludedIntoANewCertificateAndRemoved()
         Dim pd As Integer = PdId(PS_ID, Nothing, 1)
         Query("UPDATE SPR_CONFIRM SET D_DOC = '2012-03-01' WHERE PD_ID = @p0", pd)
