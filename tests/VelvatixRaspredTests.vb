@@ -50,7 +50,7 @@ Public Class VelvatixRaspredTests
     Private Shared Sub Clear()
         Query("DELETE FROM OPLATA_SPR_CONFIRM WHERE RESIDENT_ID = 1")
         Query("DELETE FROM OPLATA_OPLATA WHERE RESIDENT_ID = 1")
-        Query("DELETE FROM OPLATA WHERE RESIDENT_ID = 1 AND OPL_ID IN (@p0, @p1, @p2, @p3)", OPL1, OPL2, OPL_EUR, VOZV)
+        Query("DELETE FROM OPLATA WHERE RESIDENT_ID = 1 AND PS_ID = @p0", PS_ID)
         Query("DELETE FROM SPR_CONFIRM WHERE RESIDENT_ID = 1 AND PD_ID IN (@p0, @p1, @p2)", PD1, PD2, PD_EUR)
         Query("DELETE FROM PS WHERE RESIDENT_ID = 1 AND PS_ID = @p0", PS_ID)
         Query("DELETE FROM DOGOVOR WHERE RESIDENT_ID = 1 AND DOG_ID = @p0", DOG_ID)
@@ -284,6 +284,35 @@ Public Class VelvatixRaspredTests
         Assert.Equal(100D, CDec(ost))
         Assert.Null(Returned(OPL1))
         Assert.Null(Returned(OPL2))
+    End Sub
+
+    <Fact>
+    Public Sub ReturnEnteredInThePaymentCardIsDistributedOntoAPayment()
+        ' A return to the non-resident (138-I code 10800) entered in the card as a user enters it, then chosen in the list.
+        OpenList("MnuOplata", "FFrmOplata")
+        Dim texts As List(Of String) = InDialog(AddressOf VELVATIX.FrmMain.ButtonAddClick, Sub(f)
+            Find(Of ComboBox)(f, "cmbDIRECTION").SelectedIndex = 1
+            Choose(f, "cmbNumSchet", "40702840400000000001")
+            Find(Of ComboBox)(f, "cmbKODOP").Text = "10800"
+            Find(Of ComboBox)(f, "cmbVALP").Text = "840"
+            Find(Of TextBox)(f, "tbSUMP").Text = "50.00"
+            Find(Of ComboBox)(f, "cmbVALK").Text = "840"
+            Find(Of TextBox)(f, "tbSUMK").Text = "50.00"
+            Find(Of TextBox)(f, "tbKKURS").Text = "1"
+            Find(Of TextBox)(f, "tbD_REFER").Text = "12.02.2024"
+            Find(Of ComboBox)(f, "cmbCountry").Text = "276"
+            Press(f, "BtnAdd")
+        End Sub, 1)
+        Assert.Equal("Платёж добавлен в базу данных.", texts(1))
+        Dim id As Integer = CInt(Query("SELECT OPL_ID FROM OPLATA WHERE RESIDENT_ID = 1 AND KODOP = '10800' AND SUMK = 50").Rows(0)(0))
+        GoRow(VELVATIX.FrmOplata.FGrid, "OPL_ID", id)
+        texts = InDialog(AddressOf VELVATIX.FrmOplata.RunRaspredOplataToOplata, Sub(f)
+            GoRow(Find(Of DataGrid)(f, "GridHandNotRasp"), "OPL_ID", OPL1)
+            Find(Of TextBox)(f, "TxtSumRasp").Text = "30"
+            Press(f, "btnHandRasp")
+        End Sub, 1)
+        Assert.Equal("Распределение выполнено успешно.", texts(1))
+        Assert.Equal(30D, CDec(Query("SELECT SUMK FROM OPLATA_OPLATA WHERE OPL_ID = @p0 AND OPL_ID2 = @p1", id, OPL1).Rows(0)(0)))
     End Sub
 
     <Fact>
