@@ -155,10 +155,16 @@ Public Class VelvatixControlTests
     End Sub
 
     <Fact>
-    Public Sub ContractTermsByPsAreShownForImportAndExport()
+    Public Sub ContractTermsByPsAreShownForTheChosenBankPsAndDatesForImportAndExport()
+        Sql("UPDATE PS SET BANK_ID = 1 WHERE RESIDENT_ID = 9901")
         Dim texts As List(Of String) = PrintFrom("MnuLRContractSrok", Sub(f)
                                                                           Find(Of ComboBox)(f, "cmbResidents").SelectedIndex = 1
+                                                                          Dim banks As ComboBox = Find(Of ComboBox)(f, "cmbBanks")
+                                                                          banks.SelectedIndex = banks.FindStringExact("Публичное акционерное общество ""Сбербанк России""")
                                                                           Find(Of ComboBox)(f, "cmbPS").SelectedIndex = 1
+                                                                          Find(Of CheckBox)(f, "ChkOPEN_PS").Checked = True
+                                                                          Find(Of TextBox)(f, "txtDEND_C").Text = "01.01.2024"
+                                                                          Find(Of TextBox)(f, "txtDEND_PO").Text = "31.12.2024"
                                                                           Find(Of TextBox)(f, "txtDSROK_C").Text = "01.02.2024"
                                                                           Find(Of TextBox)(f, "txtDSROK_PO").Text = "29.02.2024"
                                                                       End Sub)
@@ -167,6 +173,10 @@ Public Class VelvatixControlTests
             Dim shown As String = Listing("Contr_Srok_" & kind & ".rpt")
             Assert.Contains("@RESIDENT_ID = 9901", shown)
             Assert.Contains("@PS_ID = 1", shown)
+            Assert.Contains("@BANK_ID = 1", shown)
+            Assert.Contains("@FLAG_OPEN_PS = 1", shown)
+            Assert.Contains("@D_END_BEG = " & Convert.ToString(New Date(2024, 1, 1)), shown)
+            Assert.Contains("@D_END_END = " & Convert.ToString(New Date(2024, 12, 31)), shown)
             Assert.Contains("@DATE_END_SROK = " & Convert.ToString(Date.Today), shown)
             Assert.Contains("Selection formula: 1 = 1 And {U_CRP_CHECK_SROK_" & kind & ";1.DATE_SROK} >= Date(2024,02,01) And {U_CRP_CHECK_SROK_" & kind & ";1.DATE_SROK} <= Date(2024,02,29)", shown)
         Next

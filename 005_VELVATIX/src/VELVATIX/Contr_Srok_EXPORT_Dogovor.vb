@@ -174,7 +174,7 @@ Public Class Contr_Srok_EXPORT_Dogovor
     End Property
 
     ''' <summary>
-    ''' Parameters are taken by position 0 to 4 and must stay in the .rpt's parameter order. A
+    ''' Parameters are taken by position 0 to 6 and must stay in the .rpt's parameter order. A
     ''' reorder silently sends values to the wrong parameter.
     ''' </summary>
     <System.ComponentModel.BrowsableAttribute(False), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
@@ -213,6 +213,20 @@ Public Class Contr_Srok_EXPORT_Dogovor
     Public ReadOnly Property Parameter_DATE_END_SROK() As CrystalDecisions.Shared.IParameterField
         Get
             Return Me.DataDefinition.ParameterFields(4)
+        End Get
+    End Property
+
+    <System.ComponentModel.BrowsableAttribute(False), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_D_END_BEG() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(5)
+        End Get
+    End Property
+
+    <System.ComponentModel.BrowsableAttribute(False), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_D_END_END() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(6)
         End Get
     End Property
 

@@ -159,7 +159,7 @@ Public Class Contr_Srok_IMPORT
     End Property
 
     ''' <summary>
-    ''' Parameters are read by position 0 to 4, in the same order as the export report. The .rpt
+    ''' Parameters are read by position 0 to 8, in the same order as the export report. The .rpt
     ''' parameter order must not change, or values land on the wrong parameter.
     ''' </summary>
     <System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden),System.ComponentModel.BrowsableAttribute(False)> _
@@ -196,6 +196,34 @@ Public Class Contr_Srok_IMPORT
     Public ReadOnly Property Parameter_DATE_END_SROK() As CrystalDecisions.Shared.IParameterField
         Get
             Return Me.DataDefinition.ParameterFields(4)
+        End Get
+    End Property
+
+    <System.ComponentModel.BrowsableAttribute(False),System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_BANK_ID() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(5)
+        End Get
+    End Property
+
+    <System.ComponentModel.BrowsableAttribute(False),System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_D_END_BEG() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(6)
+        End Get
+    End Property
+
+    <System.ComponentModel.BrowsableAttribute(False),System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_D_END_END() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(7)
+        End Get
+    End Property
+
+    <System.ComponentModel.BrowsableAttribute(False),System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_FLAG_OPEN_PS() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(8)
         End Get
     End Property
 
