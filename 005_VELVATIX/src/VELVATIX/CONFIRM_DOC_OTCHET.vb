@@ -3,7 +3,7 @@ Imports System.Data.SqlClient
 
 Namespace VELVATIX
     ''' <summary>
-    ''' Typed wrapper over the embedded CONFIRM_DOC_OTCHET.rpt. It has fourteen sections and ten
+    ''' Typed wrapper over the embedded CONFIRM_DOC_OTCHET.rpt. It has fourteen sections and fifteen
     ''' parameters, all reached by position, so the layout's order must not change without updating
     ''' this class.
     ''' </summary>
@@ -122,7 +122,7 @@ Namespace VELVATIX
 
 #Region " ParameterField declarations "
         ''' <summary>
-        ''' Parameter positions run from 0 to 9. USER_ID and RESIDENT_ID appear twice: plain at 0
+        ''' Parameter positions run from 0 to 14. USER_ID and RESIDENT_ID appear twice: plain at 0
         ''' and 1, and with the Итоги_по_списку_подтверждающих_документов prefix at 2 and 3. These
         ''' are separate fields, so setting one pair leaves the other unset.
         ''' </summary>
@@ -188,6 +188,36 @@ Namespace VELVATIX
         Public ReadOnly Property Parameter_Итоги_по_списку_подтверждающих_документов_DIRECTION() As CrystalDecisions.Shared.IParameterField
             Get
                 Return Me.DataDefinition.ParameterFields(9)
+            End Get
+        End Property
+        <System.ComponentModel.BrowsableAttribute(False), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
+        Public ReadOnly Property Parameter_TYPE_DOG() As CrystalDecisions.Shared.IParameterField
+            Get
+                Return Me.DataDefinition.ParameterFields(10)
+            End Get
+        End Property
+        <System.ComponentModel.BrowsableAttribute(False), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
+        Public ReadOnly Property Parameter_DOG_ID() As CrystalDecisions.Shared.IParameterField
+            Get
+                Return Me.DataDefinition.ParameterFields(11)
+            End Get
+        End Property
+        <System.ComponentModel.BrowsableAttribute(False), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
+        Public ReadOnly Property Parameter_BANK_ID() As CrystalDecisions.Shared.IParameterField
+            Get
+                Return Me.DataDefinition.ParameterFields(12)
+            End Get
+        End Property
+        <System.ComponentModel.BrowsableAttribute(False), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
+        Public ReadOnly Property Parameter_FLAG_PD_ALL() As CrystalDecisions.Shared.IParameterField
+            Get
+                Return Me.DataDefinition.ParameterFields(13)
+            End Get
+        End Property
+        <System.ComponentModel.BrowsableAttribute(False), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
+        Public ReadOnly Property Parameter_FLAG_PD_SPR() As CrystalDecisions.Shared.IParameterField
+            Get
+                Return Me.DataDefinition.ParameterFields(14)
             End Get
         End Property
 #End Region
