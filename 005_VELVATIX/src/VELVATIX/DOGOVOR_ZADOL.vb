@@ -125,8 +125,8 @@ Namespace VELVATIX
 #End Region
 
         ''' <summary>
-        ''' Six parameters, USER_ID at 0 through D_CALC at 5. There is no PARTNER_ID or VID_KONTR,
-        ''' so DOG_ID is index 2 here but 4 in DOGOVOR_SALDO_2.
+        ''' Seven parameters, USER_ID at 0 through VID_KONTR at 6. There is no PARTNER_ID and VID_KONTR
+        ''' comes last, so DOG_ID is index 2 here but 4 in DOGOVOR_SALDO_2.
         ''' </summary>
         <System.ComponentModel.BrowsableAttribute(False), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
         Public ReadOnly Property Parameter_USER_ID() As CrystalDecisions.Shared.IParameterField
@@ -170,13 +170,20 @@ Namespace VELVATIX
             End Get
         End Property
         ''' <summary>
-        ''' D_CALC is last at index 5; a parameter added after it needs a new property reading index
+        ''' D_CALC is at index 5; VID_KONTR, which Print_DOGOVOR_ZADOL sets, follows it at index
         ''' 6.
         ''' </summary>
         <System.ComponentModel.BrowsableAttribute(False), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
         Public ReadOnly Property Parameter_D_CALC() As CrystalDecisions.Shared.IParameterField
             Get
                 Return Me.DataDefinition.ParameterFields(5)
+            End Get
+        End Property
+
+        <System.ComponentModel.BrowsableAttribute(False), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
+        Public ReadOnly Property Parameter_VID_KONTR() As CrystalDecisions.Shared.IParameterField
+            Get
+                Return Me.DataDefinition.ParameterFields(6)
             End Get
         End Property
 

@@ -137,7 +137,7 @@ Public Class OPLATA_OTCHET
 
     ''' <summary>
     ''' Parameters 0 to 16 carry the unprefixed names. The same 17 names repeat at 17 to 33 with the
-    ''' Итоги_по_списку_платежей_ prefix.
+    ''' Итоги_по_списку_платежей_ prefix. TYPE_DOG, DOG_ID and BANK_ID follow unprefixed at 34 to 36.
     ''' </summary>
     <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
     Public ReadOnly Property Parameter_USER_ID() As CrystalDecisions.Shared.IParameterField
@@ -393,8 +393,29 @@ Public Class OPLATA_OTCHET
     <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
     Public ReadOnly Property Parameter_Итоги_по_списку_платежей_FLAG_PS() As CrystalDecisions.Shared.IParameterField
         Get
-            ' Index 33 is the highest, so the definition needs at least 34 parameter fields.
+            ' Index 33 is the last of the prefixed block.
             Return Me.DataDefinition.ParameterFields(33)
+        End Get
+    End Property
+
+    <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_TYPE_DOG() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(34)
+        End Get
+    End Property
+
+    <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_DOG_ID() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(35)
+        End Get
+    End Property
+
+    <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_BANK_ID() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(36)
         End Get
     End Property
 End Class

@@ -87,7 +87,8 @@ Public Class OPLATA_OTCHET_2
 
     ''' <summary>
     ''' Parameters are also taken by position in ParameterFields. Indices 0 through 16 are the
-    ''' unprefixed set, in the order USER_ID, RESIDENT_ID, PS_ID and so on up to FLAG_PS. Reordering
+    ''' unprefixed set, in the order USER_ID, RESIDENT_ID, PS_ID and so on up to FLAG_PS, and
+    ''' TYPE_DOG, DOG_ID and BANK_ID follow unprefixed at 34 to 36. Reordering
     ''' the parameters in the layout without matching these indices sends values to the wrong field.
     ''' </summary>
     <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
@@ -332,9 +333,29 @@ Public Class OPLATA_OTCHET_2
     <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
     Public ReadOnly Property Parameter_Итоги_по_списку_платежей_дополнительная_форма_FLAG_PS() As CrystalDecisions.Shared.IParameterField
         Get
-            ' Index 33 is the last one, so the layout must hold at least 34 parameter fields. With
-            ' fewer, this getter fails on access.
+            ' Index 33 is the last of the prefixed block.
             Return Me.DataDefinition.ParameterFields(33)
+        End Get
+    End Property
+
+    <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_TYPE_DOG() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(34)
+        End Get
+    End Property
+
+    <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_DOG_ID() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(35)
+        End Get
+    End Property
+
+    <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_BANK_ID() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(36)
         End Get
     End Property
 

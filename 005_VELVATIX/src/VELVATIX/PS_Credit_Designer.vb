@@ -13,7 +13,7 @@ Imports System.Windows.Forms
 Namespace VELVATIX
  
 ''' <summary>
-''' Typed wrapper over PS_Credit.rpt with 27 sections and 17 parameter positions, all read by index.
+''' Typed wrapper over PS_Credit.rpt with 27 sections and 19 parameter positions, all read by index.
 ''' The indexes depend entirely on the order inside the .rpt file.
 ''' </summary>
 Public Class PS_Credit
@@ -335,8 +335,8 @@ Inherits ReportClass
     End Property
 
     ''' <summary>
-    ''' Раздел_68 takes the last three positions, 14 to 16, so the report must declare at least 17
-    ''' parameter fields for these getters to resolve.
+    ''' Раздел_68 takes positions 14 to 16. PR_FORM2 and PRINT_GR31_N_DOPSOGL, which Print_Credit
+    ''' sets, follow at 17 and 18.
     ''' </summary>
     <Browsable(False), DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)> _
     Public ReadOnly Property Parameter_Раздел_68_BANK_ID() As CrystalDecisions.Shared.IParameterField
@@ -356,6 +356,20 @@ Inherits ReportClass
     Public ReadOnly Property Parameter_Раздел_68_PS_ID() As CrystalDecisions.Shared.IParameterField
         Get
             Return Me.DataDefinition.ParameterFields(16)
+        End Get
+    End Property
+
+    <Browsable(False), DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_PR_FORM2() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(17)
+        End Get
+    End Property
+
+    <Browsable(False), DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_PRINT_GR31_N_DOPSOGL() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(18)
         End Get
     End Property
 

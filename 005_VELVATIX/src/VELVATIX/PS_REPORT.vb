@@ -411,9 +411,19 @@ Public Class PS_REPORT
     <System.ComponentModel.BrowsableAttribute(False), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
     Public ReadOnly Property Parameter_Информация_о_подтверждающих_документах_с_кодами_01_05101114_PS_ID() As CrystalDecisions.Shared.IParameterField
         Get
-            ' Index 19 is the last one, so this report expects 20 parameter fields. A value must
+            ' Index 19 is the last pair's PS_ID; USER_ID follows at 20. A value must
             ' be supplied for each one wherever the report requires it.
             Return Me.DataDefinition.ParameterFields(19)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Parameter Parameter_USER_ID
+    ''' </summary>
+    <System.ComponentModel.BrowsableAttribute(False), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_USER_ID() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(20)
         End Get
     End Property
 

@@ -447,9 +447,19 @@ Public Class PS_REPORT_CREDIT
     Public ReadOnly Property Parameter_PS_ZADOL_D_CALC() As CrystalDecisions.Shared.IParameterField
         Get
             ' Index 20 is the only parameter here not in a RESIDENT_ID/PS_ID pair, and it breaks
-            ' the even and odd pattern. The report expects 21 parameter fields, one more than
+            ' the even and odd pattern. The report expects 22 parameter fields, one more than
             ' PS_REPORT.
             Return Me.DataDefinition.ParameterFields(20)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Parameter Parameter_USER_ID
+    ''' </summary>
+    <System.ComponentModel.BrowsableAttribute(False), System.ComponentModel.DesignerSerializationVisibilityAttribute(System.ComponentModel.DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_USER_ID() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(21)
         End Get
     End Property
 

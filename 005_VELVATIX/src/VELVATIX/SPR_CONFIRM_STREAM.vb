@@ -171,7 +171,7 @@ Public Class SPR_CONFIRM_STREAM
     End Property
 
     ''' <summary>
-    ''' Parameters are also fetched by position, 0 to 7 here, and the property name only labels the
+    ''' Parameters are also fetched by position, 0 to 8 here, and the property name only labels the
     ''' slot. If the .rpt reorders its parameters, a value set through Parameter_RESIDENT_ID lands
     ''' in whatever field now sits at index 0.
     ''' </summary>
@@ -228,6 +228,13 @@ Public Class SPR_CONFIRM_STREAM
     Public ReadOnly Property Parameter_D_DOC_PO() As CrystalDecisions.Shared.IParameterField
         Get
             Return Me.DataDefinition.ParameterFields(7)
+        End Get
+    End Property
+
+    <Browsable(False), DesignerSerializationVisibilityAttribute(DesignerSerializationVisibility.Hidden)>
+    Public ReadOnly Property Parameter_PRIZ_138() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(8)
         End Get
     End Property
 

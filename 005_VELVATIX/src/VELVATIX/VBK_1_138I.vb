@@ -356,7 +356,7 @@ Public Class VBK_1_138I
     End Property
 
     ''' <summary>
-    ''' Parameter properties are also positional: indices 0 to 19 expect exactly 20 parameter fields
+    ''' Parameter properties are also positional: indices 0 to 24 expect exactly 25 parameter fields
     ''' in this order. Renaming a field in the .rpt keeps these getters working, but inserting or
     ''' removing one shifts every later index.
     ''' </summary>
@@ -532,9 +532,49 @@ Public Class VBK_1_138I
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
     Public ReadOnly Property Parameter_Подраздел_IVII__PS_ID() As CrystalDecisions.Shared.IParameterField
         Get
-            ' Index 19 is the last parameter. A report with fewer than 20 fields makes this getter
-            ' throw.
+            ' Index 19 is the last pair's PS_ID. FIO, DOL, DATE, PRINT_NPS and PRINT_NPAGE follow at
+            ' 20 to 24.
             Return Me.DataDefinition.ParameterFields(19)
+        End Get
+    End Property
+
+    <Browsable(False)> _
+    <DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_FIO() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(20)
+        End Get
+    End Property
+
+    <Browsable(False)> _
+    <DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_DOL() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(21)
+        End Get
+    End Property
+
+    <Browsable(False)> _
+    <DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_DATE() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(22)
+        End Get
+    End Property
+
+    <Browsable(False)> _
+    <DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_PRINT_NPS() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(23)
+        End Get
+    End Property
+
+    <Browsable(False)> _
+    <DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
+    Public ReadOnly Property Parameter_PRINT_NPAGE() As CrystalDecisions.Shared.IParameterField
+        Get
+            Return Me.DataDefinition.ParameterFields(24)
         End Get
     End Property
 
