@@ -375,8 +375,6 @@ Public Class FrmOplata
                 ' after each DataSource change.
                 ' Only this style is taken out: Mono's DataGrid would refill a cleared current style from the new data.
                 FGrid.TableStyles.Remove(FTS)
-                ' The grid is read-only: no new-row line, which Mono's DataGrid cannot place in an empty list.
-                DV.AllowNew = False
                 FGrid.DataSource = DV
                 If FTS Is Nothing Then
                     SetTSForGrids("FrmOplata", "U_OPLATA", FTS, FTSColumnsCount, gGridFrmOplata, gGridFrmOplata_Flag_User)

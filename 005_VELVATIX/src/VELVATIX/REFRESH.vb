@@ -1577,6 +1577,16 @@ Module REFRESH
     End Function
 
     ''' <summary>
+    ''' A shown read-only list takes no new row: Mono's DataGrid would edit one in an empty list when it gets the
+    ''' focus. Each PositionInGrid variant calls this once its list has loaded.
+    ''' </summary>
+    Private Sub NoNewRowInShownList(ByVal pStateFrm As Integer, ByVal pFGrid As Windows.Forms.DataGrid)
+        If pStateFrm = FrmScheta.StForm_List Or pStateFrm = FrmScheta.StForm_List_choose Then
+            CType(CType(pFGrid.BindingContext(pFGrid.DataSource, pFGrid.DataMember), CurrencyManager).List, DataView).AllowNew = False
+        End If
+    End Sub
+
+    ''' <summary>
     ''' Moves the grid's current row to the record whose pColumnName value equals pID, then selects
     ''' it. Runs only when pStateFrm equals one of the list-state constants held by FrmScheta and
     ''' the grid has rows. pID 0, or a key that is not found, puts the cursor on the first row.
@@ -1601,10 +1611,7 @@ Module REFRESH
         Dim i As Integer
 
         Try
-            ' A shown read-only list takes no new row: Mono's DataGrid would edit one in an empty list when it gets the focus.
-            If pStateFrm = FrmScheta.StForm_List Or pStateFrm = FrmScheta.StForm_List_choose Then
-                CType(CType(pFGrid.BindingContext(pFGrid.DataSource, pFGrid.DataMember), CurrencyManager).List, DataView).AllowNew = False
-            End If
+            NoNewRowInShownList(pStateFrm, pFGrid)
             If (pStateFrm = FrmScheta.StForm_List Or pStateFrm = FrmScheta.StForm_List_choose) _
             AndAlso pFGridRowCount > 0 _
             Then
@@ -1721,10 +1728,7 @@ Module REFRESH
         Dim i As Integer
 
         Try
-            ' No new row in a read-only list, as in PositionInGrid.
-            If pStateFrm = FrmScheta.StForm_List Or pStateFrm = FrmScheta.StForm_List_choose Then
-                CType(CType(pFGrid.BindingContext(pFGrid.DataSource, pFGrid.DataMember), CurrencyManager).List, DataView).AllowNew = False
-            End If
+            NoNewRowInShownList(pStateFrm, pFGrid)
             If (pStateFrm = FrmScheta.StForm_List Or pStateFrm = FrmScheta.StForm_List_choose) _
             AndAlso pFGridRowCount > 0 _
             Then
@@ -1803,10 +1807,7 @@ Module REFRESH
         Dim i As Integer
 
         Try
-            ' No new row in a read-only list, as in PositionInGrid.
-            If pStateFrm = FrmScheta.StForm_List Or pStateFrm = FrmScheta.StForm_List_choose Then
-                CType(CType(pFGrid.BindingContext(pFGrid.DataSource, pFGrid.DataMember), CurrencyManager).List, DataView).AllowNew = False
-            End If
+            NoNewRowInShownList(pStateFrm, pFGrid)
             If (pStateFrm = FrmScheta.StForm_List Or pStateFrm = FrmScheta.StForm_List_choose) _
             AndAlso pFGridRowCount > 0 _
             Then
@@ -1891,10 +1892,7 @@ Module REFRESH
         Dim i As Integer
 
         Try
-            ' No new row in a read-only list, as in PositionInGrid.
-            If pStateFrm = FrmScheta.StForm_List Or pStateFrm = FrmScheta.StForm_List_choose Then
-                CType(CType(pFGrid.BindingContext(pFGrid.DataSource, pFGrid.DataMember), CurrencyManager).List, DataView).AllowNew = False
-            End If
+            NoNewRowInShownList(pStateFrm, pFGrid)
             If (pStateFrm = FrmScheta.StForm_List Or pStateFrm = FrmScheta.StForm_List_choose) _
             AndAlso pFGridRowCount > 0 _
             Then
@@ -1980,10 +1978,7 @@ Module REFRESH
         Dim i As Integer
 
         Try
-            ' No new row in a read-only list, as in PositionInGrid.
-            If pStateFrm = FrmScheta.StForm_List Or pStateFrm = FrmScheta.StForm_List_choose Then
-                CType(CType(pFGrid.BindingContext(pFGrid.DataSource, pFGrid.DataMember), CurrencyManager).List, DataView).AllowNew = False
-            End If
+            NoNewRowInShownList(pStateFrm, pFGrid)
             If (pStateFrm = FrmScheta.StForm_List Or pStateFrm = FrmScheta.StForm_List_choose) _
             AndAlso pFGridRowCount > 0 _
             Then
