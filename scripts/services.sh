@@ -1,7 +1,7 @@
 #!/usr/bin/env bash
-# Starts or stops what the programs need on this machine: MariaDB (data in run/mysql, 127.0.0.1:13306),
-# the SQL Server stand-in (out/SqlServerStandIn.exe, 127.0.0.1:14330), the DailyInfo stand-in when it is built,
-# and the settings folders run/windows (WINDIR, SELNEZO.INI) and run/home (HOME, SELNEZO.SET).
+# Starts or stops what the programs need on this machine: MariaDB (data in run/mysql, temporary files in run/tmp,
+# 127.0.0.1:13306), the SQL Server stand-in (out/SqlServerStandIn.exe, 127.0.0.1:14330), the DailyInfo stand-in
+# when it is built, and the settings folders run/windows (WINDIR, SELNEZO.INI) and run/home (HOME, SELNEZO.SET).
 # Usage: scripts/services.sh start|stop|reset   (db/*.sql are loaded into a fresh data folder only: to load them
 # anew, stop, remove run/mysql, start; stop also ends the Xvfb that scripts/run.sh started)
 set -e
@@ -21,16 +21,16 @@ MYSQL=(mysql --no-defaults --socket="$SOCK" -uroot --default-character-set=utf8m
 alive() { [ -f "$1" ] && kill -0 "$(cat "$1")" 2>/dev/null; }
 
 start() {
-  mkdir -p "$RUN/windows" "$RUN/home"
+  mkdir -p "$RUN/windows" "$RUN/home" "$RUN/tmp"
   local fresh=0
   if [ ! -d "$DATA/mysql" ]; then
     fresh=1
     mkdir -p "$DATA"
-    mariadb-install-db --no-defaults --user="$ME" --datadir="$DATA" --auth-root-authentication-method=normal \
-      --skip-test-db >"$RUN/mysql-install.log" 2>&1
+    mariadb-install-db --no-defaults --user="$ME" --datadir="$DATA" --tmpdir="$RUN/tmp" \
+      --auth-root-authentication-method=normal --skip-test-db >"$RUN/mysql-install.log" 2>&1
   fi
   if ! alive "$RUN/mysqld.pid"; then
-    mysqld --no-defaults --user="$ME" --datadir="$DATA" --port=$DBPORT --bind-address=127.0.0.1 \
+    mysqld --no-defaults --user="$ME" --datadir="$DATA" --tmpdir="$RUN/tmp" --port=$DBPORT --bind-address=127.0.0.1 \
       --socket="$SOCK" --pid-file="$RUN/mysqld.pid" --log-error="$RUN/mysqld.log" --skip-name-resolve \
       --character-set-server=utf8mb4 --collation-server=utf8mb4_general_ci >/dev/null 2>&1 &
     for _ in $(seq 1 60); do "${MYSQL[@]}" -e "SELECT 1" >/dev/null 2>&1 && break; sleep 0.5; done
