@@ -426,6 +426,19 @@ Public Class AdminTests
         Assert.True(main.MdiChildren(0).Enabled)
     End Sub
 
+    ' Under Mono each tab shows the designer's layout: every visible control lies inside its page (issue 34).
+    <Fact>
+    Public Sub AccessTypesTabsHoldTheirControls()
+        LogInAdmin()
+        Dim frm As FrmAccessTypeTuner = OpenAccessTypes()
+        For Each page As TabPage In frm.TabControlParams.TabPages
+            frm.TabControlParams.SelectedTab = page
+            For Each c As Control In page.Controls
+                If c.Visible Then Assert.True(page.ClientRectangle.Contains(c.Bounds), c.Name & " " & c.Bounds.ToString())
+            Next
+        Next
+    End Sub
+
     ' ---- 6. menu permissions, with the check that no two types withhold the same ----
 
     <Fact>

@@ -229,6 +229,19 @@ Public Class TunerTests
         End Using
     End Sub
 
+    ' Under Mono each tab shows the designer's layout: every control lies inside its page (issue 34).
+    <Fact>
+    Public Sub TabsHoldTheirControls()
+        LogIn()
+        Using f As FrmTuner = OpenTuner(0)
+            For Each page As TabPage In f.tabTuner.TabPages
+                For Each c As Control In page.Controls
+                    Assert.True(page.ClientRectangle.Contains(c.Bounds), c.Name & " " & c.Bounds.ToString())
+                Next
+            Next
+        End Using
+    End Sub
+
     ' ---- database connection, working folders, first-run dialog ----
 
     <Fact>

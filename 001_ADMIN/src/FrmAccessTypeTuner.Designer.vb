@@ -442,7 +442,8 @@ Partial Class FrmAccessTypeTuner
         '
         'FrmAccessTypeTuner
         '
-        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.btnExit
         Me.ClientSize = New System.Drawing.Size(824, 493)
         Me.Controls.Add(Me.GrpAccessType)

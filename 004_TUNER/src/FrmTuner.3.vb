@@ -1067,7 +1067,8 @@ Partial Public Class FrmTuner
         '
         'FrmTuner
         '
-        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(728, 581)
         Me.Controls.Add(Me.btnSavePathDir)
         Me.Controls.Add(Me.btnSaveConnectBase)
