@@ -30,6 +30,9 @@ Namespace VELVATIX
 
                 ' Clear empties the rows of every table but keeps the schema, so a repeated load
                 ' replaces the previous rows instead of appending to them.
+                ' Mono's DataGrid, left bound while its DataSet is emptied and filled, meets the fill's new position before its
+                ' new rows and fails inside, and from then on keeps its current row: it is unbound for the refill.
+                GridAutoRasp.DataSource = Nothing
                 DS_AutoRasp.Clear()
                 ' The table name "U_OPLATA" must match the DataMember and the style MappingName
                 ' below, or the grid will not show this table with the style.
@@ -38,9 +41,8 @@ Namespace VELVATIX
                 ' This assumes the first table in the DataSet is the one just filled.
                 GridsRaspRowCount = DS_AutoRasp.Tables(0).Rows.Count
 
-                ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
-                ' only for a new source: the grid is bound anew straight to the table.
-                GridAutoRasp.DataSource = Nothing : GridAutoRasp.SetDataBinding(DS_AutoRasp, "U_OPLATA")
+                ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style: it is bound straight to the table.
+                GridAutoRasp.SetDataBinding(DS_AutoRasp, "U_OPLATA")
                 GridAutoRasp.DataMember = "U_OPLATA"
 
                 ' RowNumber is zero-based, hence the +1: the third of 12 rows shows "3 / 12", and

@@ -26,15 +26,17 @@ Partial Public Class FrmRaspOplataOplata
 
             ' Fill appends rows to an existing table, so the previous rows are cleared first.
             ' Without this, each reload would show the old rows plus the new ones.
+            ' Mono's DataGrid, left bound while its DataSet is emptied and filled, meets the fill's new position before its
+            ' new rows and fails inside, and from then on keeps its current row: it is unbound for the refill.
+            GridAutoNotRasp.DataSource = Nothing
             DS_AutoNotRasp.Clear()
             dacAutoNotRasp.Fill(DS_AutoNotRasp, "U_OPLATA")
 
             ' Tables(0) is "U_OPLATA", the only table filled into this DataSet here.
             GridsNotRaspRowCount = DS_AutoNotRasp.Tables(0).Rows.Count
 
-            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
-            ' only for a new source: the grid is bound anew straight to the table.
-            GridAutoNotRasp.DataSource = Nothing : GridAutoNotRasp.SetDataBinding(DS_AutoNotRasp, "U_OPLATA")
+            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style: it is bound straight to the table.
+            GridAutoNotRasp.SetDataBinding(DS_AutoNotRasp, "U_OPLATA")
             GridAutoNotRasp.DataMember = "U_OPLATA"
 
             ' Shows the 1-based current row over the row count. For example, row index 2 of 12

@@ -29,13 +29,15 @@ Partial Public Class FrmRaspOplataOplata
 
             ' DS_HandRasp must already exist; it is not created here. Clear drops the rows but
             ' keeps the table schema, so Fill refills the same "U_OPLATA" table.
+            ' Mono's DataGrid, left bound while its DataSet is emptied and filled, meets the fill's new position before its
+            ' new rows and fails inside, and from then on keeps its current row: it is unbound for the refill.
+            GridHandRasp.DataSource = Nothing
             DS_HandRasp.Clear()
             MySQLAdapter.Fill(DS_HandRasp, "U_OPLATA")
             ' The table name here, in Fill and in tsHandR.MappingName must all be "U_OPLATA", or
             ' the style is not applied.
-            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
-            ' only for a new source: the grid is bound anew straight to the table.
-            GridHandRasp.DataSource = Nothing : GridHandRasp.SetDataBinding(DS_HandRasp, "U_OPLATA")
+            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style: it is bound straight to the table.
+            GridHandRasp.SetDataBinding(DS_HandRasp, "U_OPLATA")
             GridHandRasp.DataMember = "U_OPLATA"
             ' Example: with 5 rows and the cursor on row index 2, the label reads "3 / 5".
             LbCountHandRasp.Text = IIf(GridsRaspRowCount = 0, "0", CStr(GridHandRasp.CurrentCell.RowNumber + 1)) & _

@@ -20,14 +20,16 @@ Partial Public Class FrmRaspOplataOplata
                                            gConString)
             ' Fill appends to an existing table, so clearing it first stops rows from earlier
             ' loads piling up.
+            ' Mono's DataGrid, left bound while its DataSet is emptied and filled, meets the fill's new position before its
+            ' new rows and fails inside, and from then on keeps its current row: it is unbound for the refill.
+            GridHandNotRasp.DataSource = Nothing
             DS_HandNotRasp.Clear()
             daNR.Fill(DS_HandNotRasp, "U_OPLATA")
 
             ' The DataMember must match the style's MappingName "U_OPLATA", or the grid ignores
             ' the style.
-            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
-            ' only for a new source: the grid is bound anew straight to the table.
-            GridHandNotRasp.DataSource = Nothing : GridHandNotRasp.SetDataBinding(DS_HandNotRasp, "U_OPLATA")
+            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style: it is bound straight to the table.
+            GridHandNotRasp.SetDataBinding(DS_HandNotRasp, "U_OPLATA")
             GridHandNotRasp.DataMember = "U_OPLATA"
 
             ' IIf evaluates both of its branches, so CurrentCell is read even when the count is 0.

@@ -26,15 +26,17 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
                 da_auto = New SqlClient.SqlDataAdapter("EXECUTE U_SPR_CONFIRM_SELECT_RASPRED  @RESIDENT_ID = " & RESIDENT_ID_Saved.ToString & ", @OPL_ID       = " & OPL_ID_Saved.ToString, gConString)
                 ' Clear empties the rows of every table in DS_AutoRasp but keeps the schema.
                 ' Without it, Fill would append to the rows of an earlier load.
+                ' Mono's DataGrid, left bound while its DataSet is emptied and filled, meets the fill's new position before its
+                ' new rows and fails inside, and from then on keeps its current row: it is unbound for the refill.
+                GridAutoRasp.DataSource = Nothing
                 DS_AutoRasp.Clear()
 
                 da_auto.Fill(DS_AutoRasp, "U_SPR_CONFIRM")
                 ' The count is read from the first table, so U_SPR_CONFIRM must be the first table
                 ' in DS_AutoRasp.
                 GridsRaspRowCount = DS_AutoRasp.Tables(0).Rows.Count
-                ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
-                ' only for a new source: the grid is bound anew straight to the table.
-                GridAutoRasp.DataSource = Nothing : GridAutoRasp.SetDataBinding(DS_AutoRasp, "U_SPR_CONFIRM")
+                ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style: it is bound straight to the table.
+                GridAutoRasp.SetDataBinding(DS_AutoRasp, "U_SPR_CONFIRM")
                 GridAutoRasp.DataMember = "U_SPR_CONFIRM"
 
                 ' RowNumber is zero-based, hence +1: the third of 12 rows shows "3 / 12". IIf

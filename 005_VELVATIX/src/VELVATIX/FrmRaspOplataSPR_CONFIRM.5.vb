@@ -31,14 +31,16 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
             ' Fill adds rows to an existing table, so without Clear the previous payment's rows
             ' would stay. Clearing first also means a failed Fill leaves the grid empty instead of
             ' showing old rows.
+            ' Mono's DataGrid, left bound while its DataSet is emptied and filled, meets the fill's new position before its
+            ' new rows and fails inside, and from then on keeps its current row: it is unbound for the refill.
+            Me.GridAutoNotRasp.DataSource = Nothing
             DS_AutoNotRasp.Clear()
             SqlCom.Fill(DS_AutoNotRasp, "U_SPR_CONFIRM")
             ' Tables(0) is taken as the U_SPR_CONFIRM table, so this DataSet is expected to hold
             ' that table first.
             Me.GridsNotRaspRowCount = DS_AutoNotRasp.Tables(0).Rows.Count
-            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
-            ' only for a new source: the grid is bound anew straight to the table.
-            Me.GridAutoNotRasp.DataSource = Nothing : Me.GridAutoNotRasp.SetDataBinding(DS_AutoNotRasp, "U_SPR_CONFIRM")
+            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style: it is bound straight to the table.
+            Me.GridAutoNotRasp.SetDataBinding(DS_AutoNotRasp, "U_SPR_CONFIRM")
             ' DataMember has to equal the table style's MappingName, or the grid ignores the style
             ' and falls back to default columns.
             Me.GridAutoNotRasp.DataMember = "U_SPR_CONFIRM"

@@ -17,11 +17,13 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
                                       "@OPL_ID      = " & OPL_ID_Saved.ToString, gConString)
             ' Old rows are cleared first so that Fill does not add the new result to the rows of
             ' the previous load.
+            ' Mono's DataGrid, left bound while its DataSet is emptied and filled, meets the fill's new position before its
+            ' new rows and fails inside, and from then on keeps its current row: it is unbound for the refill.
+            GridHandRasp.DataSource = Nothing
             DS_HandRasp.Clear()
             DA_HandRaspr.Fill(DS_HandRasp, "U_SPR_CONFIRM")
-            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
-            ' only for a new source: the grid is bound anew straight to the table.
-            GridHandRasp.DataSource = Nothing : GridHandRasp.SetDataBinding(DS_HandRasp, "U_SPR_CONFIRM")
+            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style: it is bound straight to the table.
+            GridHandRasp.SetDataBinding(DS_HandRasp, "U_SPR_CONFIRM")
             GridHandRasp.DataMember = "U_SPR_CONFIRM"
             ' Shows a one-based position, e.g. the third of ten rows reads "3 / 10". With no rows
             ' it shows "0 / 0".

@@ -21,11 +21,13 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
 
             ' Fill adds to whatever the table already holds, so it is cleared first to keep only
             ' this result.
+            ' Mono's DataGrid, left bound while its DataSet is emptied and filled, meets the fill's new position before its
+            ' new rows and fails inside, and from then on keeps its current row: it is unbound for the refill.
+            GridHandNotRasp.DataSource = Nothing
             DS_HandNotRasp.Clear()
             conU_SPR_CONFIRM_SELECT_NOTRASPRED.Fill(DS_HandNotRasp, "U_SPR_CONFIRM")
-            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
-            ' only for a new source: the grid is bound anew straight to the table.
-            GridHandNotRasp.DataSource = Nothing : GridHandNotRasp.SetDataBinding(DS_HandNotRasp, "U_SPR_CONFIRM")
+            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style: it is bound straight to the table.
+            GridHandNotRasp.SetDataBinding(DS_HandNotRasp, "U_SPR_CONFIRM")
             GridHandNotRasp.DataMember = "U_SPR_CONFIRM"
             '------- set Count -------
             LbCountHandNotRasp.Text = _

@@ -32,15 +32,17 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
                                            , gConString)
             ' Clearing first stops a reload from appending rows to the old ones. DS_AutoRasp must
             ' already be created, or this line throws into the Catch below.
+            ' Mono's DataGrid, left bound while its DataSet is emptied and filled, meets the fill's new position before its
+            ' new rows and fails inside, and from then on keeps its current row: it is unbound for the refill.
+            GridAutoRasp.DataSource = Nothing
             DS_AutoRasp.Clear()
             Grids_Cmd.Fill(DS_AutoRasp, "U_OPLATA")
             ' Tables(0) is taken as the "U_OPLATA" table just filled, so the DataSet must hold no
             ' other table ahead of it.
             GridsRaspRowCount = DS_AutoRasp.Tables(0).Rows.Count
             ' Grid 
-            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
-            ' only for a new source: the grid is bound anew straight to the table.
-            GridAutoRasp.DataSource = Nothing : GridAutoRasp.SetDataBinding(DS_AutoRasp, "U_OPLATA")
+            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style: it is bound straight to the table.
+            GridAutoRasp.SetDataBinding(DS_AutoRasp, "U_OPLATA")
             ' Must equal the style's MappingName "U_OPLATA", or the grid ignores tsAutoR and shows
             ' raw columns.
             GridAutoRasp.DataMember = "U_OPLATA"

@@ -12,14 +12,16 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
             ' Fill adds to whatever the table already holds, so the rows from the previous load
             ' are cleared first. DS_AutoNotRasp is never created in this method, so it must
             ' already exist before the first call.
+            ' Mono's DataGrid, left bound while its DataSet is emptied and filled, meets the fill's new position before its
+            ' new rows and fails inside, and from then on keeps its current row: it is unbound for the refill.
+            Me.GridAutoNotRasp.DataSource = Nothing
             DS_AutoNotRasp.Clear()
             SqlComm.Fill(DS_AutoNotRasp, "U_OPLATA")
             ' Tables(0) is read as the "U_OPLATA" table. This holds only while the dataset
             ' contains no other table ahead of it.
             GridsNotRaspRowCount = DS_AutoNotRasp.Tables(0).Rows.Count
-            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
-            ' only for a new source: the grid is bound anew straight to the table.
-            Me.GridAutoNotRasp.DataSource = Nothing : Me.GridAutoNotRasp.SetDataBinding(DS_AutoNotRasp, "U_OPLATA")
+            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style: it is bound straight to the table.
+            Me.GridAutoNotRasp.SetDataBinding(DS_AutoNotRasp, "U_OPLATA")
             Me.GridAutoNotRasp.DataMember = "U_OPLATA"
             ' RowNumber is zero-based, so the first of 12 rows shows "1 / 12". An empty result
             ' shows "0 / 0".

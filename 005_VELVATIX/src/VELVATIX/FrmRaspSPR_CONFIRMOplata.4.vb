@@ -27,11 +27,13 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
 
             ' Fill adds rows to an existing table, so old rows are removed first to keep a reload
             ' from stacking results. The table schema is kept.
+            ' Mono's DataGrid, left bound while its DataSet is emptied and filled, meets the fill's new position before its
+            ' new rows and fails inside, and from then on keeps its current row: it is unbound for the refill.
+            GridHandRasp.DataSource = Nothing
             DS_HandRasp.Clear()
             cmd_HandRaspr.Fill(DS_HandRasp, "U_OPLATA")
-            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
-            ' only for a new source: the grid is bound anew straight to the table.
-            GridHandRasp.DataSource = Nothing : GridHandRasp.SetDataBinding(DS_HandRasp, "U_OPLATA")
+            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style: it is bound straight to the table.
+            GridHandRasp.SetDataBinding(DS_HandRasp, "U_OPLATA")
             GridHandRasp.DataMember = "U_OPLATA"
 
             ' RowNumber is zero-based, so one is added. For example, RowNumber 2 with 7 rows shows

@@ -29,15 +29,17 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
             daSelDoc.SelectCommand.Parameters.AddWithValue("@FLAG_SELECT", intTYPE_PD)
 
             ' Предварительно очистить таблицу в DS
+            ' Mono's DataGrid, left bound while its DataSet is emptied and filled, meets the fill's new position before its
+            ' new rows and fails inside, and from then on keeps its current row: it is unbound for the refill.
+            Me.GridHandNotRasp.DataSource = Nothing
             DS_HandNotRasp.Clear()
 
             'заполняем набор данных
             daSelDoc.Fill(DS_HandNotRasp, "U_OPLATA")
 
             ' Настроить состав колонок грида
-            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style, and renews its rows
-            ' only for a new source: the grid is bound anew straight to the table.
-            Me.GridHandNotRasp.DataSource = Nothing : Me.GridHandNotRasp.SetDataBinding(DS_HandNotRasp, "U_OPLATA")
+            ' Mono's DataGrid, set to the DataSet alone, drops the columns of the grid's table style: it is bound straight to the table.
+            Me.GridHandNotRasp.SetDataBinding(DS_HandNotRasp, "U_OPLATA")
             ' The table name "U_OPLATA" here, in Fill and in the style's MappingName must be
             ' identical, or the grid binds to nothing or ignores the style.
             Me.GridHandNotRasp.DataMember = "U_OPLATA"
