@@ -287,6 +287,24 @@ Public Class VelvatixRaspredTests
     End Sub
 
     <Fact>
+    Public Sub ReturnIsDistributedByHandOntoTwoPaymentsInARowAndTakenBackFromTheSecond()
+        ' Each distribution reloads the lists; the rows chosen after it are the ones that take the sums.
+        Dim texts As List(Of String) = InDialog(OpenReturnOntoPayments(), Sub(f)
+            For Each opl As Integer In {OPL1, OPL2}
+                GoRow(Find(Of DataGrid)(f, "GridHandNotRasp"), "OPL_ID", opl)
+                Find(Of TextBox)(f, "TxtSumRasp").Text = If(opl = OPL1, "10", "20")
+                Press(f, "btnHandRasp")
+            Next
+            GoRow(Find(Of DataGrid)(f, "GridHandRasp"), "OPL_ID", OPL2)
+            Find(Of TextBox)(f, "TxtSumCancelRasp").Text = "20"
+            Press(f, "btnHandCancel")
+        End Sub, 3)
+        Assert.Equal("Отмена распределения выполнена успешно.", texts(3))
+        Assert.Equal(10D, CDec(Returned(OPL1)))
+        Assert.Null(Returned(OPL2))
+    End Sub
+
+    <Fact>
     Public Sub ReturnEnteredInThePaymentCardIsDistributedOntoAPayment()
         ' A return to the non-resident (138-I code 10800) entered in the card as a user enters it, then chosen in the list.
         OpenList("MnuOplata", "FFrmOplata")
