@@ -453,6 +453,19 @@ Public Class VelvatixContractsTests
         Assert.Equal(0, VELVATIX.FrmOBESPECH.intFGridRowCount)
     End Sub
 
+    ' Issue 33: Tab in an empty list, handed to the focused grid as the message loop hands it, leaves the program
+    ' running.
+    <Fact>
+    Public Sub TabInAnEmptyListLeavesTheProgramRunning()
+        NewPS(NewContract("1", Unique("Пс-")), "1")
+        OpenList("MenuKREDIT", "FFrmKREDIT")
+        Dim grid As DataGrid = VELVATIX.FrmKREDIT.FGrid
+        grid.Focus()
+        Dim tab As Message = Message.Create(grid.Handle, &H100, New IntPtr(Keys.Tab), IntPtr.Zero)
+        grid.PreProcessControlMessage(tab)
+        Assert.Equal(0, VELVATIX.FrmKREDIT.intFGridRowCount)
+    End Sub
+
     ' Job 5: credit given as prepayment or deferral, under a contract PS, filled from the pickers over
     ' sections II and III of the bank control sheet (operation 21030 reserves 10 % for 180 days).
     <Fact>

@@ -1578,12 +1578,24 @@ Module REFRESH
 
     ''' <summary>
     ''' A shown read-only list takes no new row: Mono's DataGrid would edit one in an empty list when it gets the
-    ''' focus. Each PositionInGrid variant calls this once its list has loaded.
+    ''' focus; nor does an empty one take Tab (NoTabInEmptyList, attached once however often the list loads). Each
+    ''' PositionInGrid variant calls this once its list has loaded.
     ''' </summary>
     Private Sub NoNewRowInShownList(ByVal pStateFrm As Integer, ByVal pFGrid As Windows.Forms.DataGrid)
         If pStateFrm = FrmScheta.StForm_List Or pStateFrm = FrmScheta.StForm_List_choose Then
             CType(CType(pFGrid.BindingContext(pFGrid.DataSource, pFGrid.DataMember), CurrencyManager).List, DataView).AllowNew = False
+            RemoveHandler pFGrid.PreviewKeyDown, AddressOf NoTabInEmptyList
+            AddHandler pFGrid.PreviewKeyDown, AddressOf NoTabInEmptyList
         End If
+    End Sub
+
+    ''' <summary>
+    ''' On Tab (or Shift+Tab) Mono's DataGrid moves to another column of an empty list too and fails there, before
+    ''' any handler of the program: in an empty list the grid takes the key as its own input and leaves it unused.
+    ''' </summary>
+    Private Sub NoTabInEmptyList(ByVal sender As Object, ByVal e As Windows.Forms.PreviewKeyDownEventArgs)
+        Dim grid As Windows.Forms.DataGrid = CType(sender, Windows.Forms.DataGrid)
+        e.IsInputKey = e.KeyCode = Keys.Tab AndAlso grid.BindingContext(grid.DataSource, grid.DataMember).Count = 0
     End Sub
 
     ''' <summary>
