@@ -290,6 +290,22 @@ Public Class VelvatixRequisitesTests
         Assert.Equal("00032537", g(g.CurrentRowIndex, col).ToString())
     End Sub
 
+    ' Issue 33: with nothing on the clipboard the context menu of a cell opens in both lists (its Popup raised as a
+    ' right-click raises it), Copy offered and Paste not.
+    <Fact>
+    Public Sub CellMenuOpensWithAnEmptyClipboard()
+        Clipboard.Clear()
+        For Each l As String() In {({"MnuBanks", "FFrmBanks", "REGNB", "CntMnuResident"}), ({"MnuAccounts", "FFrmScheta", "N_SCHET", "CntMnuSchet"})}
+            Dim list As Form = OpenList(l(0), l(1))
+            Dim g As DataGrid = Grid(CStr(list.Tag))
+            g.CurrentCell = New DataGridCell(0, ColumnNumber(CStr(list.Tag), l(2)))
+            Dim cellMenu As ContextMenu = CType(list.GetType().GetProperty(l(3), BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(list), ContextMenu)
+            GetType(ContextMenu).GetMethod("OnPopup", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(cellMenu, {EventArgs.Empty})
+            Assert.True(Menu(list, "MnuCopy").Enabled)
+            Assert.False(Menu(list, "MnuPaste").Enabled)
+        Next
+    End Sub
+
     <Fact>
     Public Sub ListReportsOfAccountsAndPartnersShowInTheReportWindow()
         ' (The list of banks: ReportsTests.ListOfBanksMenuShowsTheBanksReport.)

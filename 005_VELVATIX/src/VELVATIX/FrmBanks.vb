@@ -130,6 +130,7 @@ Partial Class FrmBanks
         If FGrid.CurrentRowIndex >= 0 Then
             If TSGrids.CheckSelectedCellBeforeRunFrmFindInCol = True Then
                 Dim Cdo As IDataObject = Clipboard.GetDataObject()
+                If Cdo Is Nothing Then Cdo = New DataObject ' Mono gives Nothing for an empty clipboard
                 'проверка буфера обмена на наличие текста
                 If Cdo.GetDataPresent(DataFormats.Text) Then
                     ' This tests whether clipboard text fits the cell by writing it and then

@@ -123,6 +123,7 @@ Public Class FrmScheta
         MnuPaste.Enabled = (False)
         If (FGrid.CurrentRowIndex >= 0 AndAlso CheckSelectedCellBeforeRunFrmFindInCol()) Then
             Dim Im_Object As IDataObject = Clipboard.GetDataObject()
+            If (Im_Object Is Nothing) Then Im_Object = New DataObject ' Mono gives Nothing for an empty clipboard
             If (Im_Object.GetDataPresent(DataFormats.Text) = (True)) Then
                 ' The clipboard text is written into the cell and the old value written back, to
                 ' test whether the cell accepts it. Any exception leaves Paste disabled.
