@@ -115,6 +115,19 @@ Public Class VelvatixRequisitesTests
         Return CInt(Run("VELVATIX.TSGrids", "GetColNumberByName", ListField(form, "FTS"), ListField(form, "FTSColumnsCount"), columnName))
     End Function
 
+    Private Declare Function XQueryTree Lib "libX11" (display As IntPtr, w As IntPtr, ByRef root As IntPtr, ByRef parent As IntPtr, ByRef children As IntPtr, ByRef count As Integer) As Integer
+
+    ' An X window's parent and its children, bottom first, as the X server stacks them (Mono's MDI children are
+    ' X windows of their MdiClient's window, each in a frame window of its own).
+    Private Shared Function XChildren(w As IntPtr, Optional ByRef parent As IntPtr = Nothing) As IntPtr()
+        Dim display As Object = Type.GetType("System.Windows.Forms.XplatUIX11, System.Windows.Forms").GetField("DisplayHandle", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+        Dim root, children As IntPtr, count As Integer
+        XQueryTree(CType(display, IntPtr), w, root, parent, children, count)
+        Dim stacked(count - 1) As IntPtr
+        If count > 0 Then Runtime.InteropServices.Marshal.Copy(children, stacked, 0, count)
+        Return stacked
+    End Function
+
     <Fact>
     Public Sub AuthorisedPersonIsAddedEditedAndDeletedFromItsList()
         OpenList("MnuUpolnom", "FFrmUpolnom")
@@ -288,6 +301,20 @@ Public Class VelvatixRequisitesTests
         ' The list shows the bank again as the database holds it once it is read anew.
         Run("VELVATIX.FrmBanks", "Load_Grid", 1)
         Assert.Equal("00032537", g(g.CurrentRowIndex, col).ToString())
+    End Sub
+
+    ' Issue 33: a list closed and opened again comes up in front of the other lists.
+    <Fact>
+    Public Sub ListOpenedAgainIsInFront()
+        Dim accounts As Form = OpenList("MnuAccounts", "FFrmScheta")
+        Dim banks As Form = OpenList("MnuBanks", "FFrmBanks")
+        banks.Close()
+        OpenList("MnuBanks", "FFrmBanks")
+        Dim accountsFrame, banksFrame As IntPtr
+        XChildren(accounts.Handle, accountsFrame)
+        XChildren(banks.Handle, banksFrame)
+        Dim stacked As IntPtr() = XChildren(main.Controls.OfType(Of MdiClient)().First().Handle)
+        Assert.True(Array.IndexOf(stacked, banksFrame) > Array.IndexOf(stacked, accountsFrame))
     End Sub
 
     ' Issue 33: with nothing on the clipboard the context menu of a cell opens in both lists (its Popup raised as a

@@ -144,10 +144,13 @@ Partial Public Class FrmMain
     ''' These Run methods never create the form, so the field must already hold an instance. Setting
     ''' MdiParent, then Show and Activate, brings an open form to the front instead of opening a
     ''' second copy.
+    ''' SendToBack comes between them: Mono activates a form shown again before its window is mapped,
+    ''' so that window would stay behind the others although the form counts as the front one.
     ''' </summary>
     Private Sub RunFrmBanks()
         FFrmBanks.MdiParent = Me
         FFrmBanks.Show()
+        FFrmBanks.SendToBack()
         FFrmBanks.Activate()
     End Sub
 
@@ -155,36 +158,42 @@ Partial Public Class FrmMain
     Private Sub RunFrmUpolnom()
         FFrmUpolnom.MdiParent = Me
         FFrmUpolnom.Show()
+        FFrmUpolnom.SendToBack()
         FFrmUpolnom.Activate()
     End Sub
 
     Private Sub RunFrmScheta()
         FFrmScheta.MdiParent = Me
         FFrmScheta.Show()
+        FFrmScheta.SendToBack()
         FFrmScheta.Activate()
     End Sub
 
     Private Sub RunFrmIn_Partner()
         FFrmIn_Partner.MdiParent = Me
         FFrmIn_Partner.Show()
+        FFrmIn_Partner.SendToBack()
         FFrmIn_Partner.Activate()
     End Sub
 
     Private Sub RunFrmIn_Part_Banks()
         FFrmIn_Part_Banks.MdiParent = Me
         FFrmIn_Part_Banks.Show()
+        FFrmIn_Part_Banks.SendToBack()
         FFrmIn_Part_Banks.Activate()
     End Sub
 
     Private Sub RunFrmDOGOVOR()
         FFrmDOGOVOR.MdiParent = Me
         FFrmDOGOVOR.Show()
+        FFrmDOGOVOR.SendToBack()
         FFrmDOGOVOR.Activate()
     End Sub
 
     Private Sub RunFrmListPS()
         FFrmListPS.MdiParent = Me
         FFrmListPS.Show()
+        FFrmListPS.SendToBack()
         FFrmListPS.Activate()
     End Sub
 
@@ -192,48 +201,56 @@ Partial Public Class FrmMain
         FFrmOplataItogi.MdiParent = Me 'Нужно чтобы форма строилась (загружались данные, устанавливались подсвеченные строки, выбирались зарег. нарушения и пр. !!!
         FFrmOplata.MdiParent = Me
         FFrmOplata.Show()
+        FFrmOplata.SendToBack()
         FFrmOplata.Activate()
     End Sub
 
     Private Sub RunFrmFiles()
         FFrmFiles.MdiParent = Me
         FFrmFiles.Show()
+        FFrmFiles.SendToBack()
         FFrmFiles.Activate()
     End Sub
 
     Private Sub RunFrmSPR_VAL_OPR()
         FFrmSPR_VAL_OPR.MdiParent = Me
         FFrmSPR_VAL_OPR.Show()
+        FFrmSPR_VAL_OPR.SendToBack()
         FFrmSPR_VAL_OPR.Activate()
     End Sub
 
     Private Sub RunFrmSPR_CONFIRM()
         FFrmSPR_CONFIRM.MdiParent = Me
         FFrmSPR_CONFIRM.Show()
+        FFrmSPR_CONFIRM.SendToBack()
         FFrmSPR_CONFIRM.Activate()
     End Sub
 
     Private Sub RunFrmSPR_RUB()
         FFrmSPR_RUB.MdiParent = Me
         FFrmSPR_RUB.Show()
+        FFrmSPR_RUB.SendToBack()
         FFrmSPR_RUB.Activate()
     End Sub
 
     Private Sub RunFrmOBESPECH()
         FFrmOBESPECH.MdiParent = Me
         FFrmOBESPECH.Show()
+        FFrmOBESPECH.SendToBack()
         FFrmOBESPECH.Activate()
     End Sub
 
     Private Sub RunFrmKREDIT()
         FFrmKREDIT.MdiParent = Me
         FFrmKREDIT.Show()
+        FFrmKREDIT.SendToBack()
         FFrmKREDIT.Activate()
     End Sub
 
     Private Sub RunFrmISPOLNEN()
         FFrmISPOLNEN.MdiParent = Me
         FFrmISPOLNEN.Show()
+        FFrmISPOLNEN.SendToBack()
         FFrmISPOLNEN.Activate()
     End Sub
 

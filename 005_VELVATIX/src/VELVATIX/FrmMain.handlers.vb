@@ -13,6 +13,7 @@ Partial Public Class FrmMain
     Private Sub RunFrmPD()
         FFrmPD.MdiParent = Me
         FFrmPD.Show()
+        FFrmPD.SendToBack()
         FFrmPD.Activate()
     End Sub
 
