@@ -69,8 +69,7 @@ Public Class VelvatixPaymentsTests
     Private Shared Sub Press(b As Button)
         Dim c As Control = b
         Do While c IsNot Nothing
-            ' (Mono leaves the page shown first hidden until it is selected again.)
-            If TypeOf c Is TabPage Then CType(c.Parent, TabControl).SelectedTab = CType(c, TabPage) : c.Show()
+            If TypeOf c Is TabPage Then CType(c.Parent, TabControl).SelectedTab = CType(c, TabPage)
             c = c.Parent
         Loop
         b.PerformClick()

@@ -200,6 +200,21 @@ Public Class VelvatixPdTests
         Assert.Equal("исправлен", CStr(Query("SELECT PRIM FROM SPR_CONFIRM WHERE PD_ID = @p0", pd).Rows(0)(0)))
     End Sub
 
+    ' The card opens on its first tab, Основная информация, drawn (its placeholder page taken out in Load).
+    <Fact>
+    Public Sub PdCardOpensOnItsFirstTabDrawn()
+        OpenPD()
+        GoRow(VELVATIX.FrmPD.FGrid, PdId(PS_ID, Nothing, 1))
+        Dim shown As Boolean = False
+        Using answer As New DialogAnswer(Later(Sub(f)
+                                                   shown = Find(Of TabPage)(f, "TabPageGeneral").Visible
+                                                   f.Close()
+                                               End Sub))
+            VELVATIX.FrmMain.ButtonEditClick()
+        End Using
+        Assert.True(shown)
+    End Sub
+
     <Fact>
     Public Sub PdOutsideACertificateIsCorrectedInItsCard()
         OpenPD()

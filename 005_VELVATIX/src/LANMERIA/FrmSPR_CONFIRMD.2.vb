@@ -17,6 +17,7 @@ Partial Public Class FrmSPR_CONFIRMD
     Private Sub FrmSPR_CONFIRMD_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' Disposing the page removes it from its tab control before anything else is shown.
+        TabControl1.SelectedTab = TabPageGeneral ' Mono shows no page when the selected one goes: the first real page is selected before
         TabPageNull.Dispose()
 
         ' RESIDENT_ID

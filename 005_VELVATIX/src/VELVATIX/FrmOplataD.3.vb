@@ -19,6 +19,7 @@ Partial Public Class FrmOplataD
     Private Sub FrmOplataD_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
         ' Disposing a tab page also removes it from its tab control before the form is shown.
+        tabOPLATA_D.SelectedTab = tabOPLATA ' Mono shows no page when the selected one goes: the first real page is selected before
         TabPageNull.Dispose()
         ' Close and Dispose do not end this handler, so Exit Sub is needed to skip the rest of the
         ' loading.

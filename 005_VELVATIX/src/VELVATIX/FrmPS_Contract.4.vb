@@ -8,6 +8,7 @@ Partial Public Class FrmPS_Contract
 
         ' Disposing the service tab removes it from TabPS_Contract before the form is shown, so
         ' the user never sees it.
+        TabPS_Contract.SelectedTab = TabResidentRekvizit ' Mono shows no page when the selected one goes: the first real page is selected before
         TabPageNull.Dispose()                                                             'сразу скрываем служебную вкладку
         ' The caller must set RESIDENT_ID_Saved before showing the form. A value of zero or below
         ' closes the form without filling anything.

@@ -34,6 +34,7 @@ Partial Public Class FrmPS_Contract_138I
 
     Private Sub FrmPS_Contract_138I_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'Убираем ненужную TabPage
+        TabPS_Contract.SelectedTab = TabResidentRekvizit ' Mono shows no page when the selected one goes: the first real page is selected before
         TabPageNull.Dispose()
 
         ' These Shared references are overwritten on each Load, so they point to the grids of the

@@ -8,6 +8,7 @@ Partial Public Class FrmPS_Credit
 	Private Sub FrmPS_Credit_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 		' The placeholder tab is disposed before anything else so it never appears, whichever way
 		' the load ends.
+		TabPS_Credit.SelectedTab = TabResidentRekvizit ' Mono shows no page when the selected one goes: the first real page is selected before
 		TabPageNull.Dispose()
 
 		' Without a selected participant the form closes and disposes itself inside Load, and

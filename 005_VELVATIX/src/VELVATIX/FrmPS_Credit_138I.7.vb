@@ -6,6 +6,7 @@ Partial Public Class FrmPS_Credit_138I
 
         ' Disposing the placeholder page also removes it from its tab control, so it is never
         ' shown.
+        TabPS_Credit.SelectedTab = TabResidentRekvizit ' Mono shows no page when the selected one goes: the first real page is selected before
         TabPageNull.Dispose()
 
         ' These fields are Shared, so they outlive the window and a second open window overwrites

@@ -12,6 +12,7 @@ Partial Public Class FrmSPR_RUBD
     ''
     Private Sub FrmSPR_RUBD_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '
+        TabControl1.SelectedTab = TabPageGeneral ' Mono shows no page when the selected one goes: the first real page is selected before
         TabPageNull.Dispose()
         '
         If RESIDENT_ID_Saved <= 0 Then

@@ -7,6 +7,7 @@ Partial Public Class FrmSPR_VAL_OPRD
 
         ' The placeholder tab page is removed before anything else, so it never appears in any
         ' mode.
+        TabControl1.SelectedTab = TabPageGeneral ' Mono shows no page when the selected one goes: the first real page is selected before
         TabPageNull.Dispose()
 
         ' The form cannot work without a participant, so it closes before any list is loaded.

@@ -7,6 +7,7 @@ Partial Public Class FrmSPR_VAL_OPRD_138I
     Private Sub FrmSPR_VAL_OPRD_138I_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Disposing the tab page also removes it from its tab control, so that page never appears
         ' in any mode.
+        TabControl1.SelectedTab = TabPageGeneral ' Mono shows no page when the selected one goes: the first real page is selected before
         TabPageNull.Dispose()
         ' RESIDENT_ID_Saved is a shared field set by the caller; zero or negative means no
         ' participant is chosen, so the form closes before any reference list is filled.
