@@ -100,4 +100,34 @@ Public Class VelvatixFormsTests
             edit.Close()
         End Using
     End Sub
+
+    ' Issue 34: Mono scales a window of AutoScaleBaseSize as it loads. Each form with tab pages is shown (with no
+    ' participant or record chosen most say so and close, scaled all the same); every control of each page lies inside
+    ' its page.
+    <Fact>
+    Public Sub TabPagesKeepTheirControlsInsideWhenTheWindowIsScaled()
+        Dim outside As New List(Of String)
+        For Each f As Form In {New VELVATIX.FrmRaspOplataOplata, New VELVATIX.FrmRaspOplataSPR_CONFIRM, New VELVATIX.FrmRaspSPR_CONFIRMOplata,
+                               New VELVATIX.FrmDOGOVOR_Contract, New VELVATIX.FrmDOGOVOR_Credit, New VELVATIX.FrmOplataD,
+                               New VELVATIX.FrmPS_Contract, New VELVATIX.FrmPS_Contract_138I, New VELVATIX.FrmPS_Credit,
+                               New VELVATIX.FrmPS_Credit_138I, New VELVATIX.FrmSPR_RUBD, New VELVATIX.FrmSPR_VAL_OPRD,
+                               New VELVATIX.FrmSPR_VAL_OPRD_138I, New VELVATIX.FrmSPR_CONFIRMD, New VELVATIX.FrmTunerOplataD,
+                               New VELVATIX.FrmTunerSPR_CONFIRMD}
+            Dim pages As New List(Of Control), found As New Queue(Of Control)({f})
+            Do While found.Count > 0
+                Dim c As Control = found.Dequeue()
+                If TypeOf c Is TabPage Then pages.Add(c)
+                For Each k As Control In c.Controls
+                    found.Enqueue(k)
+                Next
+            Loop
+            Dim placed = pages.SelectMany(Function(p) p.Controls.Cast(Of Control)().Select(Function(k) (Page:=p, Control:=k))).ToList()
+            Using answer As New DialogAnswer(DialogResult.OK)
+                f.Show()
+            End Using
+            outside.AddRange(placed.Where(Function(x) Not x.Page.ClientRectangle.Contains(x.Control.Bounds)).Select(Function(x) f.Name & " " & x.Control.Name))
+            f.Dispose()
+        Next
+        Assert.Empty(outside)
+    End Sub
 End Class

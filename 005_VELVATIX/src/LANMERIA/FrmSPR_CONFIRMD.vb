@@ -53,6 +53,7 @@ Partial Public Class FrmSPR_CONFIRMD
         MyBase.New()
         'This call is required by the Windows Form Designer.
         InitializeComponent()
+        HoldTabPagesTillLoad(Me)
     End Sub
     'Form overrides dispose to clean up the component list.
 

@@ -239,4 +239,27 @@ ReadCCFEASETError:
     Public Function FormatDateForDDdotMMdotYYYY(ByVal dMyDate As Date) As String
         Return Format(dMyDate, "dd.MM.yyyy")
     End Function
+
+    ''' <summary>
+    ''' Called by a form with tab pages after InitializeComponent. Mono scales a form of AutoScaleBaseSize when it
+    ''' loads, after its tab controls have sized their pages to the window: the anchored controls of a page would grow
+    ''' with the page and then be scaled once more. A page its tab control sized before taking its own size (the
+    ''' control's Font set after the pages were added) would also have taken its controls' anchors from that small
+    ''' size. So the pages keep their layout until the form's Load, and then take their controls' anchors as they stand.
+    ''' </summary>
+    Public Sub HoldTabPagesTillLoad(ByVal pForm As Form)
+        Dim pages As New List(Of Control), found As New Queue(Of Control)
+        found.Enqueue(pForm)
+        Do While found.Count > 0
+            Dim c As Control = found.Dequeue()
+            If TypeOf c Is TabPage Then
+                c.SuspendLayout()
+                pages.Add(c)
+            End If
+            For Each k As Control In c.Controls
+                found.Enqueue(k)
+            Next
+        Loop
+        AddHandler pForm.Load, Sub() pages.ForEach(Sub(p) p.ResumeLayout(False))
+    End Sub
 End Module

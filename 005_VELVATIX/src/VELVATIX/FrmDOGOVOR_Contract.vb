@@ -62,6 +62,7 @@ Public Class FrmDOGOVOR_Contract
     Public Sub New()
         MyBase.New()
         InitializeComponent()
+        HoldTabPagesTillLoad(Me)
     End Sub
 
     Private Sub FrmDOGOVOR_Contract_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

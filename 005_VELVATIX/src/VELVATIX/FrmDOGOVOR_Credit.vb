@@ -57,6 +57,7 @@ Public Class FrmDOGOVOR_Credit
     Public Sub New()
         MyBase.New()
         InitializeComponent()
+        HoldTabPagesTillLoad(Me)
     End Sub
 
     Private Sub FrmDOGOVOR_Credit_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

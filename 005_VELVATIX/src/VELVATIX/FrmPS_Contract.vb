@@ -136,6 +136,7 @@ Partial Public Class FrmPS_Contract
     ''' </summary>
     Public Sub New()
         InitializeComponent()
+        HoldTabPagesTillLoad(Me)
     End Sub
 
     'Форма переопределяет dispose для очистки списка компонентов.

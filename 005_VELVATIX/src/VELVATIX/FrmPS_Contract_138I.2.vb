@@ -9,6 +9,7 @@ Partial Public Class FrmPS_Contract_138I
 
         'Этот вызов является обязательным для конструктора форм Windows Forms.
         InitializeComponent()
+        HoldTabPagesTillLoad(Me)
 
     End Sub
 

@@ -46,6 +46,7 @@ Partial Public Class FrmPS_Credit
     ''' </summary>
     Public Sub New()
         InitializeComponent()
+        HoldTabPagesTillLoad(Me)
     End Sub
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)

@@ -150,6 +150,7 @@ Partial Public Class FrmPS_Credit_138I
         ' then are the designer controls built.
         MyBase.New()
         InitializeComponent()
+        HoldTabPagesTillLoad(Me)
     End Sub
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)

@@ -22,6 +22,7 @@ Partial Public Class FrmRaspOplataOplata
         InitializeComponent()
 
         'Add any initialization after the InitializeComponent() call
+        HoldTabPagesTillLoad(Me)
 
     End Sub
 

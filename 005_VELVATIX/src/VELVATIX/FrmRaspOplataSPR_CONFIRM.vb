@@ -117,6 +117,7 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
         ' this call returns.
         MyBase.New()
         InitializeComponent()
+        HoldTabPagesTillLoad(Me)
     End Sub
 
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)

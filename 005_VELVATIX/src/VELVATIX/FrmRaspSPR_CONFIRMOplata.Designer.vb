@@ -30,6 +30,7 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
 
     Public Sub New()
         InitializeComponent()
+        HoldTabPagesTillLoad(Me)
     End Sub
 
     'Form overrides dispose to clean up the component list.

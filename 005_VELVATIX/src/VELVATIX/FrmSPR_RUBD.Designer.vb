@@ -24,6 +24,7 @@ Partial Class FrmSPR_RUBD
 
     Public Sub New()
         InitializeComponent()
+        HoldTabPagesTillLoad(Me)
     End Sub
 
     'Форма переопределяет dispose для очистки списка компонентов.

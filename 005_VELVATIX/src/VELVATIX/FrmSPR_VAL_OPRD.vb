@@ -83,6 +83,7 @@ Partial Public Class FrmSPR_VAL_OPRD
     ''' </summary>
     Public Sub New()
         InitializeComponent()
+        HoldTabPagesTillLoad(Me)
     End Sub
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)

@@ -33,6 +33,7 @@ Partial Class FrmSPR_VAL_OPRD_138I
 
     Public Sub New()
         InitializeComponent()
+        HoldTabPagesTillLoad(Me)
     End Sub
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
