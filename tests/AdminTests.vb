@@ -222,6 +222,17 @@ Public Class AdminTests
         Assert.Equal(8, LogIn(id, "pw1"))
     End Sub
 
+    ' FrmChange, widened by its AutoScaleBaseSize under Mono, lies inside the main window's MDI area.
+    <Fact>
+    Public Sub UsersFormOpensWithItsButtonsInTheMdiArea()
+        LogInAdmin()
+        Dim frm As FrmChange = OpenUsers()
+        Dim area As Drawing.Rectangle = frm.Parent.RectangleToScreen(frm.Parent.ClientRectangle)
+        For Each b As Button In New Button() {frm.btnSave, frm.btnSQLServer, frm.btnExit, frm.btnSelectAll, frm.btnUnSelectAll}
+            Assert.True(area.Contains(b.RectangleToScreen(b.ClientRectangle)), b.Text)
+        Next
+    End Sub
+
     <Fact>
     Public Sub UserChecksRefuseEmptyIdMismatchAndDuplicate()
         LogInAdmin()

@@ -18,8 +18,12 @@ Public Class FrmUSER_ADM
 
     Private Sub mnuChange_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuChange.Click
 
+        ' Mono centres the child in the MDI area before its Load widens it (AutoScaleBaseSize) and moves it
+        ' with that scaling, so on its first showing it is centred again in the MDI area.
+        Dim blnFirst As Boolean = Not FFrmChange.Created
         FFrmChange.MdiParent = Me
         FFrmChange.Show()
+        If blnFirst Then FFrmChange.Location = New Point((FFrmChange.Parent.ClientSize.Width - FFrmChange.Width) \ 2, (FFrmChange.Parent.ClientSize.Height - FFrmChange.Height) \ 2)
 
     End Sub
 
