@@ -332,6 +332,20 @@ Public Class VelvatixPaymentsTests
         Assert.Equal(2, VELVATIX.FrmOplata.intFGridRowCount)
     End Sub
 
+    ' The card opened from a list's own menu (the list, an MDI child, its owner) lies wholly on the screen.
+    <Fact>
+    Public Sub CardFromAListMenuLiesOnTheScreen()
+        AddPayment(1, PS_ID, "1", "840", 100, "20240201")
+        Dim shown As Drawing.Rectangle
+        Using answer As New DialogAnswer(Later(Sub(f)
+                                                   shown = f.Bounds
+                                                   f.Close()
+                                               End Sub))
+            Menu(ShowList(), "MnuP_NEW_OPLATA").PerformClick()
+        End Using
+        Assert.True(Screen.PrimaryScreen.Bounds.Contains(shown), shown.ToString())
+    End Sub
+
     <Fact>
     Public Sub PaymentIsDeletedButNotWhileDistributed()
         Dim onPd As Integer = AddPayment(1, PS_ID, "1", "840", 100, "20240201")

@@ -1109,6 +1109,7 @@ Public Class FrmOplata
         FrmOplataD.Priz_ADD = True
         FrmOplataD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID
         FrmOplataD.Owner = Me
+        FrmOplataD.StartPosition = FormStartPosition.CenterScreen ' Mono would centre the card on this MDI child's place inside the main window, off the screen
         FrmOplataD.ShowDialog()
 
     End Sub

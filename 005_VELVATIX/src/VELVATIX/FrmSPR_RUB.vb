@@ -186,6 +186,7 @@ Public Class FrmSPR_RUB
         FrmOplataD.Priz_ADD = True
         FrmOplataD.RESIDENT_ID_Saved = GetCurRESIDENT_ID
         fd.Owner = Me
+        fd.StartPosition = FormStartPosition.CenterScreen ' Mono would centre the card on this MDI child's place inside the main window, off the screen
         fd.ShowDialog()
     End Sub
 

@@ -242,6 +242,7 @@ Public Class FrmSPR_VAL_OPR
         FrmOplataD.RESIDENT_ID_Saved = VELVATIX.REFRESH.GetCurRESIDENT_ID()
 
         frmOplata.Owner = Me
+        frmOplata.StartPosition = FormStartPosition.CenterScreen ' Mono would centre the card on this MDI child's place inside the main window, off the screen
         frmOplata.ShowDialog()
 
     End Sub
