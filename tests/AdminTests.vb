@@ -256,6 +256,25 @@ Public Class AdminTests
         Assert.Equal("pw", Query("EXECUTE U_USERS_SELECT_BY_ID @USER_ID = @P0", id).Rows(0)("USER_PW"))
     End Sub
 
+    ' Issue 40: the user list, dropped down, shows the users' IDs (Mono drew its rows blank at the designer's ItemHeight 13):
+    ' dark text pixels in its first rows as the X server shows them.
+    <Fact>
+    Public Sub UserListDropsDownWithItsIdsDrawn()
+        LogInAdmin()
+        Dim combo As ComboBox = OpenUsers().cmbUSER_ID
+        combo.DroppedDown = True
+        For i As Integer = 1 To 10
+            Application.DoEvents()
+            Threading.Thread.Sleep(50)
+        Next
+        Dim r As Drawing.Rectangle = combo.RectangleToScreen(New Drawing.Rectangle(3, combo.Height + 3, combo.Width - 6, 30))
+        Using shot As New Drawing.Bitmap(r.Width, r.Height), g As Drawing.Graphics = Drawing.Graphics.FromImage(shot)
+            g.CopyFromScreen(r.Location, Drawing.Point.Empty, r.Size)
+            combo.DroppedDown = False
+            Assert.True(Enumerable.Range(0, r.Width * r.Height).Count(Function(i) shot.GetPixel(i Mod r.Width, i \ r.Width).GetBrightness() < 0.3) > 20)
+        End Using
+    End Sub
+
     ' ---- 3. the participants a USER may see ----
 
     <Fact>

@@ -165,7 +165,6 @@ Partial Class FrmChange
                     Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cmbUSER_ID.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmbUSER_ID.ItemHeight = 13
         Me.cmbUSER_ID.Location = New System.Drawing.Point(168, 16)
         Me.cmbUSER_ID.MaxLength = 30
         Me.cmbUSER_ID.Name = "cmbUSER_ID"

@@ -222,7 +222,6 @@ Partial Class FrmSPR_CONFIRMD
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cmbPS.Enabled = False
         Me.cmbPS.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.cmbPS.ItemHeight = 13
         Me.cmbPS.Location = New System.Drawing.Point(232, 16)
         Me.cmbPS.MaxLength = 22
         Me.cmbPS.Name = "cmbPS"

@@ -1092,7 +1092,6 @@ Partial Public Class FrmOplataD
         Me.cmbIN_PART_BANKS.Anchor = (System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right
         Me.cmbIN_PART_BANKS.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmbIN_PART_BANKS.ItemHeight = 13
         Me.cmbIN_PART_BANKS.Location = New System.Drawing.Point(256, 25)
         Me.cmbIN_PART_BANKS.Name = "cmbIN_PART_BANKS"
         Me.cmbIN_PART_BANKS.Size = New System.Drawing.Size(440, 20)
@@ -1197,7 +1196,6 @@ Partial Public Class FrmOplataD
         Me.cmbListInPartner.Anchor = (System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right
         Me.cmbListInPartner.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cmbListInPartner.ItemHeight = 13
         Me.cmbListInPartner.Location = New System.Drawing.Point(248, 25)
         Me.cmbListInPartner.Name = "cmbListInPartner"
         Me.cmbListInPartner.Size = New System.Drawing.Size(448, 20)

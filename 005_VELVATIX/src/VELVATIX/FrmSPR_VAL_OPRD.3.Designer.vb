@@ -432,7 +432,6 @@ Partial Class FrmSPR_VAL_OPRD
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cmbNameVALK.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbNameVALK.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.cmbNameVALK.ItemHeight = 13
         Me.cmbNameVALK.Location = New System.Drawing.Point(448, 288)
         Me.cmbNameVALK.Name = "cmbNameVALK"
         Me.cmbNameVALK.Size = New System.Drawing.Size(264, 21)
@@ -442,7 +441,6 @@ Partial Class FrmSPR_VAL_OPRD
         'cmbVALK
         '
         Me.cmbVALK.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.cmbVALK.ItemHeight = 13
         Me.cmbVALK.Location = New System.Drawing.Point(376, 288)
         Me.cmbVALK.MaxLength = 3
         Me.cmbVALK.Name = "cmbVALK"
@@ -478,7 +476,6 @@ Partial Class FrmSPR_VAL_OPRD
         Me.cmbPS.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cmbPS.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.cmbPS.ItemHeight = 13
         Me.cmbPS.Location = New System.Drawing.Point(232, 264)
         Me.cmbPS.MaxLength = 22
         Me.cmbPS.Name = "cmbPS"
@@ -527,7 +524,6 @@ Partial Class FrmSPR_VAL_OPRD
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cmbNameVALP.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbNameVALP.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.cmbNameVALP.ItemHeight = 13
         Me.cmbNameVALP.Location = New System.Drawing.Point(448, 168)
         Me.cmbNameVALP.Name = "cmbNameVALP"
         Me.cmbNameVALP.Size = New System.Drawing.Size(264, 21)
@@ -537,7 +533,6 @@ Partial Class FrmSPR_VAL_OPRD
         'cmbVALP
         '
         Me.cmbVALP.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.cmbVALP.ItemHeight = 13
         Me.cmbVALP.Location = New System.Drawing.Point(376, 168)
         Me.cmbVALP.MaxLength = 3
         Me.cmbVALP.Name = "cmbVALP"
@@ -547,7 +542,6 @@ Partial Class FrmSPR_VAL_OPRD
         'cmbKODOP
         '
         Me.cmbKODOP.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.cmbKODOP.ItemHeight = 13
         Me.cmbKODOP.Location = New System.Drawing.Point(232, 144)
         Me.cmbKODOP.MaxLength = 5
         Me.cmbKODOP.Name = "cmbKODOP"
@@ -560,7 +554,6 @@ Partial Class FrmSPR_VAL_OPRD
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cmbDIRECTION.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbDIRECTION.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.cmbDIRECTION.ItemHeight = 13
         Me.cmbDIRECTION.Items.AddRange(New Object() {"1 - ЗАЧИСЛЕНИЕ", "2 - СПИСАНИЕ"})
         Me.cmbDIRECTION.Location = New System.Drawing.Point(232, 96)
         Me.cmbDIRECTION.Name = "cmbDIRECTION"
@@ -585,7 +578,6 @@ Partial Class FrmSPR_VAL_OPRD
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cmbNumSchet.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbNumSchet.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.cmbNumSchet.ItemHeight = 13
         Me.cmbNumSchet.Location = New System.Drawing.Point(464, 72)
         Me.cmbNumSchet.MaxLength = 50
         Me.cmbNumSchet.Name = "cmbNumSchet"

@@ -596,7 +596,6 @@ Partial Class FrmSPR_VAL_OPRD_138I
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cmbNameVALK.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbNameVALK.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.cmbNameVALK.ItemHeight = 13
         Me.cmbNameVALK.Location = New System.Drawing.Point(440, 328)
         Me.cmbNameVALK.Name = "cmbNameVALK"
         Me.cmbNameVALK.Size = New System.Drawing.Size(272, 21)
@@ -606,7 +605,6 @@ Partial Class FrmSPR_VAL_OPRD_138I
         'cmbVALK
         '
         Me.cmbVALK.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.cmbVALK.ItemHeight = 13
         Me.cmbVALK.Location = New System.Drawing.Point(344, 328)
         Me.cmbVALK.MaxLength = 3
         Me.cmbVALK.Name = "cmbVALK"
@@ -642,7 +640,6 @@ Partial Class FrmSPR_VAL_OPRD_138I
         Me.cmbPS.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cmbPS.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.cmbPS.ItemHeight = 13
         Me.cmbPS.Location = New System.Drawing.Point(248, 280)
         Me.cmbPS.MaxLength = 22
         Me.cmbPS.Name = "cmbPS"
@@ -687,7 +684,6 @@ Partial Class FrmSPR_VAL_OPRD_138I
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cmbNameVALP.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbNameVALP.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.cmbNameVALP.ItemHeight = 13
         Me.cmbNameVALP.Location = New System.Drawing.Point(440, 232)
         Me.cmbNameVALP.Name = "cmbNameVALP"
         Me.cmbNameVALP.Size = New System.Drawing.Size(272, 21)
@@ -697,7 +693,6 @@ Partial Class FrmSPR_VAL_OPRD_138I
         'cmbVALP
         '
         Me.cmbVALP.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.cmbVALP.ItemHeight = 13
         Me.cmbVALP.Location = New System.Drawing.Point(344, 232)
         Me.cmbVALP.MaxLength = 3
         Me.cmbVALP.Name = "cmbVALP"
@@ -707,7 +702,6 @@ Partial Class FrmSPR_VAL_OPRD_138I
         'cmbKODOP
         '
         Me.cmbKODOP.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.cmbKODOP.ItemHeight = 13
         Me.cmbKODOP.Location = New System.Drawing.Point(248, 208)
         Me.cmbKODOP.MaxLength = 5
         Me.cmbKODOP.Name = "cmbKODOP"
@@ -720,7 +714,6 @@ Partial Class FrmSPR_VAL_OPRD_138I
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cmbDIRECTION.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbDIRECTION.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.cmbDIRECTION.ItemHeight = 13
         Me.cmbDIRECTION.Location = New System.Drawing.Point(248, 184)
         Me.cmbDIRECTION.Name = "cmbDIRECTION"
         Me.cmbDIRECTION.Size = New System.Drawing.Size(464, 21)
@@ -742,7 +735,6 @@ Partial Class FrmSPR_VAL_OPRD_138I
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cmbNumSchet.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbNumSchet.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-        Me.cmbNumSchet.ItemHeight = 13
         Me.cmbNumSchet.Location = New System.Drawing.Point(248, 16)
         Me.cmbNumSchet.MaxLength = 50
         Me.cmbNumSchet.Name = "cmbNumSchet"
