@@ -369,6 +369,18 @@ Public Class VelvatixServiceTests
         VELVATIX.FrmMain.FFrmFiles.Close()
     End Sub
 
+    ' Issue 39: the document images opened from the menu with no document chosen (no PS yet) show their empty list
+    ' (Mono's DataGrid, left unbound, failed as soon as the list was shown and its grid lost the focus).
+    <Fact>
+    Public Sub DocumentImagesWithNoDocumentChosenShowAnEmptyList()
+        VELVATIX.FrmMain.FCmbPS.Items.Clear()
+        SetGlobal("strLastMDIForm", "")
+        Click("MnuGraficFiles")
+        Assert.Equal("Паспорт сделки - не выбран", VELVATIX.FrmFiles.FGrid.CaptionText)
+        Assert.Empty(CType(VELVATIX.FrmFiles.FGrid.DataSource, DataSet).Tables("U_FILES").Rows)
+        VELVATIX.FrmMain.FFrmFiles.Close()
+    End Sub
+
     ' Job 6: a list goes to Excel (the stand-in saves its cells as tab-separated text). Nothing in the program calls
     ' VK.ExportToExcel, so it is called directly.
     <Fact>

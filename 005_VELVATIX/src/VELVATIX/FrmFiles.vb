@@ -334,7 +334,9 @@ Public Class FrmFiles
             REM Признак того, нужно ли отображать кнопку «добавить» в Панели Управления
             AllowAdding = False
             REM Текст запроса
-            strSQL = ""
+            ' With no document chosen the query names none and finds no rows, so the grid still gets its empty
+            ' list (Mono's DataGrid fails unbound whenever it loses the focus).
+            strSQL = "EXECUTE U_GRAFIC_FILES_SELECT"
             ' All keys in FrmFilesD are cleared first, so a key from the previously shown document
             ' cannot reach the new query.
             FrmFilesD.TYPE_DOC = ""
@@ -627,8 +629,8 @@ Public Class FrmFiles
                        MsgBoxStyle.OkOnly)
 
             Else
-                ' An unhandled form name leaves strSQL empty, so no query runs and only the
-                ' caption is updated.
+                ' An unhandled form name keeps the query of no document, so the list is shown
+                ' empty.
                 MsgBox("Ошибка! " & _
                        "Нет обработки для списочной формы " & pMDIFormForFiles.ToString.Trim, _
                        MsgBoxStyle.OkOnly + MsgBoxStyle.Information, _
@@ -637,8 +639,7 @@ Public Class FrmFiles
 
             REM Заголовок формы
             FGrid.CaptionVisible = True
-            ' The caption is set even when no query runs, so it always shows the current header
-            ' text.
+            ' The caption is set on every load, so it always shows the current header text.
             FGrid.CaptionText = strHeader
 
             REM *****************************************************************************************
