@@ -13,6 +13,7 @@ Public Class DataGridExtended
 	Private ctRowsMnu As ContextMenu
 	Private UniqColumn As Integer
 	Private SelectColumn As Integer = -1
+	Private RowBeforeMouseDown As Integer = -1
 
     Public Property ShowRowsNumbers() As Boolean
         Get
@@ -230,7 +231,7 @@ Public Class DataGridExtended
         Next
         SelectRow(CurrUniqValue)
         ScrollToRow(CurrPosOfVSBar)
-        CheckBoxMassSelect.Checked = Check
+        If Not CheckBoxMassSelect Is Nothing Then CheckBoxMassSelect.Checked = Check
     End Sub
 
     Public Function GetColNumberByName(ByVal MappingName As String) As Integer
@@ -317,7 +318,7 @@ Public Class DataGridExtended
         If HitTest.Type = DataGrid.HitTestType.Cell Then
             If HitTest.Column = SelectColumnNumber Then
                 If MouseBtnClicked = MouseButtons.Left Then
-                    If CurrentRowIndex = HitTest.Row Then
+                    If RowBeforeMouseDown = HitTest.Row Then
                         ChangeRowSelectValue(HitTest.Row)
                     End If
                 End If
@@ -330,7 +331,7 @@ Public Class DataGridExtended
         Dim hdTest As System.Windows.Forms.DataGrid.HitTestInfo = HitTest(e.X, e.Y)
 
         ' A header click with rows flags a sort, so the next paint finds the clicked row again.
-        If hdTest.Type = DataGrid.HitTestType.ColumnHeader AndAlso RowsCount() > 0 Then IsSorted = True
+        If hdTest.Type = DataGrid.HitTestType.ColumnHeader AndAlso hdTest.Column <> SelectColumnNumber AndAlso RowsCount() > 0 Then IsSorted = True
 
         ' The base handler runs first so its row change is done before the current row is set
         ' here.
@@ -394,6 +395,7 @@ Public Class DataGridExtended
 		End Try
 
 		MouseBtnClicked = e.Button
+		RowBeforeMouseDown = CurrentRowIndex
 		MyBase.OnMouseDown(e)
     End Sub
 
@@ -433,7 +435,7 @@ Public Class DataGridExtended
                     Else
                         strIndex = RowNumber.ToString()
                     End If
-                    e.Graphics.DrawString(strIndex, Me.Font, New SolidBrush(Color.Black), 12, H1)
+                    e.Graphics.DrawString(strIndex, Me.Font, Brushes.Black, 12, H1)
                     H1 += H
                 End While
             End If
