@@ -40,12 +40,14 @@ Public Class DataGridImageColumn
         If m_bCenterImage AndAlso strValue <> "" Then
             ' The value must parse as an integer and be a valid index in ImageList, which must be
             ' assigned.
-            bounds.X += Int((bounds.Width - m_oImageList.Images(CInt(strValue)).Width) / 2)
-            bounds.Y += Int((bounds.Height - m_oImageList.Images(CInt(strValue)).Height) / 2)
+            bounds.X += Int((bounds.Width - m_oImageList.ImageSize.Width) / 2)
+            bounds.Y += Int((bounds.Height - m_oImageList.ImageSize.Height) / 2)
         End If
 
         If strValue <> "" Then
-            g.DrawImage(m_oImageList.Images(CInt(strValue)), bounds.X, bounds.Y)
+            Using oImage As Image = m_oImageList.Images(CInt(strValue))
+                g.DrawImage(oImage, bounds.X, bounds.Y)
+            End Using
         End If
     End Sub
 
