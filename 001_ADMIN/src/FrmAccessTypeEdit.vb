@@ -79,7 +79,7 @@ Public Class FrmAccessTypeEdit
         End If
     End Sub
     Private Function Check() As Boolean
-        If tbNotes.Text = "" Then
+        If tbNotes.Text.Trim = "" Then
             MsgError("Введите название типа доступа.", Me.Text)
             tbNotes.Focus()
             Return False
