@@ -14,7 +14,8 @@ Public Class FrmChange
 	Dim intCountUserResidents As Integer = 0
 
 
-	Private Sub FrmChange_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+	Private Sub FrmChange_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
+		If Not Me.Visible Then Exit Sub
 		cmbROLE.Enabled = True
 		cmbROLE.Items.Clear()
 		cmbROLE.Items.Add("Администратор Пользователей")
@@ -65,6 +66,8 @@ Public Class FrmChange
 
 			MsgError("Ошибка при выполнении хранимой процедуры U_USERS_SELECT: " & vbCrLf & ex.Message.ToString, Me.Text)
 			Exit Sub
+		Finally
+			gConString.Close()
 		End Try
 
 		If pUSER_ID.Trim.Length > 0 Then
@@ -813,5 +816,6 @@ Public Class FrmChange
 
 		FrmSQLServerAccess.fUSER_ID = cmbUSER_ID.Text.Trim
 		FRM.ShowDialog()
+		FRM.Dispose()
 	End Sub
 End Class
