@@ -512,10 +512,8 @@ Module Common
             ' Only the first row of the first result set is used; further rows are ignored.
             oUserRow = oUsersInfo.Tables(0).Rows.Item(0)
 
-            ' Only a row where both SQL_UNAME and SQL_PW are NULL is reported as unmapped,
-            ' returning 12. If just one of them is NULL, assigning DBNull to a String below
-            ' throws, and the catch returns 16 instead.
-            If (IsDBNull(oUserRow.Item("SQL_UNAME")) And IsDBNull(oUserRow.Item("SQL_PW"))) Then
+            ' A row where SQL_UNAME or SQL_PW is NULL is reported as unmapped, returning 12.
+            If (IsDBNull(oUserRow.Item("SQL_UNAME")) Or IsDBNull(oUserRow.Item("SQL_PW"))) Then
                 ' Для обоих не было заполнено 
                 MsgBox("Для Пользователя программных средств ВК УВЭД (" & gAppUserName & ")" & _
                        ControlChars.CrLf & _
@@ -1064,12 +1062,14 @@ Module Common
         Dim strOut As String
         Dim strSymbol As String
         Dim intJ As Integer
+        Dim intLast As Integer
 
         strSum = Trim(strSum)
 
         If (Len(Trim(strSum)) = 0) Then
             strOut = " NULL "
         Else
+            intLast = Math.Max(InStrRev(strSum, "."), InStrRev(strSum, ","))
             For intJ = 1 To Len(strSum)
                 strSymbol = Mid(strSum, intJ, 1)
 
@@ -1078,10 +1078,15 @@ Module Common
 
                     ' Разделитель целой и дробной части
                     If (strSymbol = "." Or strSymbol = ",") Then
-                        ' Both separators become ".", the SQL decimal point. All other characters
+                        ' The last separator, "." or ",", becomes ".", the SQL decimal point, and
+                        ' earlier ones are dropped as group separators. All other characters
                         ' are dropped, spaces used for grouping included, so "1 234,50" becomes
                         ' 1234.50. A non-blank result has no quotes and no surrounding spaces.
-                        strSymbol = "."
+                        If intJ = intLast Then
+                            strSymbol = "."
+                        Else
+                            strSymbol = ""
+                        End If
                     End If
 
                     ' Символ является допустимым
@@ -1090,6 +1095,7 @@ Module Common
                 End If
 
             Next
+            If Len(strOut) = 0 Then strOut = " NULL "
         End If
 
         Return strOut
