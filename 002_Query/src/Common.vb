@@ -35,7 +35,7 @@ Module Common
 ' the file again, so only values that end up in the ini file count. The loop ends when nothing is
 ' missing (0) or the user answers No (32). A failed read returns 16.
 ReRead:
-        Dim FCF As New FrmConnection 'Форма подключения
+        Dim FCF As FrmConnection 'Форма подключения
         Dim strTmp As String
         Dim Answer As Integer
         Dim s As String = ""
@@ -51,7 +51,8 @@ ReRead:
             s = s + "- Имя SQL Server (параметр SQLServerName)" + vbNewLine
         End If
         ' The database name is read from the file only while it is still empty, so a value set
-        ' before this call takes precedence over the ini file.
+        ' before this call takes precedence over the ini file on the first pass. After the dialog
+        ' it is cleared, so the file's value is read again.
         If gDataBaseName.Trim.Length = 0 Then
             On Error GoTo ErrServer1
             strTmp = GetPrivateIni("CONNECTION", "DataBaseName", gCCFEAINIFileName)
@@ -99,11 +100,14 @@ ReRead:
             If Answer = vbYes Then
                 'Ввод отсутствующей информации
                 'Заполняем поля Form вызывающей программы!!!
+                FCF = New FrmConnection
                 FCF.tbSQLServerName.Text = gSQLServerName
                 FCF.tbDataBaseName.Text = gDataBaseName
                 FCF.tbUserTmp_ID.Text = gSQLUserTmp_ID
                 FCF.tbUserTmp_PW.Text = gSQLUserTmp_PW
                 FCF.ShowDialog()
+                FCF.Dispose()
+                gDataBaseName = ""
                 GoTo ReRead
             Else
                 Return 32
@@ -487,8 +491,8 @@ Err_0:
                 Return 8
             End If
             myRow = vDataSet.Tables(0).Rows(0)
-            ' 12 is returned only when both columns are NULL.
-            If IsDBNull(myRow.Item("SQL_UNAME")) And IsDBNull(myRow.Item("SQL_PW")) Then
+            ' 12 is returned when either column is NULL.
+            If IsDBNull(myRow.Item("SQL_UNAME")) Or IsDBNull(myRow.Item("SQL_PW")) Then
                 'вызов MsgBox
                 MsgBox("Для Пользователя программных средств ВК УВЭД (" & gAppUserName & ")" & vbNewLine & "не было установлено соответствие с Пользователем SQL Server." & vbNewLine & "Обратитесь к Администратору программных средств или " & vbNewLine & "установите соответствие самостоятельно с помощью приложения " & vbNewLine & """Администратор Пользователей программных средств"" (USER_AUT.EXE)", MsgBoxStyle.Information, "Сообщение")
                 Return 12
@@ -787,18 +791,22 @@ Err_0:
         Dim i As Integer
         strSum = Trim(strSum)
         Dim fTmp As String
-        ' Blank input returns an unquoted NULL. Only digits and separators are kept, and both
-        ' separators become ".", so the value must arrive with a single separator and no grouping.
+        Dim iLast As Integer
+        ' Blank input, or input with no digit or separator, returns an unquoted NULL. Only digits
+        ' and separators are kept; the last separator becomes ".", and earlier ones are dropped as
+        ' digit grouping.
         If Len(Trim(strSum)) = 0 Then
             FormatSumForSQL = " NULL "
         Else
+            iLast = Math.Max(InStrRev(strSum, "."), InStrRev(strSum, ","))
             For i = 1 To Len(strSum)
                 fTmp = Mid(strSum, i, 1)
                 If InStr(1, "0123456789.,", fTmp) <> 0 Then
-                    If fTmp = "." Or fTmp = "," Then fTmp = "."
+                    If fTmp = "." Or fTmp = "," Then fTmp = IIf(i = iLast, ".", "")
                     FormatSumForSQL = FormatSumForSQL & fTmp
                 End If
             Next
+            If Len(FormatSumForSQL) = 0 Then FormatSumForSQL = " NULL "
         End If
     End Function
 
