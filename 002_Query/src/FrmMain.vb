@@ -72,10 +72,12 @@ Public Class FrmMain
         Dim erra As Integer = MsgBox("Вы действительно хотите выйти из приложения """ & Me.Text & """" & " ?", MsgBoxStyle.OkCancel + MsgBoxStyle.Question + MsgBoxStyle.DefaultButton2, Me.Text)
         If erra <> MsgBoxResult.Ok Then Exit Sub
 
-        sStartWight = Me.Width
-        sStartHeight = Me.Height
-        s_Top = Me.Top
-        s_Left = Me.Left
+        Dim b As System.Drawing.Rectangle = Me.Bounds
+        If Me.WindowState <> FormWindowState.Normal Then b = Me.RestoreBounds
+        sStartWight = b.Width
+        sStartHeight = b.Height
+        s_Top = b.Top
+        s_Left = b.Left
 
         If Me.WindowState = FormWindowState.Maximized Then
             s_WinStatus = "2"
