@@ -59,9 +59,9 @@ vAccessDenied:
         On Error GoTo 0 : End : Exit Sub
 
 vErr:
-        On Error GoTo 0
         Beep()
         MsgBox("Ошибка записи информации в файл " & vbCrLf & gCCFEASETFileName & vbCrLf & Err.Description, vbOKOnly + vbExclamation, "Сообщение об ошибке")
+        On Error GoTo 0
         End
 
     End Sub
@@ -85,7 +85,7 @@ vErr:
             If System.IO.File.Exists(pFileName.Trim) Then
                 Cursor.Current = Cursors.WaitCursor
                 Try
-                    Process.Start(pFileName)
+                    Process.Start(pFileName.Trim)
                 Catch eShowByViewerError As System.Exception
                     ' Reached when starting the file's viewer fails; Windows then shows its Open
                     ' With dialog owned by pHndl.
