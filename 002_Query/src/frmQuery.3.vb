@@ -208,7 +208,7 @@ Partial Public Class frmQuery
                 BtnTop.Enabled = False
                 BtnBot.Enabled = False
 
-                TWTables.SelectedNode = TWTables.SelectedNode.FirstNode
+                If TWTables.SelectedNode IsNot Nothing Then TWTables.SelectedNode = TWTables.SelectedNode.FirstNode
                 TWTables.Focus()
             Else
                 If ListColumnsPanel1.Items.Count < 2 Then
@@ -288,7 +288,7 @@ Partial Public Class frmQuery
         btnDown.Enabled = False
         btnNextPanel1.Enabled = False
         ListData.Items.Clear()
-        TWTables.SelectedNode = TWTables.SelectedNode.FirstNode
+        If TWTables.SelectedNode IsNot Nothing Then TWTables.SelectedNode = TWTables.SelectedNode.FirstNode
         TWTables.Select()
         TWTables.Focus()
 
@@ -457,7 +457,7 @@ Partial Public Class frmQuery
         Dim strUsl As String = ""
         Dim blnFlagUsl As Boolean = False
 
-        strUsl = lb.Items.Item(e.Index).ToString
+        If e.Index >= 0 Then strUsl = lb.Items.Item(e.Index).ToString
 
         ' Columns picked in step 1 are drawn bold. Items for which IsUsl is true get a grey
         ' background unless selected.
@@ -487,17 +487,21 @@ Partial Public Class frmQuery
 
         If indx >= 0 Then
             ' Charset 204 is the GDI Cyrillic charset, needed for Russian column names.
-            Dim aFont As New System.Drawing.Font("Microsoft Sans Serif", 8.25, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-            e.Graphics.DrawString(strUsl, aFont, New SolidBrush(FontColor), StringF)
+            Using aFont As New System.Drawing.Font("Microsoft Sans Serif", 8.25, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte)), aBrush As New SolidBrush(FontColor)
+                e.Graphics.DrawString(strUsl, aFont, aBrush, StringF)
+            End Using
 
-            Dim pn As Pen = New Pen(FontColor)
-            pn.DashStyle = Drawing2D.DashStyle.Solid
+            Using pn As Pen = New Pen(FontColor)
+                pn.DashStyle = Drawing2D.DashStyle.Solid
+            End Using
         Else
-            Dim aFont As New System.Drawing.Font("Microsoft Sans Serif", 8.25, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-            e.Graphics.DrawString(strUsl, aFont, New SolidBrush(FontColor), StringF)
+            Using aFont As New System.Drawing.Font("Microsoft Sans Serif", 8.25, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(204, Byte)), aBrush As New SolidBrush(FontColor)
+                e.Graphics.DrawString(strUsl, aFont, aBrush, StringF)
+            End Using
 
-            Dim pn As Pen = New Pen(FontColor)
-            pn.DashStyle = Drawing2D.DashStyle.Solid
+            Using pn As Pen = New Pen(FontColor)
+                pn.DashStyle = Drawing2D.DashStyle.Solid
+            End Using
         End If
 
         ListColumnsPanel2.HorizontalScrollbar = True
