@@ -144,7 +144,7 @@ NextRow:
         tp = target.GetNodeAt(pt)
         target.SelectedNode = tp
 
-        If Me.TWTables.SelectedNode.Parent Is Nothing Then
+        If Me.TWTables.SelectedNode Is Nothing OrElse Me.TWTables.SelectedNode.Parent Is Nothing Then
             Me.btnLookData.Enabled = False
             Me.btnRight.Enabled = False
             Me.btnRightAll.Enabled = False
@@ -196,7 +196,7 @@ NextRow:
         End If
 
 
-        If (Me.TWTables.SelectedNode Is Nothing) Or (Me.TWTables.SelectedNode.Parent Is Nothing) Then
+        If (Me.TWTables.SelectedNode Is Nothing) OrElse (Me.TWTables.SelectedNode.Parent Is Nothing) Then
             Me.btnRight.Enabled = False
             Me.btnRightAll.Enabled = False
             Me.btnLookData.Enabled = False
@@ -548,20 +548,28 @@ NextRow:
             ' Charset 204 is the GDI Cyrillic charset, which is needed for the Cyrillic column
             ' names.
             Dim f1 As New Font("Microsoft Sans Serif", CSng(8.25), FontStyle.Bold, GraphicsUnit.Point, CByte(204))
-            e.Graphics.DrawString(s, f1, New SolidBrush(color), drwRect)
+            Dim br As New SolidBrush(color)
+            e.Graphics.DrawString(s, f1, br, drwRect)
+            br.Dispose()
+            f1.Dispose()
 
 
             Dim ddp As Pen = New Pen(color)
             ddp.DashStyle = DashStyle.Solid
+            ddp.Dispose()
 
         Else
 
             Dim f1 As New Font("Microsoft Sans Serif", CSng(8.25), FontStyle.Regular, GraphicsUnit.Point, CByte(204))
-            e.Graphics.DrawString(s, f1, New SolidBrush(color), drwRect)
+            Dim br As New SolidBrush(color)
+            e.Graphics.DrawString(s, f1, br, drwRect)
+            br.Dispose()
+            f1.Dispose()
 
 
             Dim ddp As Pen = New Pen(color)
             ddp.DashStyle = DashStyle.Solid
+            ddp.Dispose()
 
         End If
         Me.ListColumnsPanel2.HorizontalScrollbar = True
