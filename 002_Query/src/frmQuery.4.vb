@@ -38,17 +38,21 @@ Partial Public Class frmQuery
         ' Columns already in SelectedItemsInListColumnsPanel2 are drawn bold, and all other
         ' columns regular.
         If SelectedItemsInListColumnsPanel2.IndexOf(ItemText) >= 0 Then
-            Dim strFont As Font = New Font("Microsoft Sans Serif", 8.25, FontStyle.Bold, 3, 204)
-            g.DrawString(ItemText, strFont, New SolidBrush(TextColor), RectF1)
+            Using strFont As Font = New Font("Microsoft Sans Serif", 8.25, FontStyle.Bold, 3, 204), ItemBrush As New SolidBrush(TextColor)
+                g.DrawString(ItemText, strFont, ItemBrush, RectF1)
+            End Using
 
-            Dim BlackPen As Pen = New Pen(TextColor)
-            BlackPen.DashStyle = DashStyle.Solid
+            Using BlackPen As Pen = New Pen(TextColor)
+                BlackPen.DashStyle = DashStyle.Solid
+            End Using
         Else
-            Dim strFont As Font = New Font("Microsoft Sans Serif", 8.25, FontStyle.Regular, 3, 204)
-            g.DrawString(ItemText, strFont, New SolidBrush(TextColor), RectF1)
+            Using strFont As Font = New Font("Microsoft Sans Serif", 8.25, FontStyle.Regular, 3, 204), ItemBrush As New SolidBrush(TextColor)
+                g.DrawString(ItemText, strFont, ItemBrush, RectF1)
+            End Using
 
-            Dim BlackPen As Pen = New Pen(TextColor)
-            BlackPen.DashStyle = DashStyle.Solid
+            Using BlackPen As Pen = New Pen(TextColor)
+                BlackPen.DashStyle = DashStyle.Solid
+            End Using
         End If
 
     End Sub
@@ -332,7 +336,7 @@ Partial Public Class frmQuery
                             If strValue.Trim.Length = 0 Then
                                 strPath = "Безымянный." & Me.ExcelExt
                             Else
-                                If Not Directory.Exists(strValue) Then
+                                If Not Directory.Exists(gQueryPath.Trim) Then
                                     Beep()
                                     MsgBox("Результат выполнения запроса не сохранен в " & Me.ExcelExt & "-файл." & vbNewLine & _
                                                 "Не найден каталог для сохранения результатов выполнения запросов." & vbNewLine & _
@@ -348,10 +352,9 @@ Partial Public Class frmQuery
                             End If
                         End If
                     Else
-                        ' Drops the last (1 + ExcelExt.Length) characters of gQueryFileName and
-                        ' appends the new extension. For example, "r.xlsx" with "xlsx" gives "r" &
-                        ' ".xlsx".
-                        strPath = gQueryFileName.Substring(0, gQueryFileName.Trim.Length - (1 + Me.ExcelExt.Length)) & "." & Me.ExcelExt
+                        ' Replaces the extension of gQueryFileName with the new one. For example,
+                        ' "r.QDF" with "xlsx" gives "r.xlsx".
+                        strPath = Path.ChangeExtension(gQueryFileName.Trim, Me.ExcelExt)
                     End If
                     wb.SaveAs(strPath)
                     MsgBox("Создан файл: " & strPath & vbNewLine, MsgBoxStyle.Information, "Сообщение")
@@ -390,6 +393,13 @@ Partial Public Class frmQuery
         Catch ErrMakeMdb As Exception
             MsgBox("Ошибка чтения информации." & vbNewLine & ErrMakeMdb.Message.ToString, MsgBoxStyle.Exclamation, "Сообщение об ошибке")
         Finally
+            If objExcel IsNot Nothing Then
+                Try
+                    objExcel.Quit()
+                Catch
+                End Try
+                objExcel = Nothing
+            End If
             gConString.Close()
             Thread.CurrentThread.CurrentCulture = CurrentCultureInfo
             Me.btnOpenInExcel.Enabled = True
