@@ -19,7 +19,7 @@ Partial Public Class frmQuery
 		If Not CurrentIndexInListColumnsPanel2 = -1 And PanelPanel2.Controls.Count / 3 > 0 Then
 			CType(Arrays.Item(CurrentIndexInListColumnsPanel2), ArrayList).Clear()
 			For i = 0 To PanelPanel2.Controls.Count / 3 - 1
-				If PanelPanel2.Controls.Item(1).Text.Trim().Length > 0 Then
+				If PanelPanel2.Controls.Item((i * 3) + 1).Text.Trim().Length > 0 Then
 					Dim inf As New Info
 					inf.cmbConditionForColumn = PanelPanel2.Controls.Item((i * 3) + 1).Text
 					inf.cmbDataColumn = PanelPanel2.Controls.Item((i * 3) + 2).Text
@@ -40,7 +40,9 @@ Partial Public Class frmQuery
 		CurrentIndexInListColumnsPanel2 = ListColumnsPanel2.SelectedIndex
 		'запоминаем измененные условия условия------------------------
 		For i = 0 To PanelPanel2.Controls.Count - 1 ' Лишние панельки в PanelPanel2(с условиями по радиобаттонам) умират
+			Dim oldCtl As Control = PanelPanel2.Controls.Item(0)
 			PanelPanel2.Controls.RemoveAt(0)
+			oldCtl.Dispose()
 		Next		
 		' "0" marks a column whose type has not been loaded yet. Once a type name is stored, the
 		' query is not run again. On the view path, types other than the five listed stay "0" and
