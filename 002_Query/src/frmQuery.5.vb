@@ -53,7 +53,7 @@ Partial Public Class frmQuery
         ' The count is read once at the start of the loop and index 0 is removed each time,
         ' because the remaining controls shift down after each removal.
         For Cnt1 = 0 To PanelPanel2.Controls.Count - 1
-            PanelPanel2.Controls.RemoveAt(0)
+            PanelPanel2.Controls(0).Dispose()
         Next
     End Sub
 
@@ -261,42 +261,52 @@ Partial Public Class frmQuery
         ExcelVer = ""
         ' Versions are checked from oldest to newest and each match overwrites the last, so the
         ' newest installed Excel wins. A version counts only if EXCEL.EXE exists under its Path.
-        If Not Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\8.0\\Excel\\InstallRoot") Is Nothing Then
-            If System.IO.File.Exists(CStr(Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\8.0\\Excel\\InstallRoot").GetValue("Path") & "EXCEL.EXE")) Then
-                ExcelPath = Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\8.0\\Excel\\InstallRoot").GetValue("Path")
-                ExcelVer = "Office 98"
+        Using rk As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\8.0\\Excel\\InstallRoot")
+            If Not rk Is Nothing Then
+                If System.IO.File.Exists(CStr(rk.GetValue("Path") & "EXCEL.EXE")) Then
+                    ExcelPath = rk.GetValue("Path")
+                    ExcelVer = "Office 98"
+                End If
             End If
-        End If
+        End Using
 
-        If Not Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\9.0\\Excel\\InstallRoot") Is Nothing Then
-            If System.IO.File.Exists(CStr(Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\9.0\\Excel\\InstallRoot").GetValue("Path") & "EXCEL.EXE")) Then
-                ExcelPath = Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\9.0\\Excel\\InstallRoot").GetValue("Path")
-                ExcelVer = "Office 2000"
+        Using rk As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\9.0\\Excel\\InstallRoot")
+            If Not rk Is Nothing Then
+                If System.IO.File.Exists(CStr(rk.GetValue("Path") & "EXCEL.EXE")) Then
+                    ExcelPath = rk.GetValue("Path")
+                    ExcelVer = "Office 2000"
+                End If
             End If
-        End If
+        End Using
 
-        If Not Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\10.0\\Excel\\InstallRoot") Is Nothing Then
-            If System.IO.File.Exists(CStr(Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\10.0\\Excel\\InstallRoot").GetValue("Path") & "EXCEL.EXE")) Then
-                ExcelPath = Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\10.0\\Excel\\InstallRoot").GetValue("Path")
-                ExcelVer = "Office XP"
+        Using rk As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\10.0\\Excel\\InstallRoot")
+            If Not rk Is Nothing Then
+                If System.IO.File.Exists(CStr(rk.GetValue("Path") & "EXCEL.EXE")) Then
+                    ExcelPath = rk.GetValue("Path")
+                    ExcelVer = "Office XP"
+                End If
             End If
-        End If
+        End Using
 
-        If Not Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\11.0\\Excel\\InstallRoot") Is Nothing Then
-            If System.IO.File.Exists(CStr(Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\11.0\\Excel\\InstallRoot").GetValue("Path") & "EXCEL.EXE")) Then
-                ExcelPath = Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\11.0\\Excel\\InstallRoot").GetValue("Path")
-                ExcelVer = "Office 2003"
+        Using rk As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\11.0\\Excel\\InstallRoot")
+            If Not rk Is Nothing Then
+                If System.IO.File.Exists(CStr(rk.GetValue("Path") & "EXCEL.EXE")) Then
+                    ExcelPath = rk.GetValue("Path")
+                    ExcelVer = "Office 2003"
+                End If
             End If
-        End If
+        End Using
 
-        If Not Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\12.0\\Excel\\InstallRoot") Is Nothing Then
-            If System.IO.File.Exists(CStr(Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\12.0\\Excel\\InstallRoot").GetValue("Path") & "EXCEL.EXE")) Then
-                ExcelPath = Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\12.0\\Excel\\InstallRoot").GetValue("Path")
-                ExcelVer = "Office 2007"
-                ' Only version 12.0 switches the extension to xlsx. All others keep xls.
-                ExcelExt = "xlsx"
+        Using rk As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\12.0\\Excel\\InstallRoot")
+            If Not rk Is Nothing Then
+                If System.IO.File.Exists(CStr(rk.GetValue("Path") & "EXCEL.EXE")) Then
+                    ExcelPath = rk.GetValue("Path")
+                    ExcelVer = "Office 2007"
+                    ' Only version 12.0 switches the extension to xlsx. All others keep xls.
+                    ExcelExt = "xlsx"
+                End If
             End If
-        End If
+        End Using
         ' The trailing backslash lets callers append a file name directly. An empty path is left
         ' empty.
         If ExcelPath.Trim.Length > 0 Then
