@@ -9,6 +9,7 @@ Partial Public Class frmQuery
     Private Sub ClickNextPanel2()
 
         Dim i, J As Integer
+        Dim blnOpened As Boolean
         Dim value As New Info
 
         Dim ItemSelectType As Object
@@ -48,10 +49,12 @@ Partial Public Class frmQuery
             'Выведем все записи из всех коллекций
             For i = 0 To Arrays.Count - 1 'Количество элементов
                 'Выведем поля отбора из коллекции отбираемых полей
+                blnOpened = False
                 For J = 0 To CType(Arrays.Item(i), ArrayList).Count - 1 'Количество Условий отбора в i-м Элементе
                     If CType(CType(Arrays.Item(i), ArrayList).Item(J), Info).cmbConditionForColumn.Trim.Length > 0 And CType(CType(Arrays.Item(i), ArrayList).Item(J), Info).cmbConditionForColumn.Trim <> "False" And CType(CType(Arrays.Item(i), ArrayList).Item(J), Info).cmbConditionForColumn.Trim <> "True" Then
 
-                        If J = 0 Then
+                        If Not blnOpened Then
+                            blnOpened = True
                             If Query2.Length = 0 Then
                                 Query2 = " ( " 'Сформируем начало запроса
                             Else
@@ -204,12 +207,12 @@ Partial Public Class frmQuery
                         End Select
 
 
-                        If J = CType(Arrays.Item(i), ArrayList).Count - 1 Then
-                            Query2 &= " ) " 'Сформируем конец запроса
-                        End If
-
                     End If 'If Value.cmbConditionForColumn.Trim.Length > 0
                 Next
+
+                If blnOpened Then
+                    Query2 &= " ) " 'Сформируем конец запроса
+                End If
             Next
         End If
 
