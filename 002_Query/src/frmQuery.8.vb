@@ -43,14 +43,22 @@ Partial Public Class frmQuery
         rect = New RectangleF(e.Bounds.Left, e.Bounds.Bottom - e.Bounds.Height, e.Bounds.Width, e.Bounds.Height)
         If SelectedItemsInListColumnsPanel2.IndexOf(CStr(strItem)) >= 0 Then
             Dim FontBold As System.Drawing.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-            e.Graphics.DrawString(strItem, FontBold, New SolidBrush(m_ColorFont), rect)
+            Dim brushText As SolidBrush = New SolidBrush(m_ColorFont)
+            e.Graphics.DrawString(strItem, FontBold, brushText, rect)
             Dim penBlue As Pen = New Pen(m_ColorFont)
             penBlue.DashStyle = DashStyle.Solid
+            penBlue.Dispose()
+            brushText.Dispose()
+            FontBold.Dispose()
         Else
             Dim FontNormal As System.Drawing.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
-            e.Graphics.DrawString(strItem, FontNormal, New SolidBrush(m_ColorFont), rect)
+            Dim brushText As SolidBrush = New SolidBrush(m_ColorFont)
+            e.Graphics.DrawString(strItem, FontNormal, brushText, rect)
             Dim penBlue As Pen = New Pen(m_ColorFont)
             penBlue.DashStyle = DashStyle.Solid
+            penBlue.Dispose()
+            brushText.Dispose()
+            FontNormal.Dispose()
         End If
 
     End Sub
@@ -355,9 +363,8 @@ Partial Public Class frmQuery
                             If direct.Trim.Length = 0 Then
                                 FileName = "Безымянный." & ExcelExt
                             Else
-                                ' Path.GetDirectoryName gives the parent of the configured path.
-                                ' If that parent folder is missing, nothing is saved.
-                                If Directory.Exists(direct) = False Then
+                                ' If the configured folder is missing, nothing is saved.
+                                If Directory.Exists(gQueryPath.Trim) = False Then
                                     Beep()
                                     MsgBox("Результат выполнения запроса не сохранен в " & ExcelExt & "-файл." & vbCrLf & "Не найден каталог для сохранения результатов выполнения запросов." & vbCrLf & _
                                            "Каталог, указанный в настройках: " & gQueryPath.Trim, MsgBoxStyle.Exclamation, "Сообщение об ошибке")
@@ -371,9 +378,9 @@ Partial Public Class frmQuery
                             End If
                         End If
                     Else
-                        ' Cuts the last 1 + ExcelExt.Length characters and appends the extension.
-                        ' Example: "report.xlsx" with "xlsx" gives "report.xlsx".
-                        FileName = gQueryFileName.Substring(0, gQueryFileName.Trim.Length() - (1 + ExcelExt.Length)) & "." & ExcelExt
+                        ' Replaces the file's extension with ExcelExt.
+                        ' Example: "report.xls" with "xlsx" gives "report.xlsx".
+                        FileName = Path.ChangeExtension(gQueryFileName.Trim, ExcelExt)
                     End If
                     objWorkbook.SaveAs(FileName)
                     MsgBox("Создан файл: " & FileName & vbCrLf, MsgBoxStyle.Information, "Сообщение")
@@ -418,6 +425,13 @@ Partial Public Class frmQuery
             MsgBox("Ошибка чтения информации." & vbCrLf & ex.Message.ToString, MsgBoxStyle.Exclamation, "Сообщение об ошибке")
             Exit Sub
         Finally
+            If objExcel IsNot Nothing Then
+                Try
+                    objExcel.Quit()
+                Catch
+                End Try
+                objExcel = Nothing
+            End If
 
             gConString.Close()
             Thread.CurrentThread.CurrentCulture = OldRegionalSettings
@@ -484,9 +498,9 @@ Partial Public Class frmQuery
         Else
             Me.Text = "[" & gQueryFileName & "]   Шаг 1 из 3 - Выбор источника информации"
         End If
-        ' RemoveAt(0) is repeated Count times because each removal shifts the rest down.
+        ' Disposing control 0 removes it, so this is repeated Count times as the rest shift down.
         For iterator = 0 To Me.PanelPanel2.Controls.Count - 1
-            Me.PanelPanel2.Controls.RemoveAt(0)
+            Me.PanelPanel2.Controls(0).Dispose()
         Next
     End Sub
 
