@@ -61,7 +61,8 @@ ReCheck:
             strDescrError = strDescrError & "- Имя SQL Server (параметр SQLServerName)" + vbCrLf
         End If
 
-        ' A database name already set beforehand is kept, and the INI value is then not read.
+        ' A database name already set beforehand is kept on the first pass, and the INI value is
+        ' then not read. After the dialog it is cleared, so the file's value is read again.
         If gDataBaseName.Trim.Length = 0 Then
             On Error GoTo ReadCCFEAINIError
             strTmpBuffer = GetPrivateIni("CONNECTION", "DataBaseName", gCCFEAINIFileName)
@@ -113,6 +114,9 @@ ReCheck:
                 frmConn.tbUserTmp_PW.Text = gSQLUserTmp_PW
 
                 frmConn.ShowDialog()
+                frmConn.Dispose()
+                frmConn = New FrmConnection
+                gDataBaseName = ""
                 GoTo ReCheck
             Else
                 ReadCCFEAINI = 32
@@ -488,8 +492,8 @@ ReadCCFEASETError:
 
             rowF = dstTmpSql.Tables(0).Rows(0)
 
-            ' The user counts as unmapped only when both SQL_UNAME and SQL_PW are NULL.
-            If IsDBNull(rowF.Item("SQL_UNAME")) And IsDBNull(rowF.Item("SQL_PW")) Then
+            ' The user counts as unmapped when SQL_UNAME or SQL_PW is NULL.
+            If IsDBNull(rowF.Item("SQL_UNAME")) Or IsDBNull(rowF.Item("SQL_PW")) Then
                 MsgBox("Для Пользователя программных средств ВК УВЭД (" & gAppUserName & ")" + vbCrLf + _
                  "не было установлено соответствие с Пользователем SQL Server." + vbCrLf + _
                  "Обратитесь к Администратору программных средств или " + vbCrLf + _
@@ -514,7 +518,7 @@ ReadCCFEASETError:
             CheckSecurity = 16
             Exit Function
         Finally
-            ConnTmp.Close()
+            If ConnTmp IsNot Nothing Then ConnTmp.Close()
         End Try
 
     End Function
@@ -660,18 +664,19 @@ ReadCCFEASETError:
             strSQLSum = " NULL "
         Else
             ' Every character except digits, "." and "," is dropped, including minus signs and
-            ' spaces, so the result never carries a sign. A comma used as a grouping separator
-            ' also becomes ".", for example "1,234.50" gives "1.234.50".
+            ' spaces, so the result never carries a sign. The regional digit grouping symbol is
+            ' dropped too, for example "1,234.50" gives "1234.50" where "," groups digits.
             For iCNT = 1 To Len(strSum)
                 strChar = Mid(strSum, iCNT, 1)
-                If InStr(1, "0123456789.,", strChar) <> 0 Then
+                If InStr(1, "0123456789.,", strChar) <> 0 And strChar <> strDigitGroupingSymbol Then
                     If strChar = "." Or strChar = "," Then
                         strChar = "."
                     End If
                     strSQLSum0 = strSQLSum0 + strChar
                 End If
             Next
-            ' Input with no digits or separators gives an empty string, not NULL.
+            ' Input with no digits or separators gives NULL.
+            If Len(strSQLSum0) = 0 Then strSQLSum0 = " NULL "
             strSQLSum = strSQLSum0
         End If
 
@@ -909,7 +914,7 @@ ReadCCFEASETError:
                            oExp.Message.ToString, "Сообщение об ошибке")
             CheckConnectBase = False
         Finally
-            ConnTmp.Close()
+            If ConnTmp IsNot Nothing Then ConnTmp.Close()
         End Try
     End Function
 
@@ -954,7 +959,7 @@ ReadCCFEASETError:
 
 
         strDeclension = ""
-        If intNumber >= 5 And intNumber <= 20 Then
+        If (intNumber Mod 100) >= 5 And (intNumber Mod 100) <= 20 Then
             strDeclension = aDeclensions(2)
         Else
             Select Case (intNumber Mod 10)
