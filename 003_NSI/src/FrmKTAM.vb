@@ -151,6 +151,7 @@ Public Class FrmKTAM
         KtamAdd = False
         Dim FForm As New FrmKTAMD
         FForm.ShowDialog()
+        FForm.Dispose()
     End Sub
 
     ''' <summary>
