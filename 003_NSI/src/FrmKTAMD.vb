@@ -38,6 +38,7 @@ Public Class FrmKTAMD
 
     Private Sub FillFields()
         ' A DBNull cell is shown as an empty string.
+        If FrmKTAM.FGrid.CurrentRowIndex < 0 Then Exit Sub
         txtKOD.Text = IIf(IsDBNull(FrmKTAM.FGrid(FrmKTAM.FGrid.CurrentRowIndex, 0)), "", FrmKTAM.FGrid(FrmKTAM.FGrid.CurrentRowIndex, 0))
         txtNAMET.Text = IIf(IsDBNull(FrmKTAM.FGrid(FrmKTAM.FGrid.CurrentRowIndex, 1)), "", FrmKTAM.FGrid(FrmKTAM.FGrid.CurrentRowIndex, 1))
     End Sub
