@@ -111,7 +111,7 @@ Public Class FrmLoadKursFromCB
         ' days or fewer go ahead without asking.
         If ((DEND - DBEG).Days + 1) > 30 Then
             If Common.MsgQuestion("Вы собираетесь отобрать данные о курсах валют за " + _
-                ((DEND - DBEG).Days + 1).ToString + " " + Common.GetCorrectDeclension((DEND - DBEG).Days, Words) _
+                ((DEND - DBEG).Days + 1).ToString + " " + Common.GetCorrectDeclension((DEND - DBEG).Days + 1, Words) _
                 + "." & vbCrLf & "Это может занять продолжительное время." & vbCrLf & "Продолжить выполнение операции?", Me.Text) = MsgBoxResult.No Then Exit Sub
         End If
 
@@ -420,6 +420,7 @@ Public Class FrmLoadKursFromCB
     Private Sub btnProxyTuner_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnProxyTuner.Click
         Dim F As FrmProxyTuner = New FrmProxyTuner
         F.ShowDialog()
+        F.Dispose()
     End Sub
 
     Private Sub btnLoad_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLoad.Click
