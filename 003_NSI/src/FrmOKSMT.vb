@@ -188,6 +188,7 @@ Public Class FrmOKSMT
         Dim FrmOKSMTD As New FrmOKSMTD
         ' The dialog is modal, so this handler does not return until it closes.
         FrmOKSMTD.ShowDialog()
+        FrmOKSMTD.Dispose()
     End Sub
 
     ''' <summary>
