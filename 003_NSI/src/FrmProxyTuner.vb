@@ -1,5 +1,7 @@
 Public Class FrmProxyTuner
 
+    Private mSaved As Boolean
+
     Public Sub New()
         MyBase.New()
         InitializeComponent()
@@ -45,9 +47,15 @@ Public Class FrmProxyTuner
         End If
 
         If rbTunerProxy.Checked = True Then
+            Dim port As Integer
+            If Not Integer.TryParse(txtPort.Text.Trim(), port) Then
+                MsgBox("Неверно указан порт прокси-сервера.", MsgBoxStyle.Exclamation, Me.Text)
+                txtPort.Focus()
+                Exit Sub
+            End If
             [GLOBAL].Proxy.Type = [GLOBAL].ProxyTuner.ProxyType.TunerProxy
             [GLOBAL].Proxy.HTTP = txtIP.Text.Trim()
-            [GLOBAL].Proxy.Port = CInt(txtPort.Text.Trim())
+            [GLOBAL].Proxy.Port = port
             [GLOBAL].Proxy.Authorization = chkAuthorization.Checked
             [GLOBAL].Proxy.User = txtUser.Text.Trim()
             [GLOBAL].Proxy.Password = txtPassword.Text.Trim()
@@ -55,12 +63,15 @@ Public Class FrmProxyTuner
 
         'Сохраняем выбор пользователя в файл: CCF_EA.SET
         Call SaveInCCFEASET()
-        Call Common.MsgInf("Настройки прокси-сервера сохранены.", Me.Text)
+        If mSaved Then
+            Call Common.MsgInf("Настройки прокси-сервера сохранены.", Me.Text)
+        End If
     End Sub
 
 #End Region
 
     Private Sub SaveInCCFEASET()
+        mSaved = False
         Try
             Select Case [GLOBAL].Proxy.Type
                 Case [GLOBAL].ProxyTuner.ProxyType.WithoutProxy
@@ -80,6 +91,7 @@ Public Class FrmProxyTuner
             End If
             INIFILES.SetPrivateIni("NSI", "ProxyUser", [GLOBAL].Proxy.User, Common.gCCFEASETFileName)
             INIFILES.SetPrivateIni("NSI", "ProxyPassword", [GLOBAL].Proxy.Password, Common.gCCFEASETFileName)
+            mSaved = True
 
         Catch er As Exception
             Beep()
