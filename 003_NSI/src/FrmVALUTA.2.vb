@@ -171,8 +171,9 @@ Partial Public Class FrmVALUTA
         ' Set before FrmVALUTAD is created, so the dialog sees the value from its first event.
         ' ShowDialog blocks until the dialog closes.
         VALUTAAdd = False
-        Dim dlg As New FrmVALUTAD
-        dlg.ShowDialog()
+        Using dlg As New FrmVALUTAD
+            dlg.ShowDialog()
+        End Using
     End Sub
 
     ''' <summary>
