@@ -272,7 +272,7 @@ Public Class FrmLoadKurs
 				Loop
 			End If
 			If Nname.Trim.ToUpper = "VALUTA.DBF" Then
-				' An error inside this loop ends the VALUTA.DBF load without a message; the
+				' An error inside this loop ends the VALUTA.DBF load with a message; the
 				' counts reached so far are still shown.
 				Try
 					Do While reader.Read()
@@ -325,6 +325,7 @@ Public Class FrmLoadKurs
 						End If
 					Loop
 				Catch ex As Exception
+					MsgBox("Ошибка при чтении курсов валют из DBF-файла: " & Chr(13) & Chr(10) & ex.Message.ToString, MsgBoxStyle.Exclamation, "Сообщение об ошибке")
 
 				End Try
 			End If
@@ -416,6 +417,7 @@ Public Class FrmLoadKurs
 
 		Catch ex As Exception
 			MsgBox("Ошибка при выполнении хранимой процедуры U_VALUTA_INSERT: " & Chr(13) & Chr(10) & ex.Message.ToString, MsgBoxStyle.Exclamation, "Сообщение об ошибке")
+			Return 10
 		Finally
 			gConString.Close()
 		End Try
