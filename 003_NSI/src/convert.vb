@@ -39,7 +39,7 @@ Module convert
   Public Function FmtOKURS(ByVal OKURS As Decimal) As String
     Dim sTMP As String
     ' decimal(10,4) keeps four fractional digits and at most six integer digits.
-    sTMP = "CONVERT(decimal(10,4)," & OKURS & ")"
+    sTMP = "CONVERT(decimal(10,4)," & OKURS.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
     Return sTMP
   End Function
 
