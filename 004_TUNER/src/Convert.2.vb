@@ -34,7 +34,7 @@ Module convert
 
 	Public Function FmtOKURS(ByVal OKURS As Decimal) As String
 		Dim sOKURS As String
-		sOKURS = "CONVERT(decimal(10,4)," & CStr(OKURS) & ")"
+		sOKURS = "CONVERT(decimal(10,4)," & OKURS.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
 		Return sOKURS
 	End Function
 
