@@ -298,8 +298,7 @@ err_:
     ' Обработка клавиши поиска пути к каталогу для Протокола
     '*************************************************************************************************
     Private Sub btnFindPathProtokol_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFindPathProtokol.Click
-        FolderBrowserDialog1.ShowDialog()
-        If Len(Trim(FolderBrowserDialog1.SelectedPath)) > 0 Then tbPathProtokol.Text = FolderBrowserDialog1.SelectedPath
+        If FolderBrowserDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK AndAlso Len(Trim(FolderBrowserDialog1.SelectedPath)) > 0 Then tbPathProtokol.Text = FolderBrowserDialog1.SelectedPath
         FolderBrowserDialog1.Dispose()
     End Sub
 
@@ -307,8 +306,7 @@ err_:
     ' Обработка клавиши поиска пути к каталогу для F110
     '*************************************************************************************************
     Private Sub btnFindPathCentralBank_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFindPathCentralBank.Click
-        FolderBrowserDialog1.ShowDialog()
-        If Len(Trim(FolderBrowserDialog1.SelectedPath)) > 0 Then tbPathToBanks.Text = FolderBrowserDialog1.SelectedPath
+        If FolderBrowserDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK AndAlso Len(Trim(FolderBrowserDialog1.SelectedPath)) > 0 Then tbPathToBanks.Text = FolderBrowserDialog1.SelectedPath
         FolderBrowserDialog1.Dispose()
     End Sub
 
@@ -316,8 +314,7 @@ err_:
     ' Обработка клавиши поиска пути к каталогу для F665
     '*************************************************************************************************
     Private Sub btnFindPathF665_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFindPathF665.Click
-        FolderBrowserDialog1.ShowDialog()
-        If Len(Trim(FolderBrowserDialog1.SelectedPath)) > 0 Then tbPathStream.Text = FolderBrowserDialog1.SelectedPath
+        If FolderBrowserDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK AndAlso Len(Trim(FolderBrowserDialog1.SelectedPath)) > 0 Then tbPathStream.Text = FolderBrowserDialog1.SelectedPath
         FolderBrowserDialog1.Dispose()
     End Sub
 
@@ -326,8 +323,7 @@ err_:
     ' Обработка клавиши поиска пути к каталогу для временных файлов
     '*************************************************************************************************
     Private Sub btnFindPathTemp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFindPathTemp.Click
-        FolderBrowserDialog1.ShowDialog()
-        If Len(Trim(FolderBrowserDialog1.SelectedPath)) > 0 Then tbPathTemp.Text = FolderBrowserDialog1.SelectedPath
+        If FolderBrowserDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK AndAlso Len(Trim(FolderBrowserDialog1.SelectedPath)) > 0 Then tbPathTemp.Text = FolderBrowserDialog1.SelectedPath
         FolderBrowserDialog1.Dispose()
     End Sub
 
@@ -370,8 +366,7 @@ err_:
     ' Обработка клавиши поиска пути к каталогу услуг
     '************************************************************************************************* 
     Private Sub btnFindPathQuery_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFindPathQuery.Click
-        FolderBrowserDialog1.ShowDialog()
-        If Len(Trim(FolderBrowserDialog1.SelectedPath)) > 0 Then tbPathQuery.Text = FolderBrowserDialog1.SelectedPath
+        If FolderBrowserDialog1.ShowDialog() = System.Windows.Forms.DialogResult.OK AndAlso Len(Trim(FolderBrowserDialog1.SelectedPath)) > 0 Then tbPathQuery.Text = FolderBrowserDialog1.SelectedPath
         FolderBrowserDialog1.Dispose()
     End Sub
 
