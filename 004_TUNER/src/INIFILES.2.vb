@@ -10,7 +10,7 @@ Module INIFILES
          ByVal lpKeyName As String, _
          ByVal lpDefault As String, _
          ByVal lpReturnedString As String, _
-         ByVal nSize As Long) As Integer
+         ByVal nSize As Integer) As Integer
     Public Declare Function GetPrivateProfileString _
         Lib "kernel32" _
         Alias "GetPrivateProfileStringA" _
@@ -24,12 +24,12 @@ Module INIFILES
         Lib "kernel32" _
         Alias "GetSystemDirectoryA" _
         (ByVal lpBuffer As String, _
-         ByVal nSize As Long) As Integer
+         ByVal nSize As Integer) As Integer
     Public Declare Function GetWindowsDirectory _
         Lib "kernel32" _
         Alias "GetWindowsDirectoryA" _
         (ByVal lpBuffer As String, _
-         ByVal nSize As Long) As Integer
+         ByVal nSize As Integer) As Integer
     Public Declare Function WriteProfileString _
         Lib "kernel32" _
         Alias "WriteProfileStringA" _
