@@ -85,7 +85,8 @@ Module Common
             Else
                 strErrInfo += "- Имя SQL Server (параметр SQLServerName)" & vbCrLf
             End If
-            ' A database name already set before this call is kept and not taken from the file.
+            ' A database name already set before this call is kept on the first pass and not taken
+            ' from the file. After the dialog it is cleared, so the file's value is read again.
             If gDataBaseName.Trim.Length = 0 Then
                 On Error GoTo TranErr
                 strWork = GetPrivateIni("CONNECTION", "DataBaseName", gCCFEAINIFileName)
@@ -136,6 +137,8 @@ Module Common
             fCon.tbUserTmp_ID.Text = gSQLUserTmp_ID
             fCon.tbUserTmp_PW.Text = gSQLUserTmp_PW
             fCon.ShowDialog()
+            fCon.Dispose()
+            gDataBaseName = ""
         Loop
         Return 32
 TranErr:
@@ -364,9 +367,8 @@ TranErr:
             'Проверка наличия у пользователей SELNEZO зерегистрированного SQL пользователя, должен быть только один
             Dim drUser As DataRow
             drUser = dsUsers.Tables(0).Rows(0)
-            ' Only the case where both are null is reported here; a row with just one of them null
-            ' fails the String conversion below and returns 16 from the Catch.
-            If IsDBNull(drUser.Item("SQL_UNAME")) And IsDBNull(drUser.Item("SQL_PW")) Then
+            ' A row where either of them is null is reported here.
+            If IsDBNull(drUser.Item("SQL_UNAME")) Or IsDBNull(drUser.Item("SQL_PW")) Then
                 MsgBox("Для Пользователя программных средств ВК УВЭД (" _
                         & gAppUserName & ")" & vbCrLf _
                         & "не было установлено соответствие с Пользователем SQL Server." & vbCrLf _
