@@ -30,7 +30,7 @@ Module convert
 
     Public Function FmtOKURS(ByVal OKURS As Decimal) As String
         Dim strRet As String
-        strRet = "CONVERT(decimal(10,4)," & CStr(OKURS) & ")"
+        strRet = "CONVERT(decimal(10,4)," & OKURS.ToString(System.Globalization.CultureInfo.InvariantCulture) & ")"
         Return strRet
     End Function
 
