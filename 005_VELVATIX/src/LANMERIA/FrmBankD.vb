@@ -64,8 +64,7 @@ Public Class FrmBankD
             If Dt.Tables(0).Rows.Count <= 0 Then
                 'Если нет информации по рег. номеру Уполномоченного Банка
                 MsgError("Уполномоченный Банк не найден. Обновите список Уполномоченных Банков.", Me.Text)
-                Me.Close()
-                Me.Dispose(True)
+                Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
             Else
                 'Выводим информацию о Уполномоченном Банке
                 'Наименование
