@@ -124,13 +124,13 @@ Public Class FrmFiltrSPR_CONFIRM
                 ' Resetting to 0 makes a DBNull value count as found, so it is never added.
                 tmp = 0
                 If Not IsDBNull(pDS.Tables(0).Rows(i).Item(pNameColumn1)) Then _
-                    tmp = pObj1.FindStringExact(pDS.Tables(0).Rows(i).Item(pNameColumn1).ToString.Trim)
+                    tmp = pObj1.FindStringExact(pDS.Tables(0).Rows(i).Item(pNameColumn1).ToString)
                 If tmp < 0 Then pObj1.Items.Add(pDS.Tables(0).Rows(i).Item(pNameColumn1).ToString)
 
                 If pNameColumn2.Trim.Length > 0 Then
                     tmp = 0
                     If Not IsDBNull(pDS.Tables(0).Rows(i).Item(pNameColumn2)) Then _
-                        tmp = pObj2.FindStringExact(pDS.Tables(0).Rows(i).Item(pNameColumn2).ToString.Trim)
+                        tmp = pObj2.FindStringExact(pDS.Tables(0).Rows(i).Item(pNameColumn2).ToString)
                     If tmp < 0 Then
                         pObj2.Items.Add(pDS.Tables(0).Rows(i).Item(pNameColumn2).ToString)
 
@@ -140,7 +140,7 @@ Public Class FrmFiltrSPR_CONFIRM
                 If pNameColumn3.Trim.Length > 0 Then
                     tmp = 0
                     If Not IsDBNull(pDS.Tables(0).Rows(i).Item(pNameColumn3)) Then _
-                        tmp = pObj3.FindStringExact(pDS.Tables(0).Rows(i).Item(pNameColumn3).ToString.Trim)
+                        tmp = pObj3.FindStringExact(pDS.Tables(0).Rows(i).Item(pNameColumn3).ToString)
                     If tmp < 0 Then
                         pObj3.Items.Add(pDS.Tables(0).Rows(i).Item(pNameColumn3).ToString)
                     End If
