@@ -84,11 +84,10 @@ Public Class FrmIn_PartnerD
 
             MyDataAdapter.Fill(MyDataSet)
 
-            ' No row means the record is gone, so the dialog closes during Load.
+            ' No row means the record is gone, so the dialog is closed once Load has finished.
             If (MyDataSet.Tables(0).Rows.Count) <= 0 Then
                 Common.MsgError("Иностранный контрагент не найден. Обновите список Иностранных контрагентов.", Me.Text)
-                Me.Close()
-                Me.Dispose(True)
+                Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
                 Exit Sub
             End If
 
