@@ -57,6 +57,7 @@ Partial Public Class FrmMain
     Private Sub MnuListPS_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuRep_ListPS.Click
         Dim FRepPS As New FrmOTCHET_PS
         FRepPS.ShowDialog()
+        FRepPS.Dispose()
     End Sub
 
     Private Sub MnuSPR_VAL_OPR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuRep_SPR_VAL_OPR.Click
@@ -67,6 +68,7 @@ Partial Public Class FrmMain
         FrmOTCHET_SPR.OTCHET_SPR_CONFIRM = False
         FrmOTCHET_SPR.OTCHET_SPR_RUB = False
         FRepSPR.ShowDialog()
+        FRepSPR.Dispose()
     End Sub
 
     Private Sub MnuCONFIRM_SPR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuRep_CONFIRM_SPR.Click
@@ -75,6 +77,7 @@ Partial Public Class FrmMain
         FrmOTCHET_SPR.OTCHET_SPR_CONFIRM = True
         FrmOTCHET_SPR.OTCHET_SPR_RUB = False
         FRepSPR.ShowDialog()
+        FRepSPR.Dispose()
     End Sub
 
     Private Sub Mnu_RUB_SPR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuRep_RUB_SPR.Click
@@ -83,6 +86,7 @@ Partial Public Class FrmMain
         FrmOTCHET_SPR.OTCHET_SPR_CONFIRM = False
         FrmOTCHET_SPR.OTCHET_SPR_RUB = True
         FRepSPR.ShowDialog()
+        FRepSPR.Dispose()
     End Sub
 
     Public Sub ToolBar1_ButtonClick(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolBarButtonClickEventArgs) Handles ToolBar1.ButtonClick
@@ -332,6 +336,7 @@ Partial Public Class FrmMain
             End If
 
         Catch err As Exception
+            MsgError("Ошибка при проверке предупреждений." & ControlChars.CrLf + err.Message.ToString, "Сообщение об ошибке")
         Finally
             gConString.Close()
         End Try
