@@ -282,9 +282,9 @@ Partial Public Class FrmOplataD
             ' For an import certificate the payment date is taken from the certificate date,
             ' unless the payment currency is 643 (the ISO 4217 code for the rouble). Other
             ' directions leave tbD_PLAT untouched.
-            If CInt(DsSPRVO.Tables(0).Rows(0)("DIRECTION")) = 2 Then   'Импорт
+            If Not IsDBNull(DsSPRVO.Tables(0).Rows(0)("DIRECTION")) AndAlso CInt(DsSPRVO.Tables(0).Rows(0)("DIRECTION")) = 2 Then   'Импорт
                 'Если указанна дата и импортная операция и НЕ РУБЛЕВАЯ а также DIRECTION
-                If Not IsDBNull(DsSPRVO.Tables(0).Rows(0)("D_SPR")) And DsSPRVO.Tables(0).Rows(0)("VALP") <> "643" Then
+                If Not IsDBNull(DsSPRVO.Tables(0).Rows(0)("D_SPR")) AndAlso DsSPRVO.Tables(0).Rows(0)("VALP").ToString <> "643" Then
                     tbD_PLAT.Text = Format(CDate(DsSPRVO.Tables(0).Rows(0)("D_SPR").ToString.Trim), "dd.MM.yyyy")
                 Else
                     tbD_PLAT.Text = ""
