@@ -275,6 +275,7 @@ Partial Public Class FrmOplataD
                         If (Parent_Form.Trim.ToUpper = "FrmSPR_VAL_OPR".ToUpper Or _
                             Parent_Form.Trim.ToUpper = "FrmSPR_RUB".ToUpper) Then
                             Me.Close()
+                            Exit Sub
                         End If
 
                         Clear_Window()
