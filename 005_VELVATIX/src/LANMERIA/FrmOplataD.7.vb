@@ -151,6 +151,7 @@ Partial Public Class FrmOplataD
                 End If
             Else
                 N_KONTR.Text = ""
+                N_PS_OLD.Text = ""
                 MsgError("Не найдена информация по Паспору сделки.", "Сообщение об ошибке")
             End If
         Catch myexe
