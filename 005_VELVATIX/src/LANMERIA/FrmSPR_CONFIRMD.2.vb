@@ -22,15 +22,17 @@ Partial Public Class FrmSPR_CONFIRMD
 
         ' RESIDENT_ID
         If RESIDENT_ID_Saved <= 0 Then
-            ' Exit Sub only leaves Load. The form still shows, with no lists filled and no mode
+            ' The form is closed before any list is filled or any mode is
             ' applied.
             Common.MsgError("Не выбран Участник ВЭД.", Me.Text)
+            Me.Close()
             Exit Sub
         End If
 
         ' PS_ID
         If PS_ID_Saved <= 0 Then
             Common.MsgError("Не выбран Паспорт сделки.", Me.Text)
+            Me.Close()
             Exit Sub
         End If
 
