@@ -18,7 +18,6 @@ Partial Public Class FrmSPR_CONFIRMD
             If tds.Tables(0).Rows.Count <= 0 Then
                 Common.MsgError("Подтверждающий документ не найден. Обновите список Справок о подтверждающих документах.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             End If
             tbNumberSpravki.Text = SPR_ID_Saved.ToString
@@ -125,7 +124,7 @@ Partial Public Class FrmSPR_CONFIRMD
                 TxtSUMK_Raspred.Text = ""
             Else
                 TxtSUMK_Raspred.Text = Trim(tds.Tables(0).Rows(0)("SUMK_RASP"))
-                If CInt(tds.Tables(0).Rows(0)("SUMK_RASP")) > 0 Then
+                If CDec(tds.Tables(0).Rows(0)("SUMK_RASP")) > 0 Then
                     TextBoxSum = TxtSUMK_Raspred
                     Common.FormatInputSum(TextBoxSum)
                     TxtSUMK_Raspred = TextBoxSum
