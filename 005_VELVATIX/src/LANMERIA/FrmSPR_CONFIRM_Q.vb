@@ -67,6 +67,7 @@ Public Class FrmSPR_CONFIRM_Q
             FrmSPR_CONFIRMD.RESIDENT_ID_Saved = REFRESH.GetCurRESIDENT_ID()
             FrmSPR_CONFIRMD.PS_ID_Saved = REFRESH.GetCurPS_ID_From_Cmb()
             FSPR.ShowDialog()
+            FSPR.Dispose()
             Me.Close()
         End If
     End Sub
@@ -92,6 +93,7 @@ Public Class FrmSPR_CONFIRM_Q
                 FrmSPR_CONFIRMD.PS_ID_Saved = REFRESH.GetCurPS_ID_From_Cmb()
                 FrmSPR_CONFIRMD.SPR_ID_Saved = REFRESH.GetCurSPR_CONFIRM_ID_From_Cmb()
                 FSPR.ShowDialog()
+                FSPR.Dispose()
                 Me.Close()
             End If
         End If
