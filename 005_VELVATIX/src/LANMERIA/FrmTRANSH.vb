@@ -39,6 +39,7 @@ Public Class FrmTRANSH
             cmbVALK.SelectedIndex = 0
         End If
         Call Load_Grid(0)
+        If RC = 0 And gridTRANSH.CurrentRowIndex < 0 Then cmbVALK.SelectedIndex = 0
     End Sub
 
     ''' <summary>
