@@ -215,6 +215,8 @@ Public Class FrmTunerVIDOP
             MsgBox("Информация не найдена.", MsgBoxStyle.Information, FindInCmbForm.Text)
         End If
 
+        FindInCmbForm.Dispose()
+
     End Sub
 
     Private Sub btnSelectAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelectAll.Click
