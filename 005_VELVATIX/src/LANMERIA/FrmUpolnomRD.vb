@@ -11,10 +11,11 @@ Public Class FrmUpolnomRD
     Public Shared RESIDENT_ID_Saved As Integer = 0              'идентификатор Участника ВЭД
 
     Private Sub FrmUpolnomRD_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' Without a participant the handler returns before setting the title or loading fields,
-        ' yet the form stays open. The audit-role lock on BtnAdd is applied only on this branch.
+        ' Without a participant the handler disables BtnAdd and returns before setting the title
+        ' or loading fields, yet the form stays open. The audit-role lock on BtnAdd is applied only on the other branch.
         If RESIDENT_ID_Saved <= 0 Then
             MsgError("Не выбран Участник ВЭД.", Me.Text)
+            BtnAdd.Enabled = False
             Exit Sub
         Else
             If gUserRole = "AUDIT" Then BtnAdd.Enabled = False
@@ -46,8 +47,7 @@ Public Class FrmUpolnomRD
             If ds.Tables(0).Rows.Count <= 0 Then
                 'выходим
                 MsgError("Уполномоченное лицо Участника ВЭД не найдено. Обновите список Уполномоченных лиц Участника ВЭД.", Me.Text)
-                Me.Close()
-                Me.Dispose(True)
+                Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
                 Exit Sub
             End If
 
