@@ -24,7 +24,7 @@ Public Class AccessType
             DA_ACCESS_TYPES_PARAMS.Fill(DS_ACCESS_TYPES_PARAMS)
 
         Catch TE As Exception
-            ' The error is only shown, so the constructor still finishes with an empty DataSet.
+            ' The error is shown and the DataSet stays empty; VK_Tuner_MainMenu then disables the work.
             MsgError("Ошибка при выполнении хранимой процедуры ACCESS_TYPES_PARAMS_SELECT_BY_USER_ID." & vbCrLf & TE.ToString, "Сообщение об ошибке")
         Finally
             gConString.Close()
@@ -35,9 +35,12 @@ Public Class AccessType
         gUserAccessRestrict = ""
 
         With DS_ACCESS_TYPES_PARAMS
-            ' If the procedure failed, the DataSet has no tables, so nothing is disabled and
-            ' gUserAccessRestrict stays empty.
-            If .Tables.Count = 0 Then Return
+            ' If the procedure failed, the DataSet has no tables and the user's restrictions are
+            ' unknown, so the work is disabled as when the user has no participant.
+            If .Tables.Count = 0 Then
+                FFrmMain.DisableAll()
+                Return
+            End If
             ' Only PARAM_TYPE 0 rows disable controls. gUserAccessRestrict becomes "*" when at
             ' least one such row exists.
             Dim DR() As DataRow = .Tables(0).Select("PARAM_TYPE = 0")
