@@ -52,9 +52,9 @@ Public Class ClsStyleFiles
                 If drv.Item(_valueFILE_NOT_FOUND) = "*" Then
                     ' The current row gets Tomato instead of Red, like the other style columns.
                     If CurrentRow <> rowNum Then
-                        foreBrush = New SolidBrush(Color.Red)
+                        foreBrush = Brushes.Red
                     Else
-                        foreBrush = New SolidBrush(Color.Tomato)
+                        foreBrush = Brushes.Tomato
                     End If
 
                 End If
