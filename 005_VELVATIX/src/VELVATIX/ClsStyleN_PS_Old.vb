@@ -53,9 +53,9 @@ Public Class ClsStyleN_PS_Old
             If Not IsDBNull(drv.Item(_valueD_CLOSE)) Then
 
                 If CurrentRow <> rowNum Then
-                    foreBrush = New SolidBrush(Color.Green)
+                    foreBrush = Brushes.Green
                 Else
-                    foreBrush = New SolidBrush(Color.LightGreen)
+                    foreBrush = Brushes.LightGreen
                 End If
             Else
 
@@ -64,9 +64,9 @@ Public Class ClsStyleN_PS_Old
                     ' is already reached during the day, so the row turns red on its due date.
                     If drv.Item(_valueD_END) <= Now() Then
                         If CurrentRow <> rowNum Then
-                            foreBrush = New SolidBrush(Color.Red)
+                            foreBrush = Brushes.Red
                         Else
-                            foreBrush = New SolidBrush(Color.Tomato)
+                            foreBrush = Brushes.Tomato
                         End If
                     End If
                 End If
@@ -77,9 +77,9 @@ Public Class ClsStyleN_PS_Old
             If Not IsDBNull(drv.Item(_valuePRIZ_PROJECT)) Then
 
                 If CurrentRow <> rowNum Then
-                    foreBrush = New SolidBrush(Color.Blue)
+                    foreBrush = Brushes.Blue
                 Else
-                    foreBrush = New SolidBrush(Color.SkyBlue)
+                    foreBrush = Brushes.SkyBlue
                 End If
             End If
 
