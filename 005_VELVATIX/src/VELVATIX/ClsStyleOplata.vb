@@ -69,9 +69,9 @@ Public Class ClsStyleOplata
             ' keeps the default colour.
             If IsDBNull(drv.Item(_valueN_PS)) Then
                 If CurrentRow <> rowNum Then
-                    foreBrush = New SolidBrush(Color.Red)
+                    foreBrush = Brushes.Red
                 Else
-                    foreBrush = New SolidBrush(Color.Tomato)
+                    foreBrush = Brushes.Tomato
                 End If
             End If
 
