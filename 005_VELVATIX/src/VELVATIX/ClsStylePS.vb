@@ -71,9 +71,9 @@ Public Class ClsStylePS
             If Not IsDBNull(drv.Item(_valueD_CLOSE)) Then
 
                 If CurrentRow <> rowNum Then
-                    foreBrush = New SolidBrush(Color.Green)
+                    foreBrush = Brushes.Green
                 Else
-                    foreBrush = New SolidBrush(Color.LightGreen)
+                    foreBrush = Brushes.LightGreen
                 End If
             Else
 
@@ -82,9 +82,9 @@ Public Class ClsStylePS
                     ' 00:00 is already overdue by 09:00 the same day.
                     If drv.Item(_valueD_END__DOG) <= Now() Then
                         If CurrentRow <> rowNum Then
-                            foreBrush = New SolidBrush(Color.Red)
+                            foreBrush = Brushes.Red
                         Else
-                            foreBrush = New SolidBrush(Color.Tomato)
+                            foreBrush = Brushes.Tomato
                         End If
                     End If
                 End If
@@ -95,9 +95,9 @@ Public Class ClsStylePS
             If Not IsDBNull(drv.Item(_valuePRIZ_PROJECT)) Then
 
                 If CurrentRow <> rowNum Then
-                    foreBrush = New SolidBrush(Color.Blue)
+                    foreBrush = Brushes.Blue
                 Else
-                    foreBrush = New SolidBrush(Color.SkyBlue)
+                    foreBrush = Brushes.SkyBlue
                 End If
 
             End If
