@@ -84,15 +84,15 @@ Public Class ClsStyleSALDO_ZADOL_OBOROT
                 ' and stays unchanged.
                 If drv.Item(_valueRAZNICA) < 0 Then
                     If CurrentRow <> rowNum Then
-                        foreBrush = New SolidBrush(Color.Red)
+                        foreBrush = Brushes.Red
                     Else
-                        foreBrush = New SolidBrush(Color.Tomato)
+                        foreBrush = Brushes.Tomato
                     End If
                 ElseIf drv.Item(_valueRAZNICA) > 0 Then
                     If CurrentRow <> rowNum Then
-                        foreBrush = New SolidBrush(Color.Green)
+                        foreBrush = Brushes.Green
                     Else
-                        foreBrush = New SolidBrush(Color.LightGreen)
+                        foreBrush = Brushes.LightGreen
                     End If
                 End If
 
