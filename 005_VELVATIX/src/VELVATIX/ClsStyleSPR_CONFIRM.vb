@@ -96,9 +96,9 @@ Public Class ClsStyleSPR_CONFIRM
                 If IsDBNull(Drow.Item(_valueD_Pred_Bank)) Then
                     ' The grid's current row gets the lighter shade of each color.
                     If PosRow <> rowNum Then
-                        foreBrush = New System.Drawing.SolidBrush(System.Drawing.Color.Blue)
+                        foreBrush = System.Drawing.Brushes.Blue
                     Else
-                        foreBrush = New System.Drawing.SolidBrush(System.Drawing.Color.SkyBlue)
+                        foreBrush = System.Drawing.Brushes.SkyBlue
                     End If
                 End If
             End If
@@ -112,9 +112,9 @@ Public Class ClsStyleSPR_CONFIRM
                   And Drow.Item(_valueDAYS_BEFORE_DATE_CHECK) <= FrmReportViewer.intWarnDays _
                   And IsDBNull(Drow.Item(_valueD_Pred_Bank)) Then
                     If PosRow <> rowNum Then
-                        foreBrush = New System.Drawing.SolidBrush(System.Drawing.Color.Green)
+                        foreBrush = System.Drawing.Brushes.Green
                     Else
-                        foreBrush = New System.Drawing.SolidBrush(System.Drawing.Color.LightGreen)
+                        foreBrush = System.Drawing.Brushes.LightGreen
                     End If
                 End If
             End If
@@ -126,15 +126,15 @@ Public Class ClsStyleSPR_CONFIRM
                 If Drow.Item(_valueDAYS_AFTER_DATE_CHECK) > 0 Then
                     If IsDBNull(Drow.Item(_valueD_Pred_Bank)) Then
                         If PosRow <> rowNum Then
-                            foreBrush = New System.Drawing.SolidBrush(System.Drawing.Color.Red)
+                            foreBrush = System.Drawing.Brushes.Red
                         Else
-                            foreBrush = New System.Drawing.SolidBrush(System.Drawing.Color.Tomato)
+                            foreBrush = System.Drawing.Brushes.Tomato
                         End If
                     Else
                         If PosRow <> rowNum Then
-                            foreBrush = New System.Drawing.SolidBrush(System.Drawing.Color.Brown)
+                            foreBrush = System.Drawing.Brushes.Brown
                         Else
-                            foreBrush = New System.Drawing.SolidBrush(System.Drawing.Color.Bisque)
+                            foreBrush = System.Drawing.Brushes.Bisque
                         End If
 
                     End If
