@@ -59,9 +59,9 @@ Public Class ClsStyleSPR_VAL_OPR
             If IsDBNull(Drow.Item(_valueD_Pred_Bank)) Then
                 ' The current row gets the lighter shade of each color.
                 If PosRow <> rowNum Then
-                    foreBrush = New System.Drawing.SolidBrush(System.Drawing.Color.Blue)
+                    foreBrush = System.Drawing.Brushes.Blue
                 Else
-                    foreBrush = New System.Drawing.SolidBrush(System.Drawing.Color.SkyBlue)
+                    foreBrush = System.Drawing.Brushes.SkyBlue
                 End If
             End If
             '>>> 22.01.2007 контроль строків подання кредитної заявки
@@ -74,9 +74,9 @@ Public Class ClsStyleSPR_VAL_OPR
                   And Drow.Item(_valueDAYS_BEFORE_DATE_CHECK) <= FrmReportViewer.intWarnDays _
                   And IsDBNull(Drow.Item(_valueD_Pred_Bank)) Then
                     If PosRow <> rowNum Then
-                        foreBrush = New System.Drawing.SolidBrush(System.Drawing.Color.Green)
+                        foreBrush = System.Drawing.Brushes.Green
                     Else
-                        foreBrush = New System.Drawing.SolidBrush(System.Drawing.Color.LightGreen)
+                        foreBrush = System.Drawing.Brushes.LightGreen
                     End If
                 End If
             End If
@@ -88,15 +88,15 @@ Public Class ClsStyleSPR_VAL_OPR
                 If Drow.Item(_valueDAYS_AFTER_DATE_CHECK) > 0 Then
                     If IsDBNull(Drow.Item(_valueD_Pred_Bank)) Then
                         If PosRow <> rowNum Then
-                            foreBrush = New System.Drawing.SolidBrush(System.Drawing.Color.Red)
+                            foreBrush = System.Drawing.Brushes.Red
                         Else
-                            foreBrush = New System.Drawing.SolidBrush(System.Drawing.Color.Tomato)
+                            foreBrush = System.Drawing.Brushes.Tomato
                         End If
                     Else
                         If PosRow <> rowNum Then
-                            foreBrush = New System.Drawing.SolidBrush(System.Drawing.Color.Brown)
+                            foreBrush = System.Drawing.Brushes.Brown
                         Else
-                            foreBrush = New System.Drawing.SolidBrush(System.Drawing.Color.Bisque)
+                            foreBrush = System.Drawing.Brushes.Bisque
                         End If
 
                     End If
