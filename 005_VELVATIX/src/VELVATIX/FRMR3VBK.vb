@@ -48,7 +48,7 @@ Public Class FrmR3VBK
             ts.GridColumnStyles.Clear()
             ts.AllowSorting = True
             ts.ReadOnly = True
-            ts.ColumnHeadersVisible = False
+            ts.ColumnHeadersVisible = True
             ts.MappingName = "R3VBK"
             ts.RowHeadersVisible = True
             ts.HeaderFont = New Font("Microsoft Sans Serif", 8.25, FontStyle.Bold, GraphicsUnit.Point, CType(204, Byte))
