@@ -181,6 +181,8 @@ Partial Public Class FrmReportViewer
                     crReportDocument.RecordSelectionFormula = pSelectionFormula
                     ' One copy, collated, pages 1 to 9999; pages after 9999 are not printed.
                     crReportDocument.PrintToPrinter(1, True, 1, 9999)
+                    crReportDocument.Close()
+                    crReportDocument.Dispose()
             End Select
 
             Exit Sub
@@ -326,6 +328,8 @@ Partial Public Class FrmReportViewer
                 Case 1
                     crReportDocument.RecordSelectionFormula = pSelectionFormula
                     crReportDocument.PrintToPrinter(1, True, 1, 9999)
+                    crReportDocument.Close()
+                    crReportDocument.Dispose()
             End Select
 
             Exit Sub
