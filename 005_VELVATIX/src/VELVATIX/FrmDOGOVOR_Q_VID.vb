@@ -66,6 +66,7 @@ Public Class FrmDOGOVOR_Q_VID
                 FrmDOGOVOR_Contract.DOG_ID_Saved = GetCurDOGOVOR_ID_From_Cmb()
                 FrmDOGOVOR_Contract.strVID_DOG = strVidKontr
                 fms.ShowDialog()
+                fms.Dispose()
 
             Case "5", "6"
                 fmk = New FrmDOGOVOR_Credit
@@ -75,6 +76,7 @@ Public Class FrmDOGOVOR_Q_VID
                 FrmDOGOVOR_Credit.DOG_ID_Saved = GetCurDOGOVOR_ID_From_Cmb()
                 FrmDOGOVOR_Credit.strVID_DOG = strVidKontr
                 fmk.ShowDialog()
+                fmk.Dispose()
 
             Case "Z"
                 fmsz = New FrmDOGOVOR_Contract
@@ -84,6 +86,7 @@ Public Class FrmDOGOVOR_Q_VID
                 FrmDOGOVOR_Contract.DOG_ID_Saved = GetCurDOGOVOR_ID_From_Cmb()
                 FrmDOGOVOR_Contract.strVID_DOG = strVidKontr
                 fmsz.ShowDialog()
+                fmsz.Dispose()
 
             Case Else
                 MsgError("Сообщение для программиста: невозможно определить вид контракта (кредитного договора) (FrmDOGOVOR_Q_VID.btnOK_Click)", "Сообщение об ошибке")
