@@ -290,6 +290,7 @@ Public Class FrmFiles
         REM Вызов формы настройки колонок в гриде
         Dim NewForm As New FrmTSGridsTuning
         NewForm.ShowDialog()
+        NewForm.Dispose()
 
         REM Настраиваем колонки грида
         MnuTunGrid_User.Checked = gGridFrmFiles_Flag_User
@@ -725,7 +726,7 @@ Public Class FrmFiles
         ' Rows run from 0 to intFGridRowCount - 1; with zero rows the loop body never runs.
         While intRow <= intFGridRowCount - 1
             REM проверем путь : если файл НЕ существует
-            If Not File.Exists(FGrid.Item(intRow, GetColNumberByName(FTS, FTSColumnsCount, "PATH"))) Then
+            If Not File.Exists(FGrid.Item(intRow, GetColNumberByName(FTS, FTSColumnsCount, "PATH")).ToString) Then
                 REM проставляем знак *
                 FGrid.Item(intRow, GetColNumberByName(FTS, FTSColumnsCount, "FILE_NOT_FOUND")) = "*"
                 REM обесцвечиваем строку
