@@ -47,11 +47,10 @@ Partial Public Class FrmFilesD
         '==============
         '
         If RESIDENT_ID_Saved <= 0 Then
-            ' Each failed precondition closes and disposes the form from inside Load. Exit Sub
-            ' then keeps the rest of Load from touching the disposed controls.
+            ' Each failed precondition closes the form from inside Load. Exit Sub then keeps the
+            ' rest of Load from running.
             MsgError("Не выбран Участник ВЭД.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
             '
         End If
@@ -59,7 +58,6 @@ Partial Public Class FrmFilesD
         If TYPE_DOC.Trim.Length = 0 Then
             MsgError("Не определён уровень привязки.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
             '
         End If
@@ -70,7 +68,6 @@ Partial Public Class FrmFilesD
             ' on a mismatch.
             MsgError("Не определёны ключевые значения документа-связки.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
             '
         End If
@@ -139,7 +136,6 @@ Partial Public Class FrmFilesD
             If dsFiles.Tables(0).Rows.Count <= 0 Then
                 MsgError("Ссылка на Графический образ документа не найдена. Обновите список Графических образов документов.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             End If
             '
@@ -687,7 +683,9 @@ Partial Public Class FrmFilesD
         '
         BtnView.Enabled = False
         BtnViewAs.Enabled = False
+        Dim oldImage As System.Drawing.Image = PictureBox1.Image
         PictureBox1.Image = Nothing
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         PictureBox1.Hide()
         ChBSizeMode.Visible = False
         LbPreviewWidth.Text = ""
@@ -711,6 +709,14 @@ Partial Public Class FrmFilesD
             End Try
             '
         End If
+        '
+    End Sub
+
+    Private Sub FrmFilesD_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        '
+        Dim oldImage As System.Drawing.Image = PictureBox1.Image
+        PictureBox1.Image = Nothing
+        If oldImage IsNot Nothing Then oldImage.Dispose()
         '
     End Sub
 
