@@ -186,6 +186,7 @@ Partial Public Class FrmISPOLNEN
         End If
         Dim pFrmTSGridsTuning As New FrmTSGridsTuning
         pFrmTSGridsTuning.ShowDialog()
+        pFrmTSGridsTuning.Dispose()
         ' The menu checks are set again from the shared flag after the dialog closes rather than
         ' kept as they were.
         MnuTunGrid_User.Checked = gGridFrmISPOLNEN_Flag_User
