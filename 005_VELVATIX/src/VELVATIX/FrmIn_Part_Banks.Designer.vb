@@ -79,7 +79,7 @@ Partial Class FrmIn_Part_Banks
         Me.GridIn_Part_Banks.ContextMenu = Me.CntMnuIn_Part
         Me.GridIn_Part_Banks.DataMember = ""
         Me.GridIn_Part_Banks.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.0!)
-        Me.GridIn_Part_Banks.HeaderFont = New System.Drawing.Font("Microsoft Sans Serif", 36.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
+        Me.GridIn_Part_Banks.HeaderFont = New System.Drawing.Font("Microsoft Sans Serif", 8.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(204, Byte))
         Me.GridIn_Part_Banks.HeaderForeColor = System.Drawing.SystemColors.ControlText
         Me.GridIn_Part_Banks.Location = New System.Drawing.Point(8, 16)
         Me.GridIn_Part_Banks.Name = "GridIn_Part_Banks"
