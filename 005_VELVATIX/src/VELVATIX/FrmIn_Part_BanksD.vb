@@ -88,12 +88,11 @@ Public Class FrmIn_Part_BanksD
                               gConString)
             da.Fill(ds)
 
-            ' An empty result closes and disposes the dialog, and the message asks the user to
-            ' refresh the list.
+            ' An empty result closes the dialog once Load has finished, and the message asks the
+            ' user to refresh the list.
             If ds.Tables(0).Rows.Count <= 0 Then
                 Common.MsgError("Банк Иностранного контрагента не найден. Обновите список Банков Иностранного контрагента.", Me.Text)
-                Me.Close()
-                Me.Dispose(True)
+                Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
                 Exit Sub
             End If
 
@@ -511,6 +510,7 @@ Public Class FrmIn_Part_BanksD
 
         frmFi_SW.Tag = "BIK"
         frmFi_SW.ShowDialog()
+        frmFi_SW.Dispose()
 
     End Sub
 
@@ -519,6 +519,7 @@ Public Class FrmIn_Part_BanksD
 
         frmFi_SW.Tag = "SWIFT"
         frmFi_SW.ShowDialog()
+        frmFi_SW.Dispose()
 
     End Sub
 
