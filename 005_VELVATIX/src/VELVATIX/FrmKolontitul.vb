@@ -64,9 +64,9 @@ Public Class FrmKolontitul
 ' Any failed write jumps here and skips later writes; a failure on VBKPrintNPage leaves
 ' VBKPrintNPS unwritten.
 INIFILE_ERR_HND:
-        On Error GoTo 0
         Beep()
         MsgBox("Ошибка записи информации в файл " & Chr(13) & Chr(10) & gCCFEASETFileName & Chr(13) & Chr(10) & Err.Description, MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, "Сообщение об ошибке")
+        On Error GoTo 0
 
     End Sub
 End Class
