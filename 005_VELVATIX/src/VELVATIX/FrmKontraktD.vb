@@ -54,7 +54,6 @@ Public Class FrmKontraktD
                     "Информация по изменению условий контракта не найдена." & _
                     " Обновите список изменений условий контракта.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             End If
 
@@ -462,6 +461,9 @@ Public Class FrmKontraktD
                     Exit Function
                 End If
             Catch exc As Exception
+                Beep()
+                MsgBox("Некорректное значение суммы.", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, Me.Text)
+                tbR3_G7.Focus()
                 Exit Function
             End Try
         End If
@@ -631,7 +633,6 @@ Public Class FrmKontraktD
         Else
             tbNameValw.Text = ""
         End If
-        tbSUMK.Focus()
     End Sub
 
 #End Region
