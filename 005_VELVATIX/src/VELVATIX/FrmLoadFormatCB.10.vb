@@ -443,7 +443,7 @@ Partial Public Class FrmLoadFormatCB
 			MakeParameterString_FromString(cmd, "@PRIM", PrimPlat, False, False, 500)
 						
 			' Загрузка Типа ВО - основные типы подставляются авто. Статус последующих типов неизвестен.
-			If KodopPlat.ToString.Trim.Length = 7 AndAlso (KodopPlat.ToString.Trim.Substring(0, 5) = "35010" Or KodopPlat.ToString.Trim.Substring(0, 5) = "35020") Then
+			If Not IsNothing(KodopPlat) AndAlso KodopPlat.ToString.Trim.Length = 7 AndAlso (KodopPlat.ToString.Trim.Substring(0, 5) = "35010" Or KodopPlat.ToString.Trim.Substring(0, 5) = "35020") Then
 				MakeParameterString_FromString(cmd, "@TYPE", KodopPlat.ToString.Trim.Substring(6, 1), False, False, 0)
 			Else
 				cmd.Parameters.Add(New SqlParameter("@TYPE", DBNull.Value))
