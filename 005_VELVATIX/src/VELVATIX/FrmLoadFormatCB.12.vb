@@ -301,7 +301,7 @@ Partial Public Class FrmLoadFormatCB
                 Else
                     If MigrateRAZRESH_to_SQL(IfPerezagruzka, _
                                             SROK_DOGOVOR(k), DATE_KREDIT_LINII_1(k), DATE_KREDIT_LINII_2(k), SROK_DOGOVOR_TIP(k), _
-                                            SUMMA(UBound(SUMMA, 1) - 1), NUM_V_RAZRESHENIE(k)) Then
+                                            SUMMA(Math.Max(UBound(SUMMA, 1) - 1, 0)), NUM_V_RAZRESHENIE(k)) Then
                     End If
                 End If
             Next
