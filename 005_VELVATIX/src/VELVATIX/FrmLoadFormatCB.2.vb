@@ -156,6 +156,7 @@ Partial Public Class FrmLoadFormatCB
                 'Подготовка протокола
                 '---------------------------------------
                 StartWriteProtokol()
+                If sw Is Nothing Then Exit Sub
 
                 '----------------------------------------
                 'Для каждого из выбранных файлов
@@ -287,6 +288,16 @@ Partial Public Class FrmLoadFormatCB
             ProgressBar1.Value = 0
             CloseProtokol()
 
+            GbXmlFile.Enabled = True
+            GroupBox3.Enabled = True
+            GroupBox1.Enabled = True
+            GroupBox4.Enabled = True
+            GroupBox2.Enabled = True
+
+            btnProt.Enabled = True
+            btnLoad.Enabled = True
+            btnClose.Enabled = True
+
         End Try
 
         MsgBox("Загрузка информации из XML-файлов завершена.", MsgBoxStyle.Information, Me.Text)
@@ -386,6 +397,8 @@ Partial Public Class FrmLoadFormatCB
 
             If Mid(tbPathProtocol.Text.Trim, tbPathProtocol.Text.Trim.Length, 1) <> "\" Then
                 strProtokolFileName = tbPathProtocol.Text.Trim & "\"
+            Else
+                strProtokolFileName = tbPathProtocol.Text.Trim
             End If
 
             If ChckBoxMigrPS.Checked = True Then
@@ -417,6 +430,7 @@ Partial Public Class FrmLoadFormatCB
 
 
         Catch expP As Exception
+            sw = Nothing
             MsgError("Ошибка при подготовке протокола загрузки: " + expP.Message.ToString, "Сообщение об ошибке")
         End Try
 
@@ -658,6 +672,8 @@ Partial Public Class FrmLoadFormatCB
         Dim rs As System.IO.StreamWriter
         Dim strForRead As String
         Dim strForWrite As String
+        Dim bCopied As Boolean = False
+        Dim bDone As Boolean = False
 
         Try
 
@@ -680,9 +696,10 @@ Partial Public Class FrmLoadFormatCB
             End If
 
             System.IO.File.Copy(fileName, tbPathTemp.Text.Trim + "\" + "rrr.xml")
+            bCopied = True
             ' From here until the rewrite finishes, the only full copy of the source is rrr.xml in
-            ' the temp folder. The next call deletes that copy at the start, so a run that stops
-            ' part way leaves the source only in the temp folder until then.
+            ' the temp folder. If the rewrite fails, the source is copied back from it before the
+            ' method returns.
             System.IO.File.Delete(fileName)
 
             ' The same code page 866 is used for reading the temp copy and writing the result, so
@@ -733,12 +750,20 @@ Partial Public Class FrmLoadFormatCB
                         rs.WriteLine(strForRead)
                     ElseIf intNomStr = 3 And bFL_stylesheet = False And bFL_version = False Then
                         rs.WriteLine(strForRead)
+                    ElseIf intNomStr = 3 And bFL_stylesheet Then
+                        rs.WriteLine(strHead1)
+                        rs.WriteLine(strForRead)
+                    ElseIf intNomStr = 3 And bFL_version Then
+                        rs.WriteLine(strHead2)
+                        rs.WriteLine(strForRead)
                     End If
                 End If
 
                 strForRead = ""
             End While
 
+            rs.Flush()
+            bDone = True
             ' Exit Sub inside Try still runs the Finally block, so both streams are closed on the
             ' normal path too.
             Exit Sub
@@ -751,6 +776,12 @@ Partial Public Class FrmLoadFormatCB
                 ' empty Catch absorbs the exception that Close then raises.
                 fs.Close()
                 rs.Close()
+            Catch expP As Exception
+            End Try
+            Try
+                If bCopied And Not bDone Then
+                    System.IO.File.Copy(tbPathTemp.Text.Trim + "\" + "rrr.xml", fileName, True)
+                End If
             Catch expP As Exception
             End Try
         End Try
@@ -783,7 +814,7 @@ Partial Public Class FrmLoadFormatCB
 
         RazborPSName = False
 
-        If strFileName.Trim.Substring(0, 2).ToUpper <> "PS" Then
+        If strFileName.Trim.Length < 11 OrElse strFileName.Trim.Substring(0, 2).ToUpper <> "PS" Then
             WriteError("Неверный формат имени XML-файла ПС.")
             Exit Function
         End If
