@@ -628,6 +628,9 @@ Namespace VELVATIX
                 ' block.
                 If UBound(P14) > 0 Then
 
+                    Dim ValK_Cur As String = ""
+                    If UBound(P07) > 0 Then ValK_Cur = P07(UBound(P07) - 1)
+
                     For I = 0 To UBound(P14) - 1
 
                         If Not (IsNothing(P14(I)) And _
@@ -639,7 +642,7 @@ Namespace VELVATIX
                             ' and gets an empty country code. The returned RC is not acted on,
                             ' since errors are already logged inside.
                             If MigrateRAZRESH_to_SQL(N_PS_Cur, P14(I), P15(I), P16(I), P17(I), _
-                                                     P07(UBound(P07) - 1), "") <> 0 Then
+                                                     ValK_Cur, "") <> 0 Then
                             End If
 
                         End If
