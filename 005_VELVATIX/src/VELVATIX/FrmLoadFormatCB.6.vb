@@ -266,7 +266,7 @@ Partial Public Class FrmLoadFormatCB
                 If Not (IsNothing(sP16(i)) And IsNothing(sP17(i)) And IsNothing(sP18(i)) And IsNothing(sP20(i))) Then
                     ' Every permit gets P07 from the last contract record, while tranches below
                     ' get it from the first.
-                    If MigrateRAZRESH_to_SQL(idDZ, sP16(i), sP17(i), sP18(i), sP20(i), sP07(UBound(sP07) - 1), sP19(i)) <> 0 Then
+                    If MigrateRAZRESH_to_SQL(idDZ, sP16(i), sP17(i), sP18(i), sP20(i), sP07(Math.Max(UBound(sP07) - 1, 0)), sP19(i)) <> 0 Then
                     Else : End If
                 End If
             Next
