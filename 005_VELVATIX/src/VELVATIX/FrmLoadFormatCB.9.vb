@@ -249,9 +249,9 @@ Partial Public Class FrmLoadFormatCB
                 ' Rows marked ВСЕГО are skipped. P_37(i) is never Nothing here, because a row only
                 ' exists once P37 has a value.
                 If P_37(i).ToUpper <> "ВСЕГО" Then
-                    ' Every collateral row gets P07 of the last P04 row. That needs at least one
-                    ' P04 row whenever collateral rows exist.
-                    If MigrateOBESPECH_to_SQL(iu, P_37(i), P_38(i), P_39(i), P_40(i), P_07(UBound(P_07) - 1), P_42(i)) <> 0 Then
+                    ' Every collateral row gets P07 of the last P04 row, or Nothing when the file
+                    ' has no P04 rows.
+                    If MigrateOBESPECH_to_SQL(iu, P_37(i), P_38(i), P_39(i), P_40(i), If(UBound(P_07) > 0, P_07(UBound(P_07) - 1), Nothing), P_42(i)) <> 0 Then
 
                     End If
                 End If
