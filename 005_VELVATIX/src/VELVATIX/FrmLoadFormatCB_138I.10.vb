@@ -106,9 +106,9 @@ Partial Public Class FrmLoadFormatCB_138I
             MakeParameterString_FromString(SQL_Command, "@PRIM_VBK", pPRIM_VBK, False, False, 0)
 
             ' The direction is the fourth character of a four-character unparsed code, sent only
-            ' when it is "1" or "2". A null pKODD_XML or pKODD makes Trim throw here, and the
-            ' Catch turns that into return code 1.
-            If pKODD_XML.Trim.Length = 4 And pKODD.Trim.Length = 2 Then
+            ' when it is "1" or "2". A null pKODD_XML or pKODD sends NULL here and for
+            ' @PRIZ_138.
+            If Not IsNothing(pKODD_XML) AndAlso Not IsNothing(pKODD) AndAlso (pKODD_XML.Trim.Length = 4 And pKODD.Trim.Length = 2) Then
                 If pKODD_XML.Trim.Substring(3, 1) = "1" Or pKODD_XML.Trim.Substring(3, 1) = "2" Then
                     SQL_Command.Parameters.Add(New SqlParameter("@DIRECTION", pKODD_XML.Trim.Substring(3, 1)))
                 Else
@@ -120,7 +120,9 @@ Partial Public Class FrmLoadFormatCB_138I
 
             ' @PRIZ_138 is "1" only when both codes are four characters long. The 2/2, 4/2 and 5/5
             ' length pairs give "0", and any other pair sends NULL.
-            If pKODD_XML.Trim.Length = 2 And pKODD.Trim.Length = 2 Then
+            If IsNothing(pKODD_XML) OrElse IsNothing(pKODD) Then
+                SQL_Command.Parameters.Add(New SqlParameter("@PRIZ_138", DBNull.Value))
+            ElseIf pKODD_XML.Trim.Length = 2 And pKODD.Trim.Length = 2 Then
                 MakeParameterString_FromString(SQL_Command, "@PRIZ_138", "0", False, False, 0)
             ElseIf pKODD_XML.Trim.Length = 4 And pKODD.Trim.Length = 2 Then
                 MakeParameterString_FromString(SQL_Command, "@PRIZ_138", "0", False, False, 0)
