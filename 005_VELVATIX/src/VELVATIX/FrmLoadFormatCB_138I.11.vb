@@ -593,6 +593,8 @@ Partial Public Class FrmLoadFormatCB_138I
                                 D308_Dog_KODVAL(UBound(D308_Dog_KODVAL) - 1) = s2
                             Case "D309"
                                 D309_Dog_PRICHINA(UBound(D309_Dog_PRICHINA) - 1) = s2
+                            Case "D310"
+                                D310_Dog_NISPOLN_SUM(UBound(D310_Dog_NISPOLN_SUM) - 1) = s2
                             Case "D398"
                                 D398_Dog_CASE(UBound(D398_Dog_CASE) - 1) = s2
 
@@ -658,8 +660,8 @@ Partial Public Class FrmLoadFormatCB_138I
         ' All detail rows are keyed by INL_KR. Without a positive value none are written.
         If INL_KR <= 0 Then Return
 
-        If UBound(PS_Date_Oplata104) > 1 Then
-            For j = 0 To UBound(PS_Date_Oplata104) - 1 - 1
+        If UBound(PS_Date_Oplata104) > 0 Then
+            For j = 0 To UBound(PS_Date_Oplata104) - 1
 
                 If IsNothing(PS_Date_Oplata104(j)) And IsNothing(PS_N_Oplata104(j)) And IsNothing(CodeVal_Oplata200(j)) And IsNothing(PS_Val_SumZad104(j)) And IsNothing(PS_Val_VidZad104(j)) Then Continue For
 
@@ -735,7 +737,7 @@ Partial Public Class FrmLoadFormatCB_138I
                     End If
 
 
-                ElseIf Data_Iskl_300(j).Trim.Length = 2 Then
+                ElseIf Not IsNothing(Data_Iskl_300(j)) AndAlso Data_Iskl_300(j).Trim.Length = 2 Then
                     If MigrateISPOLNEN_to_SQL(INL_KR, Code_IZMEN_ZADOL(j), Date_IZMEN_ZADOL(j), Code_Ispoln_300(j), Data_Iskl_300(j), CodeVal_300(j), D307_Dog_SUMMA(j), D308_Dog_KODVAL(j), D309_Dog_PRICHINA(j), D398_Dog_CASE(j)) <> 0 Then
                     End If
                 Else
