@@ -340,6 +340,8 @@ Partial Public Class FrmLoadFormatCB_138I
             strProtokolFileName = ""
             If Mid(tbPathProtocol.Text.Trim, tbPathProtocol.Text.Trim.Length, 1) <> "\" Then
                 strProtokolFileName = tbPathProtocol.Text.Trim & "\"
+            Else
+                strProtokolFileName = tbPathProtocol.Text.Trim
             End If
             ' The timestamp in the name gives each run its own log file.
             strProtokolFileName = strProtokolFileName & Format(Now, "yyyy.MM.dd_HHmmss") & "_Load_VBK_xml_CB_RF.txt"
@@ -362,6 +364,8 @@ Partial Public Class FrmLoadFormatCB_138I
 
         Catch ex As Exception
             MsgError("Ошибка при подготовке протокола загрузки: " & ex.Message.ToString, "Сообщение об ошибке")
+            ' Without a log file, lines go to an empty stream so the load can still run.
+            sw = New StreamWriter(Stream.Null)
         End Try
 
 
@@ -649,7 +653,7 @@ Partial Public Class FrmLoadFormatCB_138I
                     sw.WriteLine(str)
                 Else
                     If iSchet = 1 Then
-                        If str.Trim.Substring(0, 22) = "<?xml-stylesheet type=" Then
+                        If str.Trim.StartsWith("<?xml-stylesheet type=", StringComparison.Ordinal) Then
                             strStylesheet = str
                             bolStylesheet = True
                         Else
@@ -658,7 +662,7 @@ Partial Public Class FrmLoadFormatCB_138I
                     End If
 
                     If iSchet = 2 Then
-                        If str.Trim.Substring(0, 14) = "<?xml version=" Then
+                        If str.Trim.StartsWith("<?xml version=", StringComparison.Ordinal) Then
                             strVersion = str
                             bolVersion = True
                         Else
@@ -674,6 +678,10 @@ Partial Public Class FrmLoadFormatCB_138I
                         sw.WriteLine(strStylesheet)
                         sw.WriteLine(str)
                     ElseIf iSchet = 3 And bolStylesheet = False And bolVersion = False Then
+                        sw.WriteLine(str)
+                    ElseIf iSchet = 3 Then
+                        If bolVersion = True Then sw.WriteLine(strVersion)
+                        If bolStylesheet = True Then sw.WriteLine(strStylesheet)
                         sw.WriteLine(str)
                     End If
 
