@@ -819,11 +819,11 @@ Partial Public Class FrmLoadFormatCB_138I
 
             'Now transform all added arrays with order of identification 
             'of PS_Peredvod with data of insertion to SQL
-            If UBound(ArrIdentPERD) > 1 Then
+            If UBound(ArrIdentPERD) > 0 Then
                 ' A transfer row is skipped only when all five of its fields are Nothing. A row
                 ' missing just some of them is still written, for example a D112 that failed the
                 ' length check.
-                For iRes_m = 0 To UBound(ArrIdentPERD) - 1 - 1
+                For iRes_m = 0 To UBound(ArrIdentPERD) - 1
 
                     'Must not be nothing in all fields of money transfer data
                     If Not (IsNothing(ArrIdentPERD(iRes_m)) And _
