@@ -495,18 +495,17 @@ Partial Public Class FrmLoadFormatCB_138I
             MakeParameterString_FromString(SQL_Command, "@PRIM", pPRIM, False, False, 500)
 
             'ПОЛЕ "ТИП" для кодов вида валютной операции 35010, 35020, 99010
-            If pKODOP_XML.ToString.Trim.Length = 7 And (pKODOP_XML.ToString.Trim.Substring(0, 5) = "35010" Or pKODOP_XML.ToString.Trim.Substring(0, 5) = "35020") Then
+            If Not IsNothing(pKODOP_XML) AndAlso pKODOP_XML.ToString.Trim.Length = 7 AndAlso (pKODOP_XML.ToString.Trim.Substring(0, 5) = "35010" Or pKODOP_XML.ToString.Trim.Substring(0, 5) = "35020") Then
                 ' The If above passes the seventh character (index 6) of a trimmed seven-character
                 ' code that starts with 35010 or 35020 as @TYPE. The sixth character is not used.
-                ' VB And evaluates both sides, so Substring(0, 5) also runs when the length is not
-                ' 7. A trimmed code shorter than 5 characters, or a pKODOP_XML of Nothing,
-                ' therefore throws, and the function returns 1 in place of any code set above.
+                ' AndAlso stops at the first false test, so Substring(0, 5) runs only on a
+                ' seven-character code, and a pKODOP_XML of Nothing leaves @TYPE NULL.
                 MakeParameterString_FromString(SQL_Command, "@TYPE", pKODOP_XML.ToString.Trim.Substring(6, 1), False, False, 0)
             Else
                 SQL_Command.Parameters.Add(New SqlParameter("@TYPE", DBNull.Value))
             End If
 
-            If pKODOP_XML.ToString.Trim.Length = 7 And pKODOP_XML.ToString.Trim.Substring(0, 5) = "99010" Then
+            If Not IsNothing(pKODOP_XML) AndAlso pKODOP_XML.ToString.Trim.Length = 7 AndAlso pKODOP_XML.ToString.Trim.Substring(0, 5) = "99010" Then
                 ' The same rule for codes starting with 99010 fills @TYPE_99010. Because the
                 ' prefixes differ, at most one of @TYPE and @TYPE_99010 is non-NULL.
                 MakeParameterString_FromString(SQL_Command, "@TYPE_99010", pKODOP_XML.ToString.Trim.Substring(6, 1), False, False, 0)
