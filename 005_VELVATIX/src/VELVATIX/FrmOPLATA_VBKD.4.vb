@@ -53,7 +53,7 @@ Partial Public Class FrmOPLATA_VBKD
                     LenPS = "0"
                 End If
                 Select Case LenPS
-                    Case 0
+                    Case "0"
                         MESSAGE = "Код вида валютной операции отсутствует в Перечне валютных операций клиентов уполномоченных банков."
                     Case "1", "2", "3", "4", "9"
                         MESSAGE = "Код вида валютной операции отсутствует в Перечне валютных операций клиентов уполномоченных банков или" & vbCrLf & _
@@ -86,7 +86,7 @@ Partial Public Class FrmOPLATA_VBKD
             tbSUMP.Focus()
             Exit Function
         Else
-            ' A sum that does not convert to a number makes Check return False without a message.
+            ' A sum that does not convert to a number is reported as an incorrect sum.
             Try
                 If CDbl(tbSUMP.Text) <= 0 Then
                     Microsoft.VisualBasic.Beep()
@@ -95,6 +95,9 @@ Partial Public Class FrmOPLATA_VBKD
                     Exit Function
                 End If
             Catch exp As Exception
+                Microsoft.VisualBasic.Beep()
+                MsgBox("Некорректное значение суммы.", 48, Me.Text)
+                tbSUMP.Focus()
                 Exit Function
             End Try
         End If
@@ -118,6 +121,9 @@ Partial Public Class FrmOPLATA_VBKD
                     Exit Function
                 End If
             Catch exp As Exception
+                Microsoft.VisualBasic.Beep()
+                MsgBox("Некорректное значение суммы.", 48, Me.Text)
+                tbSUMK.Focus()
                 Exit Function
             End Try
         End If
@@ -246,6 +252,7 @@ Partial Public Class FrmOPLATA_VBKD
         Dim numSecond As Integer
         Try
             numFirst = CInt(tbREGNB1.Text)
+            If Not IsFourDigits(tbREGNB1.Text) Then Throw New FormatException()
         Catch ex As Exception
             Microsoft.VisualBasic.Beep()
             MsgBox("Регистрационный номер Банка должен состоять из четырех цифр.", 48, Me.Text)
@@ -254,6 +261,7 @@ Partial Public Class FrmOPLATA_VBKD
         End Try
         Try
             numSecond = CInt(tbREGNB2.Text)
+            If Not IsFourDigits(tbREGNB2.Text) Then Throw New FormatException()
         Catch ex As Exception
             Microsoft.VisualBasic.Beep()
             MsgBox("Порядковый номер Банка должен состоять из четырех цифр.", 48, Me.Text)
@@ -281,6 +289,7 @@ Partial Public Class FrmOPLATA_VBKD
             Dim numKORSecond As Integer
             Try
                 numKORFirst = CInt(tbREGNB_KOR1.Text)
+                If Not IsFourDigits(tbREGNB_KOR1.Text) Then Throw New FormatException()
             Catch ex As Exception
                 Microsoft.VisualBasic.Beep()
                 MsgBox("Регистрационный номер Банка должен состоять из четырех цифр.", 48, Me.Text)
@@ -289,6 +298,7 @@ Partial Public Class FrmOPLATA_VBKD
             End Try
             Try
                 numKORSecond = CInt(tbREGNB_KOR2.Text)
+                If Not IsFourDigits(tbREGNB_KOR2.Text) Then Throw New FormatException()
             Catch ex As Exception
                 Microsoft.VisualBasic.Beep()
                 MsgBox("Порядковый номер Банка должен состоять из четырех цифр.", 48, Me.Text)
@@ -300,6 +310,14 @@ Partial Public Class FrmOPLATA_VBKD
 
         bRes = True
         Check = bRes
+    End Function
+
+    Private Function IsFourDigits(ByVal s As String) As Boolean
+        If s.Length <> 4 Then Return False
+        For Each c As Char In s
+            If c < "0"c OrElse c > "9"c Then Return False
+        Next
+        Return True
     End Function
 #End Region
 
