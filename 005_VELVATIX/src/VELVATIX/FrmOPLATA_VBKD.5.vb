@@ -88,6 +88,7 @@ Partial Public Class FrmOPLATA_VBKD
             ' order must still match DS_KODOP.
             FillCmbKODOP()
         End If
+        _Form.Dispose()
 
 
     End Sub
@@ -119,6 +120,7 @@ Partial Public Class FrmOPLATA_VBKD
 
         form.Tag = "List_KODOP"
         form.ShowDialog()
+        form.Dispose()
 
 
         ' An empty result means nothing was picked. The current code and its type fields are then
