@@ -178,7 +178,7 @@ Public Class FrmOTCHET_PS
             Beep() : MsgBox("Отсутствует тип контракта.", 48, Me.Text)
             Me.cmbKodContract.Focus()
 
-        ElseIf (Me.txtN_PS_C.Text.Trim.Length > 0 And Me.txtN_PS_PO.Text.Trim.Length > 0) AndAlso Me.txtN_PS_C.Text > Me.txtN_PS_PO.Text Then
+        ElseIf (Me.txtN_PS_C.Text.Trim.Length > 0 And Me.txtN_PS_PO.Text.Trim.Length > 0) AndAlso Me.txtN_PS_C.Text.Trim > Me.txtN_PS_PO.Text.Trim Then
             Beep() : MsgBox("Неверный диапазон номеров ПС (1-8 разряд).", 48, Me.Text)
             Me.txtN_PS_C.Focus()
 
