@@ -402,6 +402,16 @@ Public Class FrmOTСHET_OPLATA_2
             End If
         End If
 
+        If cmbKODS_IN_BANK.Text.Trim.Length <> 0 Then
+            Раored_idx = cmbKODS_IN_BANK.FindStringExact(cmbKODS_IN_BANK.Text.Trim)
+            If Раored_idx < 0 Then
+                Beep()
+                MsgBox("Код страны отсутствует в справочнике.", MsgBoxStyle.Exclamation, Me.Text)
+                cmbKODS_IN_BANK.Focus()
+                Exit Function
+            End If
+        End If
+
         Check = True
 
     End Function
