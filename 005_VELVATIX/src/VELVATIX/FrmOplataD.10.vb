@@ -149,10 +149,9 @@ Partial Public Class FrmOplataD
     Private Sub tbSUMP_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbSUMP.LostFocus
         FormatInputSum(tbSUMP)
 
-        ' Equal currency codes mean the rate is 1 and the contract sum copies the payment sum. Two
-        ' empty codes also compare equal, so a rate of 1 is set whenever a payment sum is present
-        ' and neither currency is chosen.
-        If cmbVALP.Text.Trim() = cmbVALK.Text.Trim() And tbSUMP.Text.Trim().Length > 0 Then
+        ' Equal currency codes mean the rate is 1 and the contract sum copies the payment sum. This
+        ' applies only when the currencies are chosen and a payment sum is present.
+        If cmbVALP.Text.Trim() = cmbVALK.Text.Trim() And cmbVALK.Text.Trim().Length > 0 And tbSUMP.Text.Trim().Length > 0 Then
             tbKKURS.Text = CDec("1").ToString("N8")
             tbSUMK.Text = tbSUMP.Text
         ElseIf tbSUMP.Text.Trim().Length > 0 And tbSUMK.Text.Trim().Length > 0 Then
