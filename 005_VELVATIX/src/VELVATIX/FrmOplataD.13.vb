@@ -346,8 +346,8 @@ Partial Public Class FrmOplataD
                 cmbVALK.SelectedIndex = cmbVALK.FindStringExact(strKVALK_TEMP)
                 If cmbVALK.SelectedIndex < 0 Then
                     cmbVALK.Text = ""
+                    cmbVALK.Text = DS.Tables(0).Rows(0).Item("KVALK").ToString
                 End If
-                cmbVALK.Text = DS.Tables(0).Rows(0).Item("KVALK").ToString
             Else
                 btnFindDOGOVOR.Enabled = False
                 BtnClrDogovor.Enabled = False
