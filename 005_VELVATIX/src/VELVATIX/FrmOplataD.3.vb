@@ -21,12 +21,11 @@ Partial Public Class FrmOplataD
         ' Disposing a tab page also removes it from its tab control before the form is shown.
         tabOPLATA_D.SelectedTab = tabOPLATA ' Mono shows no page when the selected one goes: the first real page is selected before
         TabPageNull.Dispose()
-        ' Close and Dispose do not end this handler, so Exit Sub is needed to skip the rest of the
+        ' Close does not end this handler, so Exit Sub is needed to skip the rest of the
         ' loading.
         If RESIDENT_ID_Saved <= 0 Then
             Common.MsgError("Не выбран Участник ВЭД.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
         DOG_ID_Saved = 0
@@ -286,7 +285,6 @@ Partial Public Class FrmOplataD
             If DS.Tables(0).Rows.Count <= 0 Then
                 Common.MsgError("Валютная операция не найдена. Обновите список Справок о валютных операциях.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             Else
                 ' A PRIZ_138 of "0" means 117-I, and any other value means 138-I. When it is null,
@@ -425,10 +423,10 @@ Partial Public Class FrmOplataD
                 End If
 
                 If RadioBtn_117I.Checked = True Then
-                    If Trim(CStr(DS.Tables(0).Rows(0).Item("DIRECTION"))) = "2" Then
+                    If Trim(DS.Tables(0).Rows(0).Item("DIRECTION").ToString) = "2" Then
                         ' Under 117-I an outgoing payment (direction "2") takes the certificate
                         ' date as its payment date, except when the payment currency is 643.
-                        If (IsDBNull(DS.Tables(0).Rows(0).Item("D_SPR")) = False) And (DS.Tables(0).Rows(0).Item("VALP") <> "643") Then
+                        If (IsDBNull(DS.Tables(0).Rows(0).Item("D_SPR")) = False) AndAlso (DS.Tables(0).Rows(0).Item("VALP").ToString <> "643") Then
                             tbD_PLAT.Text = Format(DS.Tables(0).Rows(0).Item("D_SPR"), "dd.MM.yyyy")
                         Else
                             tbD_PLAT.Text = ""
@@ -437,7 +435,7 @@ Partial Public Class FrmOplataD
                 End If
 
                 If RadioBtn_138I.Checked = True Then
-                    If Trim(CStr(DS.Tables(0).Rows(0).Item("DIRECTION"))) = "2" Then
+                    If Trim(DS.Tables(0).Rows(0).Item("DIRECTION").ToString) = "2" Then
 
                         ' Under 138-I the payment date comes from the notification date D_UVED
                         ' instead of D_SPR.
@@ -499,7 +497,6 @@ Partial Public Class FrmOplataD
             If DS.Tables(0).Rows.Count <= 0 Then
                 Common.MsgError("Поступление валюты РФ не найдено. Обновите список Справок о поступлении валюты РФ.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             Else
 
