@@ -25,12 +25,11 @@ Partial Public Class FrmOplataD
             adapter.SelectCommand.Parameters.AddWithValue("@RESIDENT_ID", RESIDENT_ID_Saved)
             adapter.SelectCommand.Parameters.AddWithValue("@OPL_ID", ID_Saved)
             adapter.Fill(DTOplata)
-            ' With zero rows the form is closed and disposed before any field is touched. The
+            ' With zero rows the form is closed before any field is touched. The
             ' Finally block still runs after Exit Sub.
             If DTOplata.Tables(0).Rows.Count <= 0 Then
                 Common.MsgError("Платёж не найден. Обновите список Платежей", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             End If
 
@@ -261,7 +260,7 @@ Partial Public Class FrmOplataD
                 ' The partner bank is only looked up when a partner is selected. A stored bank id
                 ' with no matching partner leaves cmbIN_PART_BANKS untouched.
                 If IsDBNull(DTOplata.Tables(0).Rows(0).Item("IN_PART_BANK_ID")) = False _
-                                                    AndAlso cmbListInPartner.SelectedIndex >= 0 Then
+                                                    AndAlso cmbListInPartner.SelectedIndex > 0 Then
                     For i As Integer = 0 To DS_IN_PART_BANKS.Tables(0).Rows.Count - 1 Step 1
                         If CType(DS_IN_PART_BANKS.Tables(0).Rows(i).Item("IN_PART_BANK_ID"), Integer) = _
                                             CType(DTOplata.Tables(0).Rows(0).Item("IN_PART_BANK_ID"), Integer) Then
