@@ -447,7 +447,7 @@ Partial Public Class FrmOplataD
             ' it must be empty.
             If RadioBtn_138I.Checked = True Then
                 If (Mid(Me.cmbDIRECTION.Text.Trim, 1, 1) <> "1") And _
-                    (cmbKODOP.Text.Trim = "11100" Or cmbKODOP.Text = "21100" Or cmbKODOP.Text = "23100" Or cmbKODOP.Text = "23110") Then
+                    (cmbKODOP.Text.Trim = "11100" Or cmbKODOP.Text.Trim = "21100" Or cmbKODOP.Text.Trim = "23100" Or cmbKODOP.Text.Trim = "23110") Then
                 Else
                     If tbD_OZHID.Text.Trim.Length > 0 Then
                         Beep()
@@ -528,7 +528,7 @@ Partial Public Class FrmOplataD
             ' correspondent-account currency never matches. When all three currencies are equal,
             ' both sum rules apply.
             If Me.cmbKOD_VAL.Text.Trim = Me.cmbVALP.Text.Trim Then
-                If Me.tbSUM_VAL.Text.Trim <> Me.tbSUMP.Text.Trim Then
+                If Me.tbSUM_VAL.Text.Trim <> Me.tbSUMP.Text.Trim AndAlso Not (IsNumeric(Me.tbSUM_VAL.Text.Trim) AndAlso CDbl(Me.tbSUM_VAL.Text.Trim) = CDbl(Me.tbSUMP.Text.Trim)) Then
                     Beep()
                     MsgBox("Сумма в валюте корреспондентского счёта не соответствует сумме платежа.", 48, Me.Text)
                     tabOPLATA_D.SelectedTab = tabUSLUGI
@@ -538,7 +538,7 @@ Partial Public Class FrmOplataD
             End If
 
             If Me.cmbKOD_VAL.Text.Trim = Me.cmbVALK.Text.Trim Then
-                If Me.tbSUM_VAL.Text.Trim <> Me.tbSUMK.Text.Trim Then
+                If Me.tbSUM_VAL.Text.Trim <> Me.tbSUMK.Text.Trim AndAlso Not (IsNumeric(Me.tbSUM_VAL.Text.Trim) AndAlso CDbl(Me.tbSUM_VAL.Text.Trim) = CDbl(Me.tbSUMK.Text.Trim)) Then
                     Beep()
                     MsgBox("Сумма в валюте корреспондентского счёта не соответствует сумме в валюте цены контракта.", 48, Me.Text)
                     tabOPLATA_D.SelectedTab = tabUSLUGI
