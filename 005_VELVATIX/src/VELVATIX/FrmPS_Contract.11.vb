@@ -156,6 +156,7 @@ Partial Public Class FrmPS_Contract
         ElseIf Common.FormatDateForEqual(Me.tbD_KONTR.Text.Trim) > Common.FormatDateForEqual(VB.Format(Date.Now, "dd.MM.yyyy")) Then
             Beep()
             MsgBox("Дата контракта должна быть не больше текущей даты.", MsgBoxStyle.Exclamation, Me.Text)
+            Me.TabPS_Contract.SelectedTab = Me.TabContractRekvizit
             Me.tbD_KONTR.Focus()
 
         ElseIf Me.cmbKVALK.Text.Trim.Length = 0 Then
@@ -191,7 +192,7 @@ Partial Public Class FrmPS_Contract
             If Me.tbR3_G7.Text.Trim.Length Then
                 Try
                     ' The implicit conversion throws on text that is not a number. The Catch then
-                    ' returns False without showing a message.
+                    ' shows the same warning and returns False.
                     n = Me.tbR3_G7.Text
                     If n <= 0 Then
                         Beep()
@@ -202,7 +203,10 @@ Partial Public Class FrmPS_Contract
                     End If
 
                 Catch ex As Exception
-
+                    Beep()
+                    MsgBox("Некорректное значение суммы.", MsgBoxStyle.Exclamation, Me.Text)
+                    Me.TabPS_Contract.SelectedTab = Me.TabContractRekvizit
+                    Me.tbR3_G7.Focus()
                     Exit Function
 
                 End Try
