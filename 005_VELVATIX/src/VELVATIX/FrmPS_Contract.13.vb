@@ -72,8 +72,7 @@ Partial Public Class FrmPS_Contract
     End Sub
 
     ''' <summary>
-    ''' Focus always goes to tbSUMK once validation completes, whichever control the user was
-    ''' leaving for, including mouse clicks elsewhere.
+    ''' Focus stays where the user moved it; Enter and Tab go on to tbSUMK in KeyDown.
     ''' </summary>
     Private Sub cmbKVALK_Validated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbKVALK.Validated
         Dim ret As Integer
@@ -86,7 +85,6 @@ Partial Public Class FrmPS_Contract
         Else
             tbNameValw.Text = ""
         End If
-        tbSUMK.Focus()
     End Sub
 
     Private Sub cmbFIOUpolnomR2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbFIOUpolnomR2.SelectedIndexChanged
@@ -438,7 +436,7 @@ Partial Public Class FrmPS_Contract
     Private Sub cmbF1_R62_SROK_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbF1_R62_SROK.LostFocus
         If cmbF1_R62_SROK.Text.Trim.Length > 0 And cmbF1_R62_SROK.Text.Trim.Length < 4 Then
             Dim NewText As String
-            NewText = cmbF1_R62_SROK.Text.PadLeft(4, "0"c)
+            NewText = cmbF1_R62_SROK.Text.Trim.PadLeft(4, "0"c)
             cmbF1_R62_SROK.Text = NewText
         End If
     End Sub
@@ -473,12 +471,14 @@ Partial Public Class FrmPS_Contract
     End Sub
 
     ''' <summary>
-    ''' Typed text is matched to an item exactly. No match gives SelectedIndex -1, which the
-    ''' Validated handler reports.
+    ''' Typed text is matched to an item exactly. Text with no match is kept, and the Validated
+    ''' handler reports it.
     ''' </summary>
     Private Sub cmbVID_USLUG_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbVID_USLUG.LostFocus
         If Len(cmbVID_USLUG.Text.Trim) <> 0 Then
-            cmbVID_USLUG.SelectedIndex = cmbVID_USLUG.FindStringExact(cmbVID_USLUG.Text.Trim)
+            If cmbVID_USLUG.FindStringExact(cmbVID_USLUG.Text.Trim) >= 0 Then
+                cmbVID_USLUG.SelectedIndex = cmbVID_USLUG.FindStringExact(cmbVID_USLUG.Text.Trim)
+            End If
         End If
     End Sub
 
