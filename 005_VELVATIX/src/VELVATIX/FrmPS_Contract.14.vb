@@ -60,7 +60,7 @@ Partial Public Class FrmPS_Contract
     End Sub
     '----------------------------------------------------------------------
     Private Sub cmbFIOUpolnomB_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbFIOUpolnomB.GotFocus
-        tbDOLUpolnomB.SelectionLength = 0
+        cmbFIOUpolnomB.SelectionLength = 0
     End Sub
     '----------------------------------------------------------------------
     Private Sub ChbPriz_Project_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChbPriz_Project.CheckedChanged
@@ -80,6 +80,7 @@ Partial Public Class FrmPS_Contract
         ' Priz_ADD is Shared, so it is set on the class and must be set before ShowDialog.
         FrmBankD.Priz_ADD = True
         OFrm.ShowDialog()
+        OFrm.Dispose()
         If [GLOBAL].gLastAddedID.BANK_ID > 0 Then
             ' Cleared first so re-reading does not duplicate the items.
             cmbBanks.Items.Clear()
