@@ -18,12 +18,11 @@ Partial Public Class FrmPS_Contract
             ' Only row 0 of the first result table is read. Any further rows are ignored.
             da.Fill(myDataSet)
 
-            ' With no row the form is closed and disposed. Exit Sub stops any later line from
-            ' touching the disposed controls, and the Finally block still closes the connection.
+            ' With no row the form is closed. Exit Sub stops any later line from
+            ' touching the closed form's controls, and the Finally block still closes the connection.
             If myDataSet.Tables(0).Rows.Count <= 0 Then
                 MsgError("Паспорт Сделки не найден. Обновите список Паспортов сделок.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             End If
 
@@ -51,9 +50,6 @@ Partial Public Class FrmPS_Contract
                 cmbBanks.Enabled() = False
                 btnAddBank.Enabled = False
             End If
-
-            cmbBanks.Enabled = False
-            btnAddBank.Enabled = False
 
 
             strTypePS_BeforEdit = myDataSet.Tables(0).Rows(0).Item("N_PS").ToString.Substring(19, 1)
@@ -285,14 +281,14 @@ Partial Public Class FrmPS_Contract
             ' open.
             MsgError("Ошибка при выполнении хранимой процедуры U_PS_SELECT_BY_ID: " & vbCrLf & myException.Message.ToString, Me.Text)
         Finally
-            ' Runs on every exit path, including the early Exit Sub after the form is disposed.
+            ' Runs on every exit path, including the early Exit Sub after the form is closed.
             gConString.Close()
         End Try
     End Sub
 
     ''' <summary>
     ''' Loads the contract named by DOG_ID_Saved and DOG_NPP_Saved, so Read_PS must have set them.
-    ''' An empty result closes and disposes the form, as in Read_PS.
+    ''' An empty result closes the form, as in Read_PS.
     ''' </summary>
     Private Sub Read_DOGOVOR()
         Dim da As SqlClient.SqlDataAdapter
@@ -309,7 +305,6 @@ Partial Public Class FrmPS_Contract
             If myDataSet.Tables(0).Rows.Count <= 0 Then
                 MsgError("Договор не найден.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             End If
 
@@ -392,7 +387,7 @@ Partial Public Class FrmPS_Contract
             MsgError("Ошибка при выполнении хранимой процедуры U_DOGOVOR_SELECT_BY_NPP: " & vbCrLf & myException.Message.ToString, Me.Text)
         Finally
             ' Closes the shared connection on every path, including after the form has been
-            ' disposed.
+            ' closed.
             gConString.Close()
         End Try
     End Sub
