@@ -153,9 +153,9 @@ Partial Public Class FrmPS_Contract
                 tbD_RAZR.Text = format(CDate(gridRAZRESH.Item(gridRAZRESH.CurrentRowIndex, TSGrids.GetColNumberByName(TSGridRAZRESH, TSGridRAZRESHColumnsCount, "D_RAZR"))), "dd.MM.yyyy")
                 tbSUM_RAZR.Text = gridRAZRESH.Item(gridRAZRESH.CurrentRowIndex, TSGrids.GetColNumberByName(TSGridRAZRESH, TSGridRAZRESHColumnsCount, "SUM_RAZR"))
                 tbDEND.Text = format(CDate(gridRAZRESH.Item(gridRAZRESH.CurrentRowIndex, TSGrids.GetColNumberByName(TSGridRAZRESH, TSGridRAZRESHColumnsCount, "D_END"))), "dd.MM.yyyy")
-                ' FindStringExact returns -1 when the code is not in the list, which clears the
-                ' selection.
-                cmbVALK4.SelectedIndex = cmbVALK4.FindStringExact(gridRAZRESH.Item(gridRAZRESH.CurrentRowIndex, TSGrids.GetColNumberByName(TSGridRAZRESH, TSGridRAZRESHColumnsCount, "VALK")))
+                ' FindStringExact returns -1 when the code is empty or not in the list, which clears
+                ' the selection.
+                cmbVALK4.SelectedIndex = cmbVALK4.FindStringExact(gridRAZRESH.Item(gridRAZRESH.CurrentRowIndex, TSGrids.GetColNumberByName(TSGridRAZRESH, TSGridRAZRESHColumnsCount, "VALK")).ToString)
             End If
 
         Catch ex As Exception
@@ -266,8 +266,8 @@ Partial Public Class FrmPS_Contract
             tbSUM_RAZR.Focus()
             Return Ok
         End If
-        ' Non-numeric sum text throws in CType, and the Catch returns False with no message and no
-        ' focus change. Zero and negative sums are rejected with a message.
+        ' Non-numeric sum text throws in CType, and the Catch shows the same message, focuses the
+        ' field and returns False. Zero and negative sums are rejected with a message.
         Try
             If CType(tbSUM_RAZR.Text, Double) <= 0 Then
                 Beep() : MsgBox("Некорректное значение суммы.", CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, MsgBoxStyle), Me.Text)
@@ -276,6 +276,9 @@ Partial Public Class FrmPS_Contract
                 Return Ok
             End If
         Catch ex
+            Beep() : MsgBox("Некорректное значение суммы.", CType(MsgBoxStyle.Exclamation + MsgBoxStyle.OkOnly, MsgBoxStyle), Me.Text)
+            TabPS_Contract.SelectedTab = TabRazreshenia
+            tbSUM_RAZR.Focus()
             Return Ok
         End Try
         If tbDEND.Text.Trim.Length = 0 Then
@@ -309,7 +312,7 @@ Partial Public Class FrmPS_Contract
             tbD_RAZR.Text = format(CDate(gridRAZRESH.Item(gridRAZRESH.CurrentRowIndex, TSGrids.GetColNumberByName(TSGridRAZRESH, TSGridRAZRESHColumnsCount, "D_RAZR"))), "dd.MM.yyyy")
             tbSUM_RAZR.Text = gridRAZRESH.Item(gridRAZRESH.CurrentRowIndex, TSGrids.GetColNumberByName(TSGridRAZRESH, TSGridRAZRESHColumnsCount, "SUM_RAZR"))
             tbDEND.Text = format(CDate(gridRAZRESH.Item(gridRAZRESH.CurrentRowIndex, TSGrids.GetColNumberByName(TSGridRAZRESH, TSGridRAZRESHColumnsCount, "D_END"))), "dd.MM.yyyy")
-            cmbVALK4.SelectedIndex = cmbVALK4.FindStringExact(gridRAZRESH.Item(gridRAZRESH.CurrentRowIndex, TSGrids.GetColNumberByName(TSGridRAZRESH, TSGridRAZRESHColumnsCount, "VALK")))
+            cmbVALK4.SelectedIndex = cmbVALK4.FindStringExact(gridRAZRESH.Item(gridRAZRESH.CurrentRowIndex, TSGrids.GetColNumberByName(TSGridRAZRESH, TSGridRAZRESHColumnsCount, "VALK")).ToString)
         End If
     End Sub
 #End Region
