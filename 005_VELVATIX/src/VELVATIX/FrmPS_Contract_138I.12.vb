@@ -253,6 +253,7 @@ Partial Public Class FrmPS_Contract_138I
         If Common.FormatDateForEqual(Me.tbD_KONTR.Text.Trim) > Common.FormatDateForEqual(Format(Date.Now, "dd.MM.yyyy")) Then
             Beep()
             MsgBox("Дата контракта должна быть не больше текущей даты.", MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, Me.Text)
+            Me.TabPS_Contract.SelectedTab = TabContractRekvizit
             Me.tbD_KONTR.Focus()
             Exit Function
         End If
@@ -303,8 +304,12 @@ Partial Public Class FrmPS_Contract_138I
                     Exit Function
                 End If
             Catch ext As Exception
-                ' Text that CDbl cannot convert makes Check return False here with no message and
-                ' no change of focus.
+                ' Text that CDbl cannot convert is reported the same way as an amount that is not
+                ' greater than zero.
+                Beep()
+                MsgBox("Некорректное значение суммы.", MsgBoxStyle.Exclamation + MsgBoxStyle.OKOnly, Me.Text)
+                Me.TabPS_Contract.SelectedTab = TabContractRekvizit
+                Me.tbR3_G7.Focus()
                 Exit Function
             End Try
         End If
