@@ -82,8 +82,6 @@ Partial Public Class FrmPS_Contract_138I
         Else
             tbNameValw.Text = ""
         End If
-        ' Focus moves to the sum even when the code was not found.
-        tbSUMK.Focus()
     End Sub
 
     Private Sub cmbFIOUpolnomR2_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbFIOUpolnomR2.SelectedIndexChanged
@@ -366,9 +364,11 @@ End Sub
 
     Private Sub cmbVID_USLUG_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbVID_USLUG.LostFocus
         If Len(cmbVID_USLUG.Text.Trim) Then
-            ' Typed text is resolved to the exactly matching item; non-matching text sets the
-            ' index to -1.
-            cmbVID_USLUG.SelectedIndex = cmbVID_USLUG.FindStringExact(cmbVID_USLUG.Text.Trim)
+            ' Typed text is resolved to the exactly matching item; non-matching text is kept for
+            ' Validated to report.
+            If cmbVID_USLUG.FindStringExact(cmbVID_USLUG.Text.Trim) >= 0 Then
+                cmbVID_USLUG.SelectedIndex = cmbVID_USLUG.FindStringExact(cmbVID_USLUG.Text.Trim)
+            End If
         End If
     End Sub
 
@@ -620,7 +620,7 @@ End Sub
     End Sub
 
     Private Sub cmbFIOUpolnomB_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbFIOUpolnomB.GotFocus
-        tbDOLUpolnomB.SelectionLength = 0
+        cmbFIOUpolnomB.SelectionLength = 0
     End Sub
 
     Private Sub ChbPriz_Project_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ChbPriz_Project.CheckedChanged
@@ -645,6 +645,7 @@ End Sub
         FrmBankD.Priz_ADD = True
         ' The add mode is set before ShowDialog, which blocks until the dialog closes.
         frmBD.ShowDialog()
+        frmBD.Dispose()
 
         'Когда диалог редактирования закроется
         If gLastAddedID.BANK_ID > 0 Then
