@@ -372,6 +372,11 @@ Partial Public Class FrmPS_Contract_138I
     ''' The dialog receives the id of the payment selected in the grid and is opened in edit mode.
     ''' </summary>
     Private Sub MnuEditOplata_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuEditOplata.Click
+        If gridOPLATA.CurrentRowIndex < 0 Then
+            MsgBox("Платёж другого банка не выбран.", vbOKOnly + vbInformation, Me.Text)
+            Exit Sub
+        End If
+
         Dim FrmOPLATA_VBKD1 As New FrmOPLATA_VBKD
 
         FrmOPLATA_VBKD.Priz_ADD = False
@@ -414,6 +419,11 @@ Partial Public Class FrmPS_Contract_138I
     End Sub
 
     Private Sub MnuEditSpr_Confirm_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuEditSpr_Confirm.Click
+        If gridSPR_CONFIRM.CurrentRowIndex < 0 Then
+            MsgBox("ПД другого банка не выбран.", vbOKOnly + vbInformation, Me.Text)
+            Exit Sub
+        End If
+
         Dim FrmSPR_CONFIRM_VBKD1 As New FrmSPR_CONFIRM_VBKD
 
         FrmSPR_CONFIRM_VBKD.Priz_ADD = False
