@@ -271,6 +271,10 @@ Partial Public Class FrmPS_Contract_138I
                     Exit Function
                 End If
             Catch ex As Exception
+                Beep()
+                MsgBox("Некорректное значение суммы разрешения.", 48, Me.Text)
+                TabPS_Contract.SelectedTab = TabVBK
+                tbSUM_RAZR.Focus()
                 Exit Function
             End Try
 
