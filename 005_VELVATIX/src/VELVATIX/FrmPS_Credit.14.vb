@@ -218,7 +218,7 @@ Partial Public Class FrmPS_Credit
         ' The presentation date takes precedence. The signing date is compared only when tbD_PRED
         ' is empty, and neither is compared when both are empty.
         If tbD_PRED.Text.Trim.Length > 0 Then
-            If FormatDateForEqual(tbD_VOZV.Text.Trim) < FormatDateForEqual(tbD_PRED.Text.Trim) Then
+            If tbD_VOZV.Text.Trim.Length > 0 AndAlso FormatDateForEqual(tbD_VOZV.Text.Trim) < FormatDateForEqual(tbD_PRED.Text.Trim) Then
                 Beep()
                 MsgBox("Дата (в погашение основного долга) должна быть не меньше Даты представления документов для оформления ПС (" & tbD_PRED.Text.Trim & ").", 48, Me.Text)
                 TabPS_Credit.SelectedTab = TabGRAF_VOZVRAT
@@ -227,7 +227,7 @@ Partial Public Class FrmPS_Credit
             End If
         Else
             If tbD_PS.Text.Trim.Length > 0 Then
-                If FormatDateForEqual(tbD_VOZV.Text.Trim) < FormatDateForEqual(tbD_PS.Text.Trim) Then
+                If tbD_VOZV.Text.Trim.Length > 0 AndAlso FormatDateForEqual(tbD_VOZV.Text.Trim) < FormatDateForEqual(tbD_PS.Text.Trim) Then
                     Beep()
                     MsgBox("Дата (в погашение основного долга) должна быть не меньше Даты подписания ПС.", 48, Me.Text)
                     TabPS_Credit.SelectedTab = TabGRAF_VOZVRAT
@@ -238,7 +238,7 @@ Partial Public Class FrmPS_Credit
         End If
 
         If tbD_PRED.Text.Trim.Length > 0 Then
-            If FormatDateForEqual(tbD_PROC.Text.Trim) < FormatDateForEqual(tbD_PRED.Text.Trim) Then
+            If tbD_PROC.Text.Trim.Length > 0 AndAlso FormatDateForEqual(tbD_PROC.Text.Trim) < FormatDateForEqual(tbD_PRED.Text.Trim) Then
                 Beep()
                 MsgBox("Дата (в счёт процентных платежей) должна быть не меньше Даты представления документов для оформления ПС (" & tbD_PRED.Text.Trim & ").", 48, Me.Text)
                 TabPS_Credit.SelectedTab = TabGRAF_VOZVRAT
@@ -247,7 +247,7 @@ Partial Public Class FrmPS_Credit
             End If
         Else
             If tbD_PS.Text.Trim.Length > 0 Then
-                If FormatDateForEqual(tbD_PROC.Text.Trim) < FormatDateForEqual(tbD_PS.Text.Trim) Then
+                If tbD_PROC.Text.Trim.Length > 0 AndAlso FormatDateForEqual(tbD_PROC.Text.Trim) < FormatDateForEqual(tbD_PS.Text.Trim) Then
                     Beep()
                     MsgBox("Дата (в счёт процентных платежей) должна быть не меньше Даты подписания ПС.", 48, Me.Text)
                     TabPS_Credit.SelectedTab = TabGRAF_VOZVRAT
@@ -411,11 +411,12 @@ Partial Public Class FrmPS_Credit
                 gridGRAF_PLAT.Select(gridGRAF_PLAT.CurrentRowIndex)
                 PositionInGrid("FrmPS_Credit(GRAF_PLAT)", 0, gridGRAF_PLAT, ds.Tables(0).Rows.Count, tsgridGRAF_PLAT, tsgridGRAF_PLATColumnsCount, "GRAF_ID", pID)
 
-                tbD_PLAT.Text = Format(CType(gridGRAF_PLAT(gridGRAF_PLAT.CurrentRowIndex, GetColNumberByName(tsgridGRAF_PLAT, tsgridGRAF_PLATColumnsCount, "D_PLAT")), Date), "dd.MM.yyyy")
-                tbSUMP.Text = CType(gridGRAF_PLAT(gridGRAF_PLAT.CurrentRowIndex, GetColNumberByName(tsgridGRAF_PLAT, tsgridGRAF_PLATColumnsCount, "SUMP")), String)
+                ' An empty cell leaves its field as cleared above.
+                If Not IsDBNull(gridGRAF_PLAT(gridGRAF_PLAT.CurrentRowIndex, GetColNumberByName(tsgridGRAF_PLAT, tsgridGRAF_PLATColumnsCount, "D_PLAT"))) Then tbD_PLAT.Text = Format(CType(gridGRAF_PLAT(gridGRAF_PLAT.CurrentRowIndex, GetColNumberByName(tsgridGRAF_PLAT, tsgridGRAF_PLATColumnsCount, "D_PLAT")), Date), "dd.MM.yyyy")
+                If Not IsDBNull(gridGRAF_PLAT(gridGRAF_PLAT.CurrentRowIndex, GetColNumberByName(tsgridGRAF_PLAT, tsgridGRAF_PLATColumnsCount, "SUMP"))) Then tbSUMP.Text = CType(gridGRAF_PLAT(gridGRAF_PLAT.CurrentRowIndex, GetColNumberByName(tsgridGRAF_PLAT, tsgridGRAF_PLATColumnsCount, "SUMP")), String)
                 ' FindStringExact returns -1 when the code is not in the list, which leaves the
                 ' combo box with no selection.
-                CmbVALK63.SelectedIndex = CmbVALK63.FindStringExact(CType(gridGRAF_PLAT(gridGRAF_PLAT.CurrentRowIndex, GetColNumberByName(tsgridGRAF_PLAT, tsgridGRAF_PLATColumnsCount, "VALP")), String))
+                If Not IsDBNull(gridGRAF_PLAT(gridGRAF_PLAT.CurrentRowIndex, GetColNumberByName(tsgridGRAF_PLAT, tsgridGRAF_PLATColumnsCount, "VALP"))) Then CmbVALK63.SelectedIndex = CmbVALK63.FindStringExact(CType(gridGRAF_PLAT(gridGRAF_PLAT.CurrentRowIndex, GetColNumberByName(tsgridGRAF_PLAT, tsgridGRAF_PLATColumnsCount, "VALP")), String))
             End If
 
         Catch ex As Exception
