@@ -320,6 +320,7 @@ Partial Public Class FrmPS_Credit
         Dim i As Integer
 
         CBtoFill.Items.Clear()
+        cmbInPartner_ID.Items.Clear()
         ' The dataset is emptied first so a repeated load does not append partner rows to the
         ' previous ones.
         DS_InPartner.Clear()
@@ -334,8 +335,8 @@ Partial Public Class FrmPS_Credit
             End If
 
             ' Each row adds its name to the visible list and its PARTNER_ID to the hidden combo,
-            ' both at the same step. This lets a name's index be used to find its ID. Only
-            ' CBtoFill is cleared above; the hidden combo is not.
+            ' both at the same step. This lets a name's index be used to find its ID. CBtoFill
+            ' and the hidden combo are both cleared above.
             For i = 0 To DS_InPartner.Tables(0).Rows.Count - 1
                 CBtoFill.Items.Add(DS_InPartner.Tables(0).Rows(i).Item("NAMEP"))
                 cmbInPartner_ID.Items.Add(DS_InPartner.Tables(0).Rows(i).Item("PARTNER_ID"))
