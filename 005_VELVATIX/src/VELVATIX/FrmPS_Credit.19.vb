@@ -148,6 +148,7 @@ Partial Public Class FrmPS_Credit
         If Common.FormatDateForEqual(tbD_KONTR.Text.Trim) > Common.FormatDateForEqual(Format(System.DateTime.Now, "dd.MM.yyyy")) Then
             Beep()
             MsgBox("Дата Контракта должна быть не больше текущей даты.", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, Me.Text)
+            Me.TabPS_Credit.SelectedTab = Me.TabContractRekvizit
             tbD_KONTR.Focus()
             Exit Function
         End If
