@@ -204,9 +204,6 @@ Partial Public Class FrmPS_Credit
             OBXOD = VK.LIBORRead(Me.cmbF2_R61_G2, "")
             Me.cmbF2_R61_G2.Text = ""
         End If
-        ' Validated runs whenever focus leaves the combo, and this line sends focus to tbSUMK
-        ' whichever control the user moved to.
-        Me.tbSUMK.Focus()
     End Sub
 
     Private Sub tbSUMK_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbSUMK.GotFocus
@@ -264,11 +261,14 @@ Partial Public Class FrmPS_Credit
     Private Sub btnTransh_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTransh.Click
         Dim f As New FrmTRANSH
         ' PRIZ_138 is set on the FrmTRANSH class, not on f, so it is shared. It is set to "0"
-        ' before the modal dialog opens and reset to "" only after ShowDialog returns, so the
-        ' order of these three lines matters.
+        ' before the modal dialog opens and reset to "" once ShowDialog returns or throws.
         FrmTRANSH.PRIZ_138 = "0"
-        f.ShowDialog()
-        FrmTRANSH.PRIZ_138 = ""
+        Try
+            f.ShowDialog()
+        Finally
+            FrmTRANSH.PRIZ_138 = ""
+            f.Dispose()
+        End Try
     End Sub
 
     Private Sub btnTransh_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles btnTransh.KeyDown
@@ -677,7 +677,11 @@ Partial Public Class FrmPS_Credit
 
             ' VALK is matched exactly against the cmbVALK4 items. When nothing matches,
             ' FindStringExact returns -1 and the combo is left with no selection.
-            Me.cmbVALK4.SelectedIndex = Me.cmbVALK4.FindStringExact(gridRAZRESH(gridRAZRESH.CurrentRowIndex, GetColNumberByName(tsgridRAZRESH, tsgridRAZRESHColumnsCount, "VALK")))
+            If IsDBNull(gridRAZRESH(gridRAZRESH.CurrentRowIndex, GetColNumberByName(tsgridRAZRESH, tsgridRAZRESHColumnsCount, "VALK"))) Then
+                Me.cmbVALK4.SelectedIndex = -1
+            Else
+                Me.cmbVALK4.SelectedIndex = Me.cmbVALK4.FindStringExact(gridRAZRESH(gridRAZRESH.CurrentRowIndex, GetColNumberByName(tsgridRAZRESH, tsgridRAZRESHColumnsCount, "VALK")))
+            End If
         End If
     End Sub
 
