@@ -8,14 +8,13 @@ Partial Public Class FrmPS_Credit
         ' CurrentRowIndex is -1 when the grid has no current row. Reading Item with -1 would
         ' throw.
         If gridGRAF_PLAT.CurrentRowIndex < 0 Then Return
-        ' D_PLAT, SUMP and VALP are read without a DBNull check, so the current row must have all
-        ' three. CDate and CStr raise an exception on DBNull. The date is shown as day.month.year
+        ' An empty D_PLAT, SUMP or VALP cell blanks the matching input. The date is shown as day.month.year
         ' with leading zeros: day 5 of month 3 becomes "05.03." followed by the four-digit year.
-        tbD_PLAT.Text = Format(CDate(gridGRAF_PLAT.Item(gridGRAF_PLAT.CurrentRowIndex, TSGrids.GetColNumberByName(tsgridGRAF_PLAT, tsgridGRAF_PLATColumnsCount, "D_PLAT"))), "dd.MM.yyyy")
-        tbSUMP.Text = CStr(gridGRAF_PLAT.Item(gridGRAF_PLAT.CurrentRowIndex, TSGrids.GetColNumberByName(tsgridGRAF_PLAT, tsgridGRAF_PLATColumnsCount, "SUMP")))
+        If IsDBNull(gridGRAF_PLAT.Item(gridGRAF_PLAT.CurrentRowIndex, TSGrids.GetColNumberByName(tsgridGRAF_PLAT, tsgridGRAF_PLATColumnsCount, "D_PLAT"))) Then tbD_PLAT.Text = "" Else tbD_PLAT.Text = Format(CDate(gridGRAF_PLAT.Item(gridGRAF_PLAT.CurrentRowIndex, TSGrids.GetColNumberByName(tsgridGRAF_PLAT, tsgridGRAF_PLATColumnsCount, "D_PLAT"))), "dd.MM.yyyy")
+        If IsDBNull(gridGRAF_PLAT.Item(gridGRAF_PLAT.CurrentRowIndex, TSGrids.GetColNumberByName(tsgridGRAF_PLAT, tsgridGRAF_PLATColumnsCount, "SUMP"))) Then tbSUMP.Text = "" Else tbSUMP.Text = CStr(gridGRAF_PLAT.Item(gridGRAF_PLAT.CurrentRowIndex, TSGrids.GetColNumberByName(tsgridGRAF_PLAT, tsgridGRAF_PLATColumnsCount, "SUMP")))
         ' The code is trimmed so that padding in the cell does not defeat the exact match. An
         ' unknown code gives -1, which clears the selection.
-        CmbVALK63.SelectedIndex = CmbVALK63.FindStringExact(Trim(CStr(gridGRAF_PLAT.Item(gridGRAF_PLAT.CurrentRowIndex, TSGrids.GetColNumberByName(tsgridGRAF_PLAT, tsgridGRAF_PLATColumnsCount, "VALP")))))
+        If IsDBNull(gridGRAF_PLAT.Item(gridGRAF_PLAT.CurrentRowIndex, TSGrids.GetColNumberByName(tsgridGRAF_PLAT, tsgridGRAF_PLATColumnsCount, "VALP"))) Then CmbVALK63.SelectedIndex = -1 Else CmbVALK63.SelectedIndex = CmbVALK63.FindStringExact(Trim(CStr(gridGRAF_PLAT.Item(gridGRAF_PLAT.CurrentRowIndex, TSGrids.GetColNumberByName(tsgridGRAF_PLAT, tsgridGRAF_PLATColumnsCount, "VALP")))))
     End Sub
     Private Sub gridGRAF_VOZVR_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles gridGRAF_VOZVR.CurrentCellChanged  'gridGRAPH.CurrentRowIndex - это строки таблицы
         If gridGRAF_VOZVR.CurrentRowIndex < 0 Then Return
@@ -354,9 +353,9 @@ Partial Public Class FrmPS_Credit
         Common.FiltrInputSum(Me.tbSUM_PROCZaim)
     End Sub
     Private Sub tbSUM_PROCZaim_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbSUM_PROCZaim.LostFocus
-        ' This field is filtered as a sum while typing, but it is formatted with FormatInputKURS
+        ' This field is filtered as a sum while typing, and it is formatted as a sum
         ' on leaving.
-        Common.FormatInputKURS(Me.tbSUM_PROCZaim)
+        Common.FormatInputSum(Me.tbSUM_PROCZaim)
     End Sub
 #End Region
 
