@@ -190,7 +190,7 @@ Partial Public Class FrmPS_Credit
                 .GridColumnStyles.Clear()
                 .AllowSorting = True
                 .ReadOnly = True
-                .ColumnHeadersVisible = False
+                .ColumnHeadersVisible = True
                 .MappingName = "U_PS_IZMEN_ZADOL"
                 .RowHeadersVisible = True
                 .AlternatingBackColor = Color.LightGray
