@@ -11,15 +11,15 @@ Partial Public Class FrmPS_Credit
 		TabPS_Credit.SelectedTab = TabResidentRekvizit ' Mono shows no page when the selected one goes: the first real page is selected before
 		TabPageNull.Dispose()
 
-		' Without a selected participant the form closes and disposes itself inside Load, and
+		' Without a selected participant the form closes itself inside Load, and
 		' nothing after this line runs.
 		If VELVATIX.REFRESH.GetCurRESIDENT_ID <= 0 Then
 			Common.MsgError("Не выбран Участник ВЭД.", Me.Text)
 			Me.Close()
-			Me.Dispose()
 			Exit Sub
 		End If
 
+		Try
 		' Same reason as the shared field block below: the debt grid and its buttons become
 		' reachable through the class.
 		FGridZadol = gridZADOL
@@ -201,6 +201,7 @@ Partial Public Class FrmPS_Credit
 			cmbKodContract.Focus()
 		End If
 
+		Finally
 		' The role check is an exact string match. Only the buttons are disabled, so an auditor
 		' can still type in fields but cannot save or change rows. This applies in both add and
 		' correction mode.
@@ -225,6 +226,7 @@ Partial Public Class FrmPS_Credit
 			btnDelZadol.Enabled = False
 
 		End If
+		End Try
 
 	End Sub
 
