@@ -25,13 +25,12 @@ Partial Public Class FrmPS_Credit
             ' Only the first result set of the procedure is read, and only its first row.
             With ds.Tables(0)
 
-                ' A missing passport closes and disposes the form before anything is filled.
+                ' A missing passport closes the form before anything is filled.
                 ' Return inside Try still runs the Finally block, so the connection is closed on
                 ' this path too.
                 If .Rows.Count <= 0 Then
                     Common.MsgError("Паспорт Сделки не найден. Обновите список Паспортов сделок.", Me.Text)
                     Me.Close()
-                    Me.Dispose(True)
                     Return
                 End If
 
@@ -72,10 +71,6 @@ Partial Public Class FrmPS_Credit
                     End If
                 End If
 
-
-
-                cmbBanks.Enabled = False
-                btnAddBank.Enabled = False
 
 
                 ' Substring is zero-based, so index 19 is the 20th character, the same
