@@ -24,6 +24,7 @@ Partial Public Class FrmPS_Credit_138I
         tbSUM_VOZV.Text = ""
         tbD_PROC.Text = ""
         tbSUM_PROC.Text = ""
+        tbOS_USL.Text = ""
         cmbVALK64.SelectedIndex = -1
 
         Try
