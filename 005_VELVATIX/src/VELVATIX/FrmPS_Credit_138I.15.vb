@@ -44,7 +44,7 @@ Partial Public Class FrmPS_Credit_138I
             tsgridPS_MOD.GridColumnStyles.Clear()
             tsgridPS_MOD.AllowSorting = True
             tsgridPS_MOD.ReadOnly = True
-            tsgridPS_MOD.ColumnHeadersVisible = False
+            tsgridPS_MOD.ColumnHeadersVisible = True
             ' This must equal the DataMember "U_PS_MOD" set above, or the grid ignores the style
             ' and shows default columns.
             tsgridPS_MOD.MappingName = "U_PS_MOD"
