@@ -374,6 +374,7 @@ Partial Public Class FrmPS_Credit_138I
         Dim DA As SqlDataAdapter
         Dim RowNumber As Integer
         CBtoFill.Items.Clear()
+        cmbInPartner_ID.Items.Clear()
         DS_InPartner.Clear()
         Try
             DA = New SqlDataAdapter("EXECUTE U_IN_PART_SELECT", gConString)
