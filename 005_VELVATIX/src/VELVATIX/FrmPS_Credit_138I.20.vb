@@ -161,7 +161,7 @@ Partial Public Class FrmPS_Credit_138I
 
     ''' <summary>
     ''' Validated runs whenever the combo loses focus with validation. The lookup is repeated here
-    ''' for currencies typed and left by mouse, and focus is then always moved to tbSUMK.
+    ''' for currencies typed and left by mouse; focus stays where the user moved it.
     ''' </summary>
     Private Sub cmbKVALK_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbKVALK.Validated
         Dim ret As Integer
@@ -191,7 +191,6 @@ Partial Public Class FrmPS_Credit_138I
             ret = LIBORRead(cmbF2_R61_G2, "")
             cmbF2_R61_G2.Text = ""
         End If
-        tbSUMK.Focus()
     End Sub
 
     ''' <summary>
@@ -561,9 +560,12 @@ Partial Public Class FrmPS_Credit_138I
         ' PRIZ_138 is a shared flag read by FrmTRANSH. It is set before ShowDialog and reset after
         ' it returns, so it holds "1" only while this modal dialog is open.
         FrmTRANSH.PRIZ_138 = "1"
-        Transh.ShowDialog()
-
-        FrmTRANSH.PRIZ_138 = ""
+        Try
+            Transh.ShowDialog()
+        Finally
+            FrmTRANSH.PRIZ_138 = ""
+            Transh.Dispose()
+        End Try
     End Sub
 
     Private Sub FrmPS_Credit_138I_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
