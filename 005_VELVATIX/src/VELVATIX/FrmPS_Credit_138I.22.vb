@@ -57,9 +57,11 @@ Partial Public Class FrmPS_Credit_138I
 
     Private Sub cmbVID_USLUG_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbVID_USLUG.LostFocus
         If Len(cmbVID_USLUG.Text.Trim) <> 0 Then
-            ' FindStringExact returns -1 when nothing matches, which clears the selection.
+            ' The selection is set only when FindStringExact finds a match, so unknown text is kept.
             ' Validated then reports the unknown code.
-            cmbVID_USLUG.SelectedIndex = cmbVID_USLUG.FindStringExact(cmbVID_USLUG.Text.Trim)
+            If cmbVID_USLUG.FindStringExact(cmbVID_USLUG.Text.Trim) >= 0 Then
+                cmbVID_USLUG.SelectedIndex = cmbVID_USLUG.FindStringExact(cmbVID_USLUG.Text.Trim)
+            End If
         End If
     End Sub
 
