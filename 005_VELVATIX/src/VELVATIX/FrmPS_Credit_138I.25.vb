@@ -200,6 +200,7 @@ Partial Public Class FrmPS_Credit_138I
         FrmTSGridTuning = New FrmTSGridsTuning
         FrmTSGridTuning.Tag = "FrmPS_Credit_OPLATA"
         FrmTSGridTuning.ShowDialog()
+        FrmTSGridTuning.Dispose()
         Me.MnuTunGrid_UserOplata.Checked = TSGrids.gGridFrmPS_OPLATA_Flag_User
         Me.MnuTunGrid_DefaultOplata.Checked = Not TSGrids.gGridFrmPS_OPLATA_Flag_User
     End Sub
@@ -215,7 +216,7 @@ Partial Public Class FrmPS_Credit_138I
             ' A layout is saved only if its style was ever built, meaning the grid was loaded at
             ' least once.
             If Not (tsGridOPLATA Is Nothing) Then Call TSGrids.SaveTuningForOneGridBeforeExit("FrmPS_OPLATA", tsGridOPLATA, tsGridOPLATAColumnsCount, TSGrids.gGridFrmPS_OPLATA_Flag_User)
-            If Not (tsGridSPR_CONFIRM Is Nothing) Then Call TSGrids.SaveTuningForOneGridBeforeExit("FrmPS_SPR_CONFIRM", tsGridSPR_CONFIRM, tsGridSPR_CONFIRMColumnsCount, TSGrids.gGridFrmDOGOVOR_SPR_CONFIRM_Flag_User)
+            If Not (tsGridSPR_CONFIRM Is Nothing) Then Call TSGrids.SaveTuningForOneGridBeforeExit("FrmPS_SPR_CONFIRM", tsGridSPR_CONFIRM, tsGridSPR_CONFIRMColumnsCount, TSGrids.gGridFrmPS_SPR_CONFIRM_Flag_User)
         Catch Ex As Exception
         Finally
             Cursor.Current = Cursors.Default
@@ -310,6 +311,7 @@ Partial Public Class FrmPS_Credit_138I
         FrmTSGridTuning = New FrmTSGridsTuning
         FrmTSGridTuning.Tag = "FrmPS_Credit_SPR_CONFIRM"
         FrmTSGridTuning.ShowDialog()
+        FrmTSGridTuning.Dispose()
         Me.MnuTunGrid_UserSpr_Confirm.Checked = TSGrids.gGridFrmPS_SPR_CONFIRM_Flag_User
         Me.MnuTunGrid_DefaultSpr_Confirm.Checked = Not TSGrids.gGridFrmPS_SPR_CONFIRM_Flag_User
     End Sub
