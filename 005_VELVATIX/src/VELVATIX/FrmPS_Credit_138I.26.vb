@@ -288,6 +288,11 @@ Partial Public Class FrmPS_Credit_138I
 
     Private Sub MnuEditOplata_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuEditOplata.Click
 
+        If gridOPLATA.CurrentRowIndex < 0 Then
+            MsgBox("Платёжи других банков не найдены.", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, Me.Text)
+            Exit Sub
+        End If
+
         Dim FrmOPLATA_VBKD As New FrmOPLATA_VBKD
 
         FrmOPLATA_VBKD.Priz_ADD = False
@@ -329,6 +334,11 @@ Partial Public Class FrmPS_Credit_138I
     End Sub
 
     Private Sub MnuEditSpr_Confirm_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MnuEditSpr_Confirm.Click
+
+        If gridSPR_CONFIRM.CurrentRowIndex < 0 Then
+            MsgBox("ПД другого банка не выбран.", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, Me.Text)
+            Exit Sub
+        End If
 
         Dim FrmSPR_CONFIRM_VBKD As New FrmSPR_CONFIRM_VBKD
 
