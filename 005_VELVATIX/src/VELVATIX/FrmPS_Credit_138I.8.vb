@@ -22,13 +22,12 @@ Partial Public Class FrmPS_Credit_138I
             S_Sql1.SelectCommand.Parameters.AddWithValue("@RESIDENT_ID", RESIDENT_ID_Saved)
             S_Sql1.SelectCommand.Parameters.AddWithValue("@PS_ID", ID_Saved)
             S_Sql1.Fill(DS1)
-            ' If no row comes back, the form closes and disposes itself. Exit Sub still runs the
+            ' If no row comes back, the form closes itself. Exit Sub still runs the
             ' Finally block, so the connection is closed on this path too.
             If DS1.Tables(0).Rows.Count <= 0 Then
 
                 Common.MsgError("Паспорт Сделки не найден. Обновите список Паспортов сделок.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             End If
 
@@ -66,10 +65,6 @@ Partial Public Class FrmPS_Credit_138I
                     btnAddBank.Enabled = False
                 End If
             End If
-
-            ' Every load that gets this far leaves the bank combo and its add button locked.
-            cmbBanks.Enabled = False
-            btnAddBank.Enabled = False
 
             'записываем наименование банка
             For I = 0 To DS_Banks.Tables(0).Rows.Count - 1
