@@ -60,6 +60,7 @@ Public Class FrmPS_Q
                     FrmPS_Contract_138I.strType_PS = Kod
 
                     frmKontract138.ShowDialog()
+                    frmKontract138.Dispose()
                 Else
 
                     Dim frmKontract As New FrmPS_Contract
@@ -73,6 +74,7 @@ Public Class FrmPS_Q
                     FrmPS_Contract.strType_PS = Kod
 
                     frmKontract.ShowDialog()
+                    frmKontract.Dispose()
                 End If
 
             Case "5", "6"         '("5.Паспорт сделки-кредит банка","6.Паспорт сделки-кредит клиента в банке")
@@ -90,6 +92,7 @@ Public Class FrmPS_Q
                     FrmPS_Credit_138I.strType_PS = Kod
 
                     frmCredit138.ShowDialog()
+                    frmCredit138.Dispose()
                 Else
 
                     Dim frmCredit As New FrmPS_Credit
@@ -103,6 +106,7 @@ Public Class FrmPS_Q
                     FrmPS_Credit.strType_PS = Kod
 
                     frmCredit.ShowDialog()
+                    frmCredit.Dispose()
                 End If
 
             Case Else
