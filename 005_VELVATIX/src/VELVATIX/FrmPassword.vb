@@ -118,7 +118,7 @@ Public Class FrmPassword
                     Exit Sub
 
                 Finally
-                    objConnection.Close()
+                    If objConnection IsNot Nothing Then objConnection.Close()
                 End Try
 
                 Me.Height = 142
@@ -293,7 +293,7 @@ LabelAccessDenied:
 
         ' A missing or unreadable settings file must not stop the form from loading.
         On Error Resume Next
-        Dim Res As String
+        Dim Res As String = ""
         Res = GetPrivateIni("VK", "LastUserName", gCCFEASETFileName)
         On Error GoTo 0
         If Res.Trim.Length > 0 Then
