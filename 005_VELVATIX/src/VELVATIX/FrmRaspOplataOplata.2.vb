@@ -8,6 +8,9 @@ Partial Public Class FrmRaspOplataOplata
 
 #End Region
 
+    ' False when the payment lacks the identification, direction or operation code.
+    Private blnRaspPossible As Boolean = True
+
     'Grids' count of rows
 
     Private Sub FrmRaspOplataOplata_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -20,11 +23,11 @@ Partial Public Class FrmRaspOplataOplata
         If RESIDENT_ID_Saved <= 0 Then
             Common.MsgError("Не выбран Участник ВЭД.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
 
         FillFields() ' грузим поля Платежа
+        If Me.IsDisposed Then Exit Sub
         ' SetEnblBtns reads GridsRaspRowCount and GridsNotRaspRowCount, so all four grids are
         ' loaded before it.
         Load_Grid_AutoRaspr(0, 0) 'Load sums, already auto-distributed
@@ -92,7 +95,6 @@ Partial Public Class FrmRaspOplataOplata
             If ds.Tables(0).Rows.Count <= 0 Then
                 Common.MsgError("Платёж не найден. Обновите список Платежей", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             End If
             '---------------------------
@@ -102,11 +104,10 @@ Partial Public Class FrmRaspOplataOplata
                    Not IsDBNull(ds.Tables(0).Rows(0)("PS_DOG_NPP"))) Then
                 Read_DOGOVOR(ds.Tables(0).Rows(0)("PS_DOG_ID"))
             End If
-            ' This runs unless both DOG_ID and DOG_NPP are null. When the PS-linked contract was
+            ' This runs when DOG_ID is not null. When the PS-linked contract was
             ' read just above, this call replaces DOG_ID_Saved and txtDOG_Info, so the payment's
             ' own contract wins.
-            If Not (IsDBNull(ds.Tables(0).Rows(0)("DOG_ID")) And _
-                   IsDBNull(ds.Tables(0).Rows(0)("DOG_NPP"))) Then
+            If Not IsDBNull(ds.Tables(0).Rows(0)("DOG_ID")) Then
                 Read_DOGOVOR(ds.Tables(0).Rows(0)("DOG_ID"))
             End If
             '-------------------------
@@ -215,6 +216,7 @@ Partial Public Class FrmRaspOplataOplata
                 btnAutoRasp.Enabled = False
                 btnHandRasp.Enabled = False
                 TxtSumRasp.Enabled = False
+                blnRaspPossible = False
             Else
                 PRIZ_138 = ds.Tables(0).Rows(0)("PRIZ_138")
             End If
@@ -225,6 +227,7 @@ Partial Public Class FrmRaspOplataOplata
                 btnAutoRasp.Enabled = False
                 btnHandRasp.Enabled = False
                 TxtSumRasp.Enabled = False
+                blnRaspPossible = False
             Else
                 DIRECTION = ds.Tables(0).Rows(0)("DIRECTION")
             End If
@@ -234,6 +237,7 @@ Partial Public Class FrmRaspOplataOplata
                 btnAutoRasp.Enabled = False
                 btnHandRasp.Enabled = False
                 TxtSumRasp.Enabled = False
+                blnRaspPossible = False
             Else
                 KodOp = ds.Tables(0).Rows(0)("KODOP")
             End If
@@ -274,7 +278,7 @@ Partial Public Class FrmRaspOplataOplata
         ' The distribute controls need at least one not-distributed row and a remainder above
         ' zero. The cancel controls below depend only on distributed rows, and the two groups are
         ' set independently.
-        If GridsNotRaspRowCount <= 0 Or CDbl(TxtRasp_SUMK_Ostatok.Text.Trim) <= 0 Then
+        If GridsNotRaspRowCount <= 0 OrElse TxtRasp_SUMK_Ostatok.Text.Trim = "" OrElse CDbl(TxtRasp_SUMK_Ostatok.Text.Trim) <= 0 Then
             btnSelectNotRasp.Enabled = False
             btnUnSelectNotRasp.Enabled = False
             btnAutoRasp.Enabled = False
@@ -283,9 +287,9 @@ Partial Public Class FrmRaspOplataOplata
         Else
             btnSelectNotRasp.Enabled = True
             btnUnSelectNotRasp.Enabled = True
-            btnAutoRasp.Enabled = True
-            btnHandRasp.Enabled = True
-            TxtSumRasp.Enabled = True
+            btnAutoRasp.Enabled = blnRaspPossible
+            btnHandRasp.Enabled = blnRaspPossible
+            TxtSumRasp.Enabled = blnRaspPossible
         End If
 
         If GridsRaspRowCount <= 0 Then
