@@ -669,6 +669,10 @@ Partial Public Class FrmRaspOplataOplata
                 End Select
                 '
             Catch exp As Exception
+                If pAUTO Then
+                    intCountPFinishedBAD += 1
+                    blnStopAction = True
+                End If
                 MsgError("Ошибка при выполнении хранимой процедуры U_OPLATA_OPLATA_CANCEL_RASPRED: " & vbCrLf & _
                             exp.ToString, Me.Text)
             End Try
