@@ -5,6 +5,8 @@ Namespace VELVATIX
 Partial Public Class FrmRaspOplataSPR_CONFIRM
     Inherits System.Windows.Forms.Form
 
+    Private blnRaspNotAllowed As Boolean = False
+
     Private Sub FrmRaspOplataSPR_CONFIRM_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Disposing the tab page also removes it from its tab control, so it never shows.
         ' Mono shows no page when the selected one goes: the first real page is selected before.
@@ -16,7 +18,6 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
         If FrmRaspOplataSPR_CONFIRM.RESIDENT_ID_Saved <= 0 Then
             MsgError("Не выбран Участник ВЭД.", Me.Text)
             Me.Close()
-            Me.Dispose()
         Else
             Call FillFields()                         'Заполняем поля на форме Распределение
             Call Load_Grid_AutoRaspr(0, 0)            'Грузим гриды на вкладках. По умолчанию выбираем самую верхнюю строку в каждом гриде
@@ -95,11 +96,10 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
             DA.Fill(dst)
             '
             If dst.Tables(0).Rows.Count <= 0 Then
-                ' A missing payment closes and disposes the form. The Finally block still closes
+                ' A missing payment closes the form. The Finally block still closes
                 ' the connection.
                 MsgError("Платёж не найден. Обновите список Платежей", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             Else
                 '
@@ -249,9 +249,11 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
                 Dim strDirection As String = ""
                 Dim strKODOP As String = ""
                 Dim strTYPE As String = ""
+                blnRaspNotAllowed = False
                 'Направление операции
                 If IsDBNull(dst.Tables(0).Rows(0)("DIRECTION")) = True Then
                     strDirection = ""
+                    blnRaspNotAllowed = True
                     MsgError("В Платёже не указано направление. Распределение невозможно.", Me.Text)
                     btnAutoRasp.Enabled = False
                     btnHandRasp.Enabled = False
@@ -262,6 +264,7 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
                 'Код валютной операции
                 If IsDBNull(dst.Tables(0).Rows(0)("KODOP")) = True Then
                     strKODOP = ""
+                    blnRaspNotAllowed = True
                     MsgError("В Платёже не указан код валютной операции. Распределение невозможно.", Me.Text)
                     btnAutoRasp.Enabled = False
                     btnHandRasp.Enabled = False
@@ -303,7 +306,7 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
 
     Private Sub SetEnblBtns()
         'Управляем доступностью элементов управления на вкладке Нераспределённые Суммы контракта
-        If GridsNotRaspRowCount <= 0 Or CDbl(TxtRasp_SUMK_Ostatok.Text.Trim) <= 0 Then
+        If GridsNotRaspRowCount <= 0 OrElse TxtRasp_SUMK_Ostatok.Text.Trim = "" OrElse CDbl(TxtRasp_SUMK_Ostatok.Text.Trim) <= 0 Then
             btnSelectNotRasp.Enabled = False
             btnUnSelectNotRasp.Enabled = False
 
@@ -314,9 +317,9 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
             btnSelectNotRasp.Enabled = True
             btnUnSelectNotRasp.Enabled = True
 
-            btnAutoRasp.Enabled = True
-            btnHandRasp.Enabled = True
-            TxtSumRasp.Enabled = True
+            btnAutoRasp.Enabled = Not blnRaspNotAllowed
+            btnHandRasp.Enabled = Not blnRaspNotAllowed
+            TxtSumRasp.Enabled = Not blnRaspNotAllowed
         End If
 
         'Управляем доступностью элементов управления на вкладке Распределённые Суммы контракта
