@@ -347,6 +347,8 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
     Private Sub GridHandNotRasp_CurrentCellChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles GridHandNotRasp.CurrentCellChanged
         Me.LbCountHandNotRasp.Text = IIf(GridsNotRaspRowCount = 0, "0", (GridHandNotRasp.CurrentCell.RowNumber + 1).ToString) & " / " & GridsNotRaspRowCount.ToString
 
+        If GridHandNotRasp.CurrentRowIndex < 0 OrElse Not IsNumeric(TxtRasp_SUMK_Ostatok.Text.Trim) Then Exit Sub
+
         ' Same rule as on load: the smaller of the payment's remainder and the document's
         ' remainder.
         If CType(GridHandNotRasp.Item(GridHandNotRasp.CurrentRowIndex, GetColNumberByName(tsHandNR, tsHandNRColumnsCount, "SUM_OST")), Double) <= CDbl(TxtRasp_SUMK_Ostatok.Text.Trim) Then
@@ -363,9 +365,10 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
         Else
             ' When currencies match but the document remainder is zero or less, the button and
             ' field keep whatever state they had.
-            If CDbl(TxtRasp_SUMK_Ostatok.Text.Trim) > 0 Then
+            If CDbl(TxtRasp_SUMK_Ostatok.Text.Trim) > 0 AndAlso Me.txtKODD.Text.Trim <> "" Then
                 Me.btnHandRasp.Enabled = True
                 Me.TxtSumRasp.Enabled = True
+                Call SetEnblBtnsForAudit()
             End If
         End If
 
