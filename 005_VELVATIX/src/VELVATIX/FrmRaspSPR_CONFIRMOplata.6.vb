@@ -660,6 +660,7 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
             End Select
 
         Catch ex As Exception
+            If pAUTO Then intCountPFinishedBAD = intCountPFinishedBAD + 1
             Call Common.MsgError("Ошибка при выполнении хранимой процедуры U_OPLATA_SPR_CONFIRM_CANCEL_RASPRED: " & Chr(13) & Chr(10) & ex.ToString, Me.Text)
         Finally
             ' Runs whether the call succeeded or threw, so the shared connection is closed after
