@@ -16,12 +16,12 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
             ' participant.
             Common.MsgError("Не выбран Участник ВЭД.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
 
         '-------------------------------------------------------------------------
         FillFields()
+        If Me.IsDisposed Then Exit Sub
 
         Load_Grid_AutoRaspr(0, 0)
         Load_Grid_HandRaspr(0, 0)
@@ -86,7 +86,6 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
             If DS.Tables(0).Rows.Count <= 0 Then
                 Common.MsgError("Подтверждающий документ не найден. Обновите списочную форму.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             End If
 
@@ -98,10 +97,9 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
                Not IsDBNull(DS.Tables(0).Rows(0)("PS_DOG_NPP")) Then
                 Read_DOGOVOR(DS.Tables(0).Rows(0)("PS_DOG_ID"))
             End If
-            ' This runs unless both DOG_ID and DOG_NPP are null. Because it runs after the
+            ' This runs only when DOG_ID is present. Because it runs after the
             ' payment-passport read, its contract replaces DOG_ID_Saved and txtDOG_Info set there.
-            If Not (IsDBNull(DS.Tables(0).Rows(0)("DOG_ID")) And
-                    IsDBNull(DS.Tables(0).Rows(0)("DOG_NPP"))) Then
+            If Not IsDBNull(DS.Tables(0).Rows(0)("DOG_ID")) Then
                 Read_DOGOVOR(DS.Tables(0).Rows(0)("DOG_ID"))
             End If
 
@@ -254,7 +252,8 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
         ' Or and OrElse share one precedence level and are evaluated left to right, so an empty
         ' remainder box makes the left part True and OrElse skips the Double conversion of the
         ' empty text. The distribution controls are enabled only when the unassigned list has rows
-        ' and the remainder is above zero; "0" or a negative remainder disables them.
+        ' and the remainder is above zero; "0" or a negative remainder disables them. Without a
+        ' document type code the distribution buttons stay disabled.
         If GridsNotRaspRowCount <= 0 Or Me.TxtRasp_SUMK_Ostatok.Text.Trim = "" OrElse CType(Me.TxtRasp_SUMK_Ostatok.Text.Trim, Double) <= 0 Then
             btnSelectNotRasp.Enabled = False
             btnUnSelectNotRasp.Enabled = False
@@ -267,6 +266,11 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
             btnAutoRasp.Enabled = True
             btnHandRasp.Enabled = True
             TxtSumRasp.Enabled = True
+        End If
+        If Me.txtKODD.Text.Trim = "" Then
+            btnAutoRasp.Enabled = False
+            btnHandRasp.Enabled = False
+            TxtSumRasp.Enabled = False
         End If
 
 
