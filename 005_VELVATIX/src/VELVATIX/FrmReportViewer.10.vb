@@ -20,10 +20,17 @@ Partial Public Class FrmReportViewer
         Dim paramDVal As New ParameterDiscreteValue
         ' Never assigned, so it is Nothing wherever it is used as a parameter value.
         Dim nmy_clear As DBNull
+        Dim shown As Boolean = False
 
         ' This runs outside the Try, so a failure here reaches the caller instead of the message
         ' box below.
-        report.SetDatabaseLogon(gSQLUserName, gSQLUserPassword, gSQLServerName, gDataBaseName)
+        Try
+            report.SetDatabaseLogon(gSQLUserName, gSQLUserPassword, gSQLServerName, gDataBaseName)
+        Catch
+            report.Close()
+            report.Dispose()
+            Throw
+        End Try
 
         ' **************************************************
         ' Передаем параметры в печатные формы 
@@ -160,6 +167,7 @@ Partial Public Class FrmReportViewer
                     ' viewer with it already in place.
                     FrmReportViewer.Viewer.SelectionFormula = pSelectionFormula
                     FrmReportViewer.Viewer.ReportSource = report
+                    shown = True
 
                 Case 1
                     report.RecordSelectionFormula = pSelectionFormula
@@ -172,6 +180,11 @@ Partial Public Class FrmReportViewer
             ' Every failure after logon ends here with the full exception text shown. Nothing is
             ' rethrown, so the caller cannot tell that the report failed.
             MsgBox(ex.ToString)
+        Finally
+            If Not shown Then
+                report.Close()
+                report.Dispose()
+            End If
         End Try
 
     End Sub
@@ -187,10 +200,17 @@ Partial Public Class FrmReportViewer
         Dim paramValues As New ParameterValues
         Dim paramDVal As New ParameterDiscreteValue
         Dim nmy_clear As DBNull
+        Dim shown As Boolean = False
 
         ' This runs outside the Try, so a logon failure reaches the caller instead of the message
         ' box.
-        report.SetDatabaseLogon(gSQLUserName, gSQLUserPassword, gSQLServerName, gDataBaseName)
+        Try
+            report.SetDatabaseLogon(gSQLUserName, gSQLUserPassword, gSQLServerName, gDataBaseName)
+        Catch
+            report.Close()
+            report.Dispose()
+            Throw
+        End Try
 
         ' **************************************************
         ' Передаем параметры в печатные формы 
@@ -313,6 +333,7 @@ Partial Public Class FrmReportViewer
                 Case 0
                     FrmReportViewer.Viewer.SelectionFormula = pSelectionFormula
                     FrmReportViewer.Viewer.ReportSource = report
+                    shown = True
 
                 Case 1
                     report.RecordSelectionFormula = pSelectionFormula
@@ -324,6 +345,11 @@ Partial Public Class FrmReportViewer
         Catch ex As Exception
             ' Failures are only shown to the user and are not rethrown.
             MsgBox(ex.ToString)
+        Finally
+            If Not shown Then
+                report.Close()
+                report.Dispose()
+            End If
         End Try
 
     End Sub
