@@ -135,6 +135,10 @@ Partial Public Class FrmReportViewer
       End Select
       '***** минимальная задержка в 5 секунд для того, чтобы успел закончиться процесс построения запросов на сервере при печати
       Common.WaitFiveSeconds()
+      If pTypePrint = 1 Then
+        rpt.Close()
+        rpt.Dispose()
+      End If
 
     Catch ex As Exception
       MsgBox(ex.ToString)
