@@ -48,6 +48,7 @@ Partial Public Class FrmReportViewer
         End With
 
         Dim tableLogonInfo As New TableLogOnInfo
+        Dim blnShownInViewer As Boolean = False
 
         Try
             Crtableobjects = mReportObject.Database.Tables
@@ -144,6 +145,7 @@ Partial Public Class FrmReportViewer
                 Case PrintType.ToScreen
                     FrmReportViewer.Viewer.SelectionFormula = ""
                     FrmReportViewer.Viewer.ReportSource = mReportObject
+                    blnShownInViewer = True
                 Case PrintType.ToPrinter
                     ' One copy, collated, pages 1 to 9999, so every page is printed unless the
                     ' report is longer than that.
@@ -173,6 +175,11 @@ Partial Public Class FrmReportViewer
 
         Catch exc As Exception
             MsgBox(exc.ToString)
+        Finally
+            If Not blnShownInViewer Then
+                mReportObject.Close()
+                mReportObject.Dispose()
+            End If
         End Try
     End Sub
 
