@@ -182,6 +182,8 @@ Partial Public Class FrmReportViewer
             ' Every other failure is only shown as text; the sub still returns normally, so the
             ' caller cannot tell that nothing was produced.
             MsgBox(ex.ToString)
+        Finally
+            If pTypePrint <> 0 Then repClass.Close()
         End Try
     End Sub
 
@@ -389,6 +391,8 @@ Partial Public Class FrmReportViewer
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            If pTypePrint = 1 Then repClass.Close()
         End Try
     End Sub
 
