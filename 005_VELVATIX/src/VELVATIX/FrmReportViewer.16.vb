@@ -278,12 +278,16 @@ Partial Public Class FrmReportViewer
                     ' Prints one collated copy of pages 1 through 9999, which is every page of any
                     ' report up to 9999 pages.
                     crptDocument.PrintToPrinter(1, True, 1, 9999)
+                    crptDocument.Close()
+                    crptDocument.Dispose()
 
             End Select
         Catch ex As Exception
             ' Every error in linking, parameters or output ends here. It is shown with its full
             ' text, and the method returns normally, so the caller cannot tell whether the report
             ' failed.
+            crptDocument.Close()
+            crptDocument.Dispose()
             MsgBox(ex.ToString)
         End Try
     End Sub
@@ -510,12 +514,16 @@ Partial Public Class FrmReportViewer
                 Case 1
 
                     crptDocument.PrintToPrinter(1, True, 1, 9999)
+                    crptDocument.Close()
+                    crptDocument.Dispose()
 
             End Select
 
         Catch ex As Exception
             ' As in the first method, the error is only shown, and the caller gets no sign of
             ' failure.
+            crptDocument.Close()
+            crptDocument.Dispose()
             MsgBox(ex.ToString)
         End Try
 
