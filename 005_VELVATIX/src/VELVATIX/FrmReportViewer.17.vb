@@ -203,6 +203,11 @@ Namespace VELVATIX
                 ' Every failure in logon, parameter setup, viewing or printing ends here. It is
                 ' shown in a message box and not rethrown, so callers cannot tell that it failed.
                 MsgBox(myException.ToString)
+            Finally
+                If pTypePrint <> 0 Then
+                    myReport.Close()
+                    myReport.Dispose()
+                End If
             End Try
         End Sub
 
@@ -309,6 +314,11 @@ Namespace VELVATIX
             Catch myException As Exception
                 ' Errors are shown to the user and not rethrown.
                 MsgBox(myException.ToString)
+            Finally
+                If pTypePrint <> 0 Then
+                    myReport.Close()
+                    myReport.Dispose()
+                End If
             End Try
         End Sub
     End Class
