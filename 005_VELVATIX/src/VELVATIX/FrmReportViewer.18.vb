@@ -147,6 +147,11 @@ Partial Public Class FrmReportViewer
             ' Errors are only shown to the user and not rethrown, so the caller cannot tell that
             ' the report failed.
             MsgBox(ex.ToString)
+        Finally
+            If pTypePrint <> 0 Then
+                oRpt.Close()
+                oRpt.Dispose()
+            End If
         End Try
 
     End Sub
