@@ -147,6 +147,12 @@ Partial Public Class FrmReportViewer
 
         Catch ex As Exception
             MsgBox(ex.ToString())
+        Finally
+            ' Only the viewer keeps the report after this method returns.
+            If (pTypePrint <> 0) Then
+                LocalReport.Close()
+                LocalReport.Dispose()
+            End If
         End Try
     End Sub
 
