@@ -190,6 +190,11 @@ Partial Public Class FrmReportViewer
                         "Возможно это проблема работы приложения под ОС Windows 98.", vbExclamation, "")
                 End Try
         End Select
+
+        If TypePrint <> 0 Then
+            VBK.Close()
+            VBK.Dispose()
+        End If
     End Sub
 
 #End Region
@@ -340,6 +345,11 @@ Partial Public Class FrmReportViewer
                         "Возможно это проблема работы приложения под ОС Windows 98.", vbExclamation, "")
                 End Try
         End Select
+
+        If TypePrint <> 0 Then
+            VBK_138I.Close()
+            VBK_138I.Dispose()
+        End If
     End Sub
 
 #End Region
@@ -517,6 +527,8 @@ Partial Public Class FrmReportViewer
             End Select
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            If TypePrint <> 0 Then PS_Contract.Close()
         End Try
     End Sub
 
