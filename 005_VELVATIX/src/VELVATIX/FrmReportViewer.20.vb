@@ -32,6 +32,7 @@ Partial Public Class FrmReportViewer
         rpt.SetDatabaseLogon(gSQLUserName, gSQLUserPassword, gSQLServerName, gDataBaseName)
         '-------------------------------------------------------
         myConnInfo = New ConnectionInfo
+        Dim rptShown As Boolean = False
         Try
             'Подключение к серверу
             '---------------------
@@ -125,6 +126,7 @@ Partial Public Class FrmReportViewer
                 Case 0
                     FrmReportViewer.Viewer.SelectionFormula = ""
                     FrmReportViewer.Viewer.ReportSource = rpt
+                    rptShown = True
                 Case 1
                     rpt.PrintToPrinter(1, True, 1, 9999)
                 Case Else
@@ -133,6 +135,11 @@ Partial Public Class FrmReportViewer
         Catch ex As Exception
             ' Every failure ends here as a message box and is not passed on to the caller.
             MsgBox(ex.ToString)
+        Finally
+            If Not rptShown Then
+                rpt.Close()
+                rpt.Dispose()
+            End If
         End Try
     End Sub
 
