@@ -124,6 +124,11 @@ Partial Public Class FrmReportViewer
             ' Every error ends here with its full text. Nothing is rethrown, so the caller cannot
             ' tell that the report failed.
             MsgBox(ex.ToString())
+        Finally
+            If Viewer.ReportSource IsNot rep Then
+                rep.Close()
+                rep.Dispose()
+            End If
         End Try
     End Sub
 
@@ -232,6 +237,11 @@ Partial Public Class FrmReportViewer
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            If Viewer.ReportSource IsNot rep Then
+                rep.Close()
+                rep.Dispose()
+            End If
         End Try
     End Sub
 
