@@ -123,6 +123,11 @@ Partial Public Class FrmReportViewer
             ' Any error inside the Try ends here as the full exception text, including a bad date
             ' or a table logon problem. The caller is not told that the report failed.
             MsgBox(Excep.ToString)
+        Finally
+            If Viewer Is Nothing OrElse Viewer.ReportSource IsNot oRpt Then
+                oRpt.Close()
+                oRpt.Dispose()
+            End If
         End Try
     End Sub
 
@@ -231,6 +236,11 @@ Partial Public Class FrmReportViewer
 
         Catch Excep As Exception
             MsgBox(Excep.ToString)
+        Finally
+            If Viewer Is Nothing OrElse Viewer.ReportSource IsNot oRpt Then
+                oRpt.Close()
+                oRpt.Dispose()
+            End If
         End Try
     End Sub
 
@@ -338,6 +348,11 @@ Partial Public Class FrmReportViewer
 
         Catch Excep As Exception
             MsgBox(Excep.ToString)
+        Finally
+            If Viewer Is Nothing OrElse Viewer.ReportSource IsNot oRpt Then
+                oRpt.Close()
+                oRpt.Dispose()
+            End If
         End Try
     End Sub
 
