@@ -131,6 +131,8 @@ Namespace VELVATIX
                 End Select
             Catch ex As Exception
                 MsgBox(ex.ToString())
+            Finally
+                If TypePrint <> 0 Then CryRpt.Close()
             End Try
         End Sub
 #End Region
@@ -275,6 +277,8 @@ Namespace VELVATIX
                 End Select
             Catch ex As Exception
                 MsgBox(ex.ToString())
+            Finally
+                If TypePrint <> 0 Then CryRpt.Close()
             End Try
         End Sub
 #End Region
@@ -379,6 +383,8 @@ Namespace VELVATIX
                 End Select
             Catch ex As Exception
                 MsgBox(ex.ToString())
+            Finally
+                If TypePrint <> 0 Then CryRpt.Close()
             End Try
         End Sub
 #End Region
@@ -457,6 +463,7 @@ Namespace VELVATIX
                         Viewer.ReportSource = CryRpt
                     Case Is = 1
                         CryRpt.PrintToPrinter(1, True, 1, 9999)
+                        CryRpt.Close()
                 End Select
             Catch ex As Exception
                 MsgBox(ex.ToString())
