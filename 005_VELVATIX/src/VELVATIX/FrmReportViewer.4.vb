@@ -99,6 +99,11 @@ Partial Public Class FrmReportViewer
             ' Any failure, including logon, parameter or formula errors, shows the full exception
             ' text. The method then returns without showing or printing anything.
             MsgBox(x.ToString)
+        Finally
+            If pTypePrint <> 0 OrElse FrmReportViewer.Viewer.ReportSource IsNot rep Then
+                rep.Close()
+                rep.Dispose()
+            End If
         End Try
     End Sub
     ''' <summary>
@@ -164,6 +169,7 @@ Partial Public Class FrmReportViewer
                     FrmReportViewer.Viewer.ReportSource = rep
                 Case 1
                     rep.PrintToPrinter(1, True, 1, 9999)
+                    rep.Close()
             End Select
 
         Catch x As Exception
@@ -232,6 +238,7 @@ Partial Public Class FrmReportViewer
                     FrmReportViewer.Viewer.ReportSource = rep
                 Case 1
                     rep.PrintToPrinter(1, True, 1, 9999)
+                    rep.Close()
             End Select
 
         Catch x As Exception
@@ -300,6 +307,7 @@ Partial Public Class FrmReportViewer
                     FrmReportViewer.Viewer.ReportSource = rep
                 Case 1
                     rep.PrintToPrinter(1, True, 1, 9999)
+                    rep.Close()
             End Select
 
         Catch x As Exception
@@ -364,6 +372,7 @@ Partial Public Class FrmReportViewer
                     FrmReportViewer.Viewer.ReportSource = rep
                 Case 1
                     rep.PrintToPrinter(1, True, 1, 9999)
+                    rep.Close()
             End Select
 
         Catch x As Exception
