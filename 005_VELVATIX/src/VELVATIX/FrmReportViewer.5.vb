@@ -104,6 +104,8 @@ Partial Public Class FrmReportViewer
                     ' One collated copy of pages 1 to 9999. A longer report is cut off at page
                     ' 9999.
                     myReport.PrintToPrinter(1, True, 1, 9999)
+                    myReport.Close()
+                    myReport.Dispose()
 
             End Select
 
@@ -190,11 +192,15 @@ Partial Public Class FrmReportViewer
 
                 Case 1 ' Посылаем отчет на принтер
                     myReport.PrintToPrinter(1, True, 1, 9999)
+                    myReport.Close()
+                    myReport.Dispose()
 
             End Select
 
         Catch ex As Exception
             MsgBox(ex.ToString, MsgBoxStyle.OkOnly)
+            myReport.Close()
+            myReport.Dispose()
         End Try
     End Sub
 #End Region
@@ -278,6 +284,7 @@ Partial Public Class FrmReportViewer
 
                 Case 1 ' Посылаем отчет на принтер
                     myReport.PrintToPrinter(1, True, 1, 9999)
+                    myReport.Close()
 
             End Select
 
@@ -370,6 +377,7 @@ Partial Public Class FrmReportViewer
 
                 Case 1 ' Посылаем отчет на принтер
                     myReport.PrintToPrinter(1, True, 1, 9999)
+                    myReport.Close()
 
             End Select
 
@@ -462,6 +470,7 @@ Partial Public Class FrmReportViewer
 
                 Case 1 ' Посылаем отчет на принтер
                     myReport.PrintToPrinter(1, True, 1, 9999)
+                    myReport.Close()
 
             End Select
 
@@ -536,10 +545,15 @@ Partial Public Class FrmReportViewer
 
             Next
 
-            ' Viewer must already be assigned. Apart from the error box, this is the only outcome
-            ' of the method.
+            ' Viewer must already be assigned. Apart from the error box and releasing the report
+            ' previously shown, this is the only outcome of the method.
             Viewer.SelectionFormula = ""
+            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(Viewer.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
             Viewer.ReportSource = myReport
+            If oldReport IsNot Nothing AndAlso oldReport IsNot myReport Then
+                oldReport.Close()
+                oldReport.Dispose()
+            End If
         Catch ex As Exception
             MsgBox(ex.ToString, MsgBoxStyle.OkOnly)
         End Try
