@@ -163,6 +163,11 @@ Partial Public Class FrmReportViewer
             ' Shows the full exception text, stack trace included. The method then returns
             ' normally.
             MsgBox(ex.ToString)
+        Finally
+            If pTypePrint <> 0 OrElse Viewer.ReportSource IsNot myReportDocument Then
+                myReportDocument.Close()
+                myReportDocument.Dispose()
+            End If
         End Try
     End Sub
 
@@ -293,6 +298,11 @@ Partial Public Class FrmReportViewer
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            If pTypePrint <> 0 OrElse Viewer.ReportSource IsNot myReportDocument Then
+                myReportDocument.Close()
+                myReportDocument.Dispose()
+            End If
         End Try
     End Sub
 
@@ -421,6 +431,11 @@ Partial Public Class FrmReportViewer
 
         Catch ex As Exception
             MsgBox(ex.ToString)
+        Finally
+            If pTypePrint <> 0 OrElse Viewer.ReportSource IsNot myReportDocument Then
+                myReportDocument.Close()
+                myReportDocument.Dispose()
+            End If
         End Try
     End Sub
 
