@@ -16,6 +16,7 @@ Partial Class FrmReportViewer
             If Not (components Is Nothing) Then
                 components.Dispose()
             End If
+            CloseReportSource(CrystalReportViewer3)
         End If
         MyBase.Dispose(disposing)
     End Sub
@@ -105,6 +106,16 @@ Partial Class FrmReportViewer
     Private Sub FrmReportViewer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Required before any call with TypePrint 0 can show anything on this form.
         Viewer = CrystalReportViewer3
+    End Sub
+
+    Private Shared Sub CloseReportSource(ByVal v As CrystalDecisions.Windows.Forms.CrystalReportViewer)
+        If v Is Nothing Then Exit Sub
+        Dim doc As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(v.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
+        If doc IsNot Nothing Then
+            v.ReportSource = Nothing
+            doc.Close()
+            doc.Dispose()
+        End If
     End Sub
 
     ''' <summary>
@@ -309,6 +320,7 @@ Partial Class FrmReportViewer
                 ' Viewer only points at the form's control after FrmReportViewer has loaded.
                 ' Before that, the report goes to the separate viewer created with the shared
                 ' field.
+                CloseReportSource(Viewer)
                 Viewer.ReportSource = repDocument
             Case 1
                 repDocument.RecordSelectionFormula = SelectionFormula
@@ -342,6 +354,11 @@ Partial Class FrmReportViewer
                 End Try
 
         End Select
+
+        If TypePrint <> 0 Then
+            repDocument.Close()
+            repDocument.Dispose()
+        End If
 
     End Sub
 
@@ -468,6 +485,7 @@ Partial Class FrmReportViewer
         Select Case TypePrint
             Case 0
                 Viewer.SelectionFormula = SelectionFormula
+                CloseReportSource(Viewer)
                 Viewer.ReportSource = repDocument
             Case 1
                 repDocument.RecordSelectionFormula = SelectionFormula
@@ -496,6 +514,11 @@ Partial Class FrmReportViewer
                 End Try
 
         End Select
+
+        If TypePrint <> 0 Then
+            repDocument.Close()
+            repDocument.Dispose()
+        End If
 
     End Sub
 
