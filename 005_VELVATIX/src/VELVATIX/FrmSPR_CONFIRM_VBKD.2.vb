@@ -8,14 +8,12 @@ Partial Public Class FrmSPR_CONFIRM_VBKD
         If RESIDENT_ID_Saved <= 0 Then
             Common.MsgError("Не выбран Участник ВЭД.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
 
         If PS_ID_Saved <= 0 Then
             Common.MsgError("Не выбран Паспорт сделки.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
 
@@ -125,7 +123,7 @@ Partial Public Class FrmSPR_CONFIRM_VBKD
 
                 Call Me.FillCmbKODD()
 
-                Dim strKODD As String = Trim(Ds.Tables(0).Rows(0).Item("KODD"))
+                Dim strKODD As String = Trim(Ds.Tables(0).Rows(0).Item("KODD").ToString)
                 If IsDBNull(Ds.Tables(0).Rows(0).Item("KODD")) Then
                     Me.cmbKODD.SelectedIndex = -1
                 Else
@@ -234,7 +232,6 @@ Partial Public Class FrmSPR_CONFIRM_VBKD
             Else
                 Common.MsgError("ПД другого банка не найден. Обновите список ПД в других банках.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
             End If
         Catch ex As Exception
             Common.MsgError("Ошибка при выполнении хранимой процедуры U_SPR_CONFIRM_VBK_SELECT_BY_ID: " & vbCrLf & ex.Message.ToString, Me.Text)
