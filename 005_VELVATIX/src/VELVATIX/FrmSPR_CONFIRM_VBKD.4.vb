@@ -371,9 +371,9 @@ Partial Public Class FrmSPR_CONFIRM_VBKD
         Dim strD_OZHID As String = tbD_OZHID.Text.Trim
         Dim strKODS As String = cmbKODS.Text
 
-        If tbN_PS.Text.Trim.Length > 0 Then
-            ' The 20th character of the passport number drives the mode. A non-empty number must
-            ' therefore be at least 20 characters long, or Substring throws.
+        If tbN_PS.Text.Trim.Length > 0 AndAlso tbN_PS.Text.Length >= 20 Then
+            ' The 20th character of the passport number drives the mode. A shorter number leaves
+            ' the mode character empty.
             strTMP = tbN_PS.Text.Substring(19, 1)
         End If
 
@@ -630,7 +630,7 @@ Partial Public Class FrmSPR_CONFIRM_VBKD
 
         Dim strTMP As String = ""
 
-        If tbN_PS.Text.Trim.Length > 0 Then
+        If tbN_PS.Text.Trim.Length > 0 AndAlso tbN_PS.Text.Length >= 20 Then
             strTMP = tbN_PS.Text.Substring(19, 1)
         End If
 
