@@ -20,7 +20,6 @@ Partial Public Class FrmSPR_RUBD
             ' on the closed form.
             Common.MsgError("Не выбран Участник ВЭД.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
             '
         End If
@@ -219,6 +218,10 @@ Partial Public Class FrmSPR_RUBD
             tbNumberSpravki.Visible = False
             cmbNumberSpravki.Visible = True
             ' Only certificates of the bank taken from the payment are listed.
+            If cmbBanks.SelectedIndex < 0 Then
+                Common.MsgError("Не найдено ни одной Справки о поступлении валюты РФ в Банке, указанном в платеже.", Me.Text)
+                Exit Sub
+            End If
             Call VK.SPR_RUB_TO_COMBOBOX(cmbNumberSpravki, DS_SPR, CType(DS_Banks.Tables(0).Rows(cmbBanks.SelectedIndex).Item("BANK_ID"), Integer))
             ' If that bank has no certificate, the user is told and setup stops without choosing
             ' one.
@@ -435,7 +438,6 @@ Partial Public Class FrmSPR_RUBD
                 ' When the payment is not found the form closes. The callers then find SUMK empty
                 ' and stop.
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
                 '
             End If
