@@ -54,6 +54,7 @@ Public Class FrmSPR_RUB_Q
             FrmSPR_RUBD.NPP_Saved = 0
             nF.Owner = Nothing
             nF.ShowDialog()
+            nF.Dispose()
             Me.Close()
         End If
     End Sub
@@ -80,6 +81,7 @@ Public Class FrmSPR_RUB_Q
                 FrmSPR_RUBD.NPP_Saved = 0
                 nF.Owner = Nothing
                 nF.ShowDialog()
+                nF.Dispose()
                 Me.Close()
             End If
         End If
