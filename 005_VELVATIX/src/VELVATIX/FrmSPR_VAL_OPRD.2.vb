@@ -14,7 +14,6 @@ Partial Public Class FrmSPR_VAL_OPRD
         If RESIDENT_ID_Saved <= 0 Then
             MsgError("Не выбран Участник ВЭД.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
 
@@ -231,7 +230,11 @@ Partial Public Class FrmSPR_VAL_OPRD
             tbNumberSpravki.Visible = False
             cmbNumberSpravki.Visible = True
             ' The bank index comes from FillFromOplata. If the payment gave no bank, SelectedIndex
-            ' is -1 and reading Rows(-1) here raises an error.
+            ' is -1 and the certificate list is not loaded.
+            If cmbBanks.SelectedIndex < 0 Then
+                MsgError("Не определён Банк, указанный в платеже.", Me.Text)
+                Exit Sub
+            End If
             SPR_VAL_OPR_TO_COMBOBOX(cmbNumberSpravki, DS_SPR, DS_Banks.Tables(0).Rows(cmbBanks.SelectedIndex).Item("BANK_ID"), "0")
 
             If DS_SPR.Tables(0).Rows.Count = 0 Then
@@ -413,7 +416,6 @@ Partial Public Class FrmSPR_VAL_OPRD
                 MsgError("Платёж не найден." & _
                        " Обновите список Платежей.", Me.Text)
                 Me.Close()
-                Me.Dispose()
                 Exit Sub
             End If
 
@@ -452,7 +454,7 @@ Partial Public Class FrmSPR_VAL_OPRD
 
                 'Присваиваем ДАТУ УВЕДОМЛЕНИЯ
                 If Convert.IsDBNull(MYDATASET.Tables(0).Rows(0).Item("D_PLAT")) = False And _
-                    MYDATASET.Tables(0).Rows(0).Item("VALP") <> "643" Then
+                    MYDATASET.Tables(0).Rows(0).Item("VALP").ToString <> "643" Then
 
                     tbD_SPR.Text = Format(MYDATASET.Tables(0).Rows(0).Item("D_PLAT"), "dd.MM.yyyy")
 
