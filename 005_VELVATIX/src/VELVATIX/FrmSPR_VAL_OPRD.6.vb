@@ -238,6 +238,7 @@ Partial Public Class FrmSPR_VAL_OPRD
         If FormatDateForEqual(tbD_SPR.Text.Trim) >= FormatDateForEqual("01.10.2012") Then
             Beep()
             MsgBox("Дата валютной операции должна быть меньше 01.10.2012 - даты вступления в силу 138-И.", vbExclamation + vbOKOnly, Me.Text)
+            TabControl1.SelectedTab = TabPageGeneral
             tbD_SPR.Focus()
             Exit Function
         End If
