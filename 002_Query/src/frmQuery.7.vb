@@ -334,7 +334,7 @@ ExitLbl:
             btnNextPanel1.Enabled = True
             btnLeftAll.Enabled = True
             btnRightAll.Enabled = False
-            If TWTables.SelectedNode Is Nothing Or TWTables.SelectedNode.Parent Is Nothing Then
+            If TWTables.SelectedNode Is Nothing OrElse TWTables.SelectedNode.Parent Is Nothing Then
                 btnRight.Enabled = False
                 btnLookData.Enabled = False
             End If
@@ -480,7 +480,7 @@ ExitLbl:
     ''' node disables these buttons.
     ''' </summary>
     Private Sub TWTables_AfterSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TWTables.AfterSelect
-        If TWTables.SelectedNode Is Nothing Or TWTables.SelectedNode.Parent Is Nothing Then
+        If TWTables.SelectedNode Is Nothing OrElse TWTables.SelectedNode.Parent Is Nothing Then
             btnRight.Enabled = False
             btnRightAll.Enabled = False
             btnLookData.Enabled = False
