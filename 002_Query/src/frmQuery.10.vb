@@ -426,7 +426,7 @@ Partial Public Class frmQuery
 			btnLeftAll.Enabled = True
 			btnRightAll.Enabled = False
 			
-			If TWTables.SelectedNode Is Nothing Or TWTables.SelectedNode.Parent Is Nothing Then
+			If TWTables.SelectedNode Is Nothing OrElse TWTables.SelectedNode.Parent Is Nothing Then
 				btnRight.Enabled = False
 				btnLookData.Enabled = False
 			End If
@@ -564,7 +564,7 @@ Partial Public Class frmQuery
 	Private Sub TWTables_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TWTables.AfterSelect
 		' Column buttons are enabled only for column nodes, which have a parent. They are disabled
 		' for source nodes and when nothing is selected.
-		If TWTables.SelectedNode Is Nothing Or TWTables.SelectedNode.Parent Is Nothing Then
+		If TWTables.SelectedNode Is Nothing OrElse TWTables.SelectedNode.Parent Is Nothing Then
 			btnRight.Enabled = False
 			btnRightAll.Enabled = False
 			btnLookData.Enabled = False
