@@ -265,6 +265,37 @@ Public Class QueryTests
         Assert.False(f.btnNextPanel1.Enabled)
     End Sub
 
+    ' ">>" on a column of the last view: its columns all move and the tree is left with no node selected.
+    <Fact>
+    Public Sub AllColumnsOfTheLastViewAreMoved()
+        Dim f As frmQuery = OpenQueryForm()
+        Dim view As TreeNode = f.TWTables.Nodes(f.TWTables.Nodes.Count - 1)
+        view.Expand()
+        Dim columns() As String = view.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToArray()
+        f.TWTables.SelectedNode = view.Nodes(0)
+        f.btnRightAll.PerformClick()
+        Dim moved() As String = f.ListColumnsPanel1.Items.Cast(Of String)().ToArray()
+        Dim nextOn As Boolean = f.btnNextPanel1.Enabled
+        f.Close()
+        Assert.Equal(columns, moved)
+        Assert.True(nextOn)
+    End Sub
+
+    ' A column whose first condition row is left without an operation keeps its later conditions when another column is chosen.
+    <Fact>
+    Public Sub ConditionsAfterABlankFirstRowAreKept()
+        Dim f As frmQuery = OpenQueryForm()
+        PickColumns(f, "КУРСЫ ВАЛЮТ", "Буквенный код", "Курс")
+        f.btnNextPanel1.PerformClick()
+        AddCondition(f, "Буквенный код", " ", "")
+        AddCondition(f, "Буквенный код", "Равно", "USD")
+        AddCondition(f, "Курс", "Больше", "90")
+        f.btnNextPanel2.PerformClick()
+        f.Close()
+        Assert.Equal("SELECT [КУРСЫ ВАЛЮТ].[Буквенный код], [КУРСЫ ВАЛЮТ].[Курс] FROM [КУРСЫ ВАЛЮТ] (NOLOCK) WHERE " &
+                     "( [КУРСЫ ВАЛЮТ].[Буквенный код] = 'USD' ) AND ( [КУРСЫ ВАЛЮТ].[Курс] > 90 )", Sql(f.Query2))
+    End Sub
+
     <Fact>
     Public Sub ConditionWithoutValueIsLeftOut()
         Dim f As frmQuery = OpenQueryForm()
