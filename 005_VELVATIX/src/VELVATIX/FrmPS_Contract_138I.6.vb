@@ -39,7 +39,6 @@ Partial Public Class FrmPS_Contract_138I
             If dtblTemp.Tables(0).Rows.Count <= 0 Then
                 MsgError("Паспорт Сделки не найден. Обновите список Паспортов сделок.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 ' Exit Sub still runs the Finally block.
                 Exit Sub
             End If
@@ -76,9 +75,6 @@ Partial Public Class FrmPS_Contract_138I
                     btnAddBank.Enabled = False
                 End If
             End If
-            'Изменено по требованию пользователей (НЕ всем)
-            cmbBanks.Enabled = False
-            btnAddBank.Enabled = False
             'Найдем код банка 
             Dim i As Integer
             ' There is no Exit For, so if BANK_ID occurs twice the last row wins. With no match
