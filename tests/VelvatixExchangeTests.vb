@@ -277,6 +277,21 @@ Public Class VelvatixExchangeTests
     End Sub
 
     <Fact>
+    Public Sub TheOnlyTransferOfThePsInABankControlSheetAfter138IIsStored()
+        Const name As String = "VBK24020001_3333_0003_1_1_3333_0003.xml"
+        Dim dir As String = Folder(name, name)
+        Dim xml As String = Path.Combine(dir, name)
+        File.WriteAllText(xml, File.ReadAllText(xml).Replace("<D201>1</D201>", "<D110>1</D110>" & vbLf & "<D111>3333/0003</D111>" & vbLf &
+                                                                                "<D112>01.02.2024</D112>" & vbLf & "<D201>1</D201>"))
+        Load("MnuZagrFormatCB", dir)
+        Dim psId As Object = Query("SELECT PS_ID FROM PS WHERE RESIDENT_ID = 2 AND N_PS = '24020001/3333/0003/1/1'").Rows(0)(0)
+        Dim perevod As DataTable = Query("SELECT NPP, REGNB, D_OFORM_PEREVOD FROM PS_PEREVOD WHERE RESIDENT_ID = 2 AND PS_ID = @p0", psId)
+        Assert.Equal(1, perevod.Rows.Count)
+        Assert.Equal("1|3333/0003|01.02.2024", perevod.Rows(0)("NPP").ToString & "|" & perevod.Rows(0)("REGNB").ToString & "|" &
+                     CDate(perevod.Rows(0)("D_OFORM_PEREVOD")).ToString("dd.MM.yyyy"))
+    End Sub
+
+    <Fact>
     Public Sub PaymentWhosePartnerCountryIsUnknownIsAnsweredWithTheLoadersMessage()
         Const name As String = "VBK24020001_3333_0003_1_1_3333_0003.xml"
         Load("MnuZagrFormatCB", Folder(name, name))
@@ -300,6 +315,15 @@ Public Class VelvatixExchangeTests
         Dim protocol As String = LatestProtocol("*_Load_PS_xml_CB_RF.txt")
         Assert.Contains("Обработка файла PS33330003XEI111106350001.xml", protocol)
         Assert.Contains(vbTab & "Ошибка! Невозможно определить тип ПС из имени XML-файла ПС.", protocol)
+        Assert.Contains("с ошибками - " & vbTab & vbTab & "1", protocol)
+    End Sub
+
+    <Fact>
+    Public Sub PsFileWhoseNameIsTooShortIsReportedAndTheLoadGoesOn()
+        Load("MnuOb_Load", Folder("PS333300031EI111106350001.xml", "PS1.xml"))
+        Dim protocol As String = LatestProtocol("*_Load_PS_xml_CB_RF.txt")
+        Assert.Contains(vbTab & "Ошибка! Неверный формат имени XML-файла ПС.", protocol)
+        Assert.DoesNotContain("Загрузка информации прервана", protocol)
         Assert.Contains("с ошибками - " & vbTab & vbTab & "1", protocol)
     End Sub
 End Class

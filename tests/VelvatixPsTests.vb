@@ -565,6 +565,14 @@ Public Class VelvatixPsTests
     End Sub
 
     <Fact>
+    Public Sub CardSaysWhyItRefusesASumThatIsNotANumber()
+        Dim texts As List(Of String) = SaveNewCard(NewContract("1", 15D), Number(Date.Today),
+            Sub(f) Find(Of TextBox)(f, "tbR3_G7").Text = "1,5,0")
+        Assert.Contains("Некорректное значение суммы.", texts)
+        Assert.DoesNotContain(texts, Function(t) t.StartsWith("Паспорт сделки добавлен"))
+    End Sub
+
+    <Fact>
     Public Sub CardRefusesAPsWithoutItsBank()
         Dim texts As List(Of String) = SaveNewCard(NewContract("1", 12D), Number(Date.Today),
             Sub(f) Find(Of ComboBox)(f, "cmbBanks").SelectedIndex = -1)
