@@ -28,6 +28,7 @@ Public Class FrmOKSMTD
     ''' becomes an empty string.
     ''' </summary>
     Private Sub FillFields()
+        If FrmOKSMT.FGrid.CurrentRowIndex < 0 Then Exit Sub
         Me.txtKOD.Text = CStr(IIf(IsDBNull(FrmOKSMT.FGrid.Item(FrmOKSMT.FGrid.CurrentRowIndex, 0)), "", FrmOKSMT.FGrid.Item(FrmOKSMT.FGrid.CurrentRowIndex, 0)))
         Me.txtNAMES.Text = CStr(IIf(IsDBNull(FrmOKSMT.FGrid.Item(FrmOKSMT.FGrid.CurrentRowIndex, 1)), "", FrmOKSMT.FGrid.Item(FrmOKSMT.FGrid.CurrentRowIndex, 1)))
         Me.txtNAMES_FULL.Text = CStr(IIf(IsDBNull(FrmOKSMT.FGrid.Item(FrmOKSMT.FGrid.CurrentRowIndex, 2)), "", FrmOKSMT.FGrid.Item(FrmOKSMT.FGrid.CurrentRowIndex, 2)))
