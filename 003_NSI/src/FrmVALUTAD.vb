@@ -45,6 +45,7 @@ Partial Public Class FrmVALUTAD
     Private Sub FillFields()
         ' Grid columns are 0 code, 1 date, 2 quantity, 3 rate. A DBNull cell becomes an empty
         ' field.
+        If FrmVALUTA.FGrid.CurrentRowIndex < 0 Then Exit Sub
         cmbKOD.Text = IIf(IsDBNull(FrmVALUTA.FGrid(FrmVALUTA.FGrid.CurrentRowIndex, 0)), "", FrmVALUTA.FGrid(FrmVALUTA.FGrid.CurrentRowIndex, 0))
         ' The date is shown as dd.MM.yyyy, the form FindKod and the SQL date helper receive.
         txtDATEK.Text = IIf(IsDBNull(FrmVALUTA.FGrid(FrmVALUTA.FGrid.CurrentRowIndex, 1)), "", Format(CDate(FrmVALUTA.FGrid(FrmVALUTA.FGrid.CurrentRowIndex, 1)), "dd.MM.yyyy"))
