@@ -34,6 +34,7 @@ Partial Public Class FrmVALWD
     ''' A DBNull cell becomes an empty box.
     ''' </summary>
     Private Sub FillFields()
+        If FrmVALW.FGrid.CurrentRowIndex < 0 Then Exit Sub
         txtKOD.Text = IIf(IsDBNull(FrmVALW.FGrid.Item(FrmVALW.FGrid.CurrentRowIndex, 0)), "", FrmVALW.FGrid.Item(FrmVALW.FGrid.CurrentRowIndex, 0))
         txtNAMEV.Text = IIf(IsDBNull(FrmVALW.FGrid.Item(FrmVALW.FGrid.CurrentRowIndex, 1)), "", FrmVALW.FGrid.Item(FrmVALW.FGrid.CurrentRowIndex, 1))
         txtKOD_LAT.Text = IIf(IsDBNull(FrmVALW.FGrid.Item(FrmVALW.FGrid.CurrentRowIndex, 2)), "", FrmVALW.FGrid.Item(FrmVALW.FGrid.CurrentRowIndex, 2))
