@@ -184,6 +184,7 @@ Public Class FrmVALUTA
         VALUTAAdd = False
         Dim FrmVALUTADRef As New FrmVALUTAD
         FrmVALUTADRef.ShowDialog()
+        FrmVALUTADRef.Dispose()
     End Sub
     ''' <summary>
     ''' Also turns off LoadKurs, which Activated enabled, so another window does not inherit it.
