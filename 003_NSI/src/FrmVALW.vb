@@ -204,6 +204,7 @@ Public Class FrmVALW
 
         Dim fValw As New FrmVALWD
         fValw.ShowDialog()
+        fValw.Dispose()
 
     End Sub
 
