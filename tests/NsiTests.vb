@@ -425,6 +425,49 @@ Public Class NsiTests
         Hide(Main)
     End Sub
 
+    ' The manual proxy with its port left empty: the save is refused with a message instead of failing.
+    <Fact>
+    Public Sub ProxySettings_EmptyPort_IsRefused()
+        Start()
+        Using f As New FrmProxyTuner
+            f.Show()
+            f.rbTunerProxy.Checked = True
+            f.txtPort.Text = ""
+            Using answer As New DialogAnswer(DialogResult.OK)
+                f.btnSave.PerformClick()
+                Assert.Equal("Неверно указан порт прокси-сервера.", answer.Texts(0))
+            End Using
+        End Using
+        Hide(Main)
+    End Sub
+
+    ' A first start whose SELNEZO.INI lacks the temporary login: the database name corrected in the connection
+    ' dialog is the one taken, not the one the file held before.
+    <Fact>
+    Public Sub ConnectionDialog_CorrectedDatabaseName_IsTaken()
+        Start()
+        Dim server As String = gSQLServerName, tmpId As String = gSQLUserTmp_ID, tmpPw As String = gSQLUserTmp_PW
+        gCCFEAINIFileName = IO.Path.Combine(IO.Path.GetTempPath(), "NsiTests.INI")
+        IO.File.WriteAllText(gCCFEAINIFileName, "[CONNECTION]" & vbCrLf & "SQLServerName=" & server & vbCrLf & "DataBaseName=VK_OLD" & vbCrLf)
+        gDataBaseName = ""
+        Dim fill As Action(Of Form) = Sub(dialog)
+                                          Dim c As NSI.FrmConnection = CType(dialog, NSI.FrmConnection)
+                                          c.tbDataBaseName.Text = "VK"
+                                          c.tbUserTmp_ID.Text = tmpId
+                                          c.tbUserTmp_PW.Text = tmpPw
+                                          Later(c, Sub()
+                                                       c.btnSave.PerformClick()
+                                                       c.btnExit.PerformClick()
+                                                   End Sub)
+                                      End Sub
+        Using answer As New DialogAnswer(DialogResult.Yes, fill, DialogResult.OK)
+            Assert.Equal(0, ReadCCFEAINI())
+            Assert.Equal("Параметры для соединения с базой данных сохранены.", answer.Texts(2))
+        End Using
+        Assert.Equal("VK", gDataBaseName)
+        Hide(Main)
+    End Sub
+
     <Fact>
     Public Sub DateInput_IsCompletedAsTheFormsShowIt()
         Dim box As New TextBox With {.Text = "150124"}

@@ -285,6 +285,44 @@ Public Class TunerTests
         End Using
     End Sub
 
+    ' A folder chosen before, then the browse dialog cancelled: the field keeps what it held.
+    <Fact>
+    Public Sub WorkingFolders_BrowseCancelled_KeepsTheField()
+        LogIn()
+        Using f As FrmTuner = OpenTuner(2)
+            f.FolderBrowserDialog1.SelectedPath = Path.GetTempPath()
+            f.tbPathProtokol.Text = Folder
+            Using New DialogAnswer(DialogResult.Cancel)
+                f.btnFindPathProtokol.PerformClick()
+            End Using
+            Assert.Equal(Folder, f.tbPathProtokol.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FrmConnection_CorrectedDatabaseName_IsTaken()
+        LogIn()
+        Dim server As String = gSQLServerName, tmpId As String = gSQLUserTmp_ID, tmpPw As String = gSQLUserTmp_PW
+        WriteIni("OLD.INI", "[CONNECTION]", "SQLServerName=" & server, "DataBaseName=VK_OLD")
+        gCCFEAINIFileName = WinPath("OLD.INI")
+        gDataBaseName = ""
+        Dim fill As Action(Of Form) =
+            Sub(dialog)
+                Dim c As TUNER.FrmConnection = CType(dialog, TUNER.FrmConnection)
+                c.tbDataBaseName.Text = "VK"
+                c.tbUserTmp_ID.Text = tmpId
+                c.tbUserTmp_PW.Text = tmpPw
+                c.BeginInvoke(Sub()
+                                  c.btnSave.PerformClick()
+                                  c.btnExit.PerformClick()
+                              End Sub)
+            End Sub
+        Using answer As New DialogAnswer(DialogResult.Yes, fill, DialogResult.OK)
+            Assert.Equal(0, ReadCCFEAINI())
+        End Using
+        Assert.Equal("VK", gDataBaseName)
+    End Sub
+
     <Fact>
     Public Sub FrmConnection_FillsWhatTheIniLacks()
         LogIn()
