@@ -291,7 +291,7 @@ Partial Public Class FrmPS_Credit_138I
 
         '' Проверка дат (дата (в погашение основного долга).)
         If tbD_PRED.Text.Trim.Length > 0 Then
-            If Common.FormatDateForEqual(tbD_VOZV.Text.Trim) < Common.FormatDateForEqual(tbD_PRED.Text.Trim) Then
+            If tbD_VOZV.Text.Trim.Length > 0 AndAlso Common.FormatDateForEqual(tbD_VOZV.Text.Trim) < Common.FormatDateForEqual(tbD_PRED.Text.Trim) Then
                 Beep()
                 MsgBox("Дата (в погашение основного долга) должна быть не меньше Даты представления документов для оформления ПС (" + tbD_PRED.Text.Trim + ").", 48, Me.Text)
                 TabPS_Credit.SelectedTab = TabGRAF_VOZVRAT
@@ -299,7 +299,7 @@ Partial Public Class FrmPS_Credit_138I
                 Exit Function
             End If
         ElseIf tbD_PS.Text.Trim.Length > 0 Then
-            If Common.FormatDateForEqual(tbD_VOZV.Text.Trim) < Common.FormatDateForEqual(tbD_PS.Text.Trim) Then
+            If tbD_VOZV.Text.Trim.Length > 0 AndAlso Common.FormatDateForEqual(tbD_VOZV.Text.Trim) < Common.FormatDateForEqual(tbD_PS.Text.Trim) Then
                 Beep()
                 MsgBox("Дата (в погашение основного долга) должна быть не меньше Даты подписания ПС.", 48, Me.Text)       'Дата должна быть не меньше Даты подписания ПС.
                 TabPS_Credit.SelectedTab = TabGRAF_VOZVRAT
@@ -311,7 +311,7 @@ Partial Public Class FrmPS_Credit_138I
 
         '' Проверка дат (дата  (в счёт процентных платежей).)
         If tbD_PRED.Text.Trim.Length > 0 Then
-            If Common.FormatDateForEqual(tbD_PROC.Text.Trim) < Common.FormatDateForEqual(tbD_PRED.Text.Trim) Then
+            If tbD_PROC.Text.Trim.Length > 0 AndAlso Common.FormatDateForEqual(tbD_PROC.Text.Trim) < Common.FormatDateForEqual(tbD_PRED.Text.Trim) Then
                 Beep()
                 MsgBox("Дата (в счёт процентных платежей) должна быть не меньше Даты представления документов для оформления ПС (" + tbD_PRED.Text.Trim + ").", 48, Me.Text)    'Дата (в счёт процентных платежей) должна быть не меньше Даты представления документов для оформления ПС 
                 TabPS_Credit.SelectedTab = TabGRAF_VOZVRAT
@@ -319,7 +319,7 @@ Partial Public Class FrmPS_Credit_138I
                 Exit Function
             End If
         ElseIf tbD_PS.Text.Trim.Length > 0 Then
-            If Common.FormatDateForEqual(tbD_PROC.Text.Trim) < Common.FormatDateForEqual(tbD_PS.Text.Trim) Then
+            If tbD_PROC.Text.Trim.Length > 0 AndAlso Common.FormatDateForEqual(tbD_PROC.Text.Trim) < Common.FormatDateForEqual(tbD_PS.Text.Trim) Then
                 Beep()
                 MsgBox("Дата (в счёт процентных платежей) должна быть не меньше Даты подписания ПС.", 48, Me.Text)     'Дата (в счёт процентных платежей) должна быть не меньше Даты подписания ПС.
                 TabPS_Credit.SelectedTab = TabGRAF_VOZVRAT
