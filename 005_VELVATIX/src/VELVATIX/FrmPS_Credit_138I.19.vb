@@ -188,6 +188,7 @@ Partial Public Class FrmPS_Credit_138I
             If Common.FormatDateForEqual(Me.tbD_KONTR.Text.Trim) > Common.FormatDateForEqual(Format(Date.Now, "dd.MM.yyyy")) Then
                 Beep()
                 MsgBox("Дата Контракта должна быть не больше текущей даты.", 48 + 0, Me.Text)
+                Me.TabPS_Credit.SelectedTab = Me.TabContractRekvizit
                 Me.tbD_KONTR.Focus()
                 Exit Function
             End If
