@@ -17,14 +17,15 @@ Partial Public Class FrmPS_Credit_138I
         FGridSPR_CONFIRM = gridSPR_CONFIRM
         tsGridSPR_CONFIRM = Nothing
 
-        ' Nothing else can load without a chosen resident. Close, Dispose and Exit Sub together
+        ' Nothing else can load without a chosen resident. Close and Exit Sub together
         ' keep the rest of Load from running on a closed form.
         If VELVATIX.REFRESH.GetCurRESIDENT_ID() <= 0 Then
             Common.MsgError("Не выбран Участник ВЭД.", Me.Text)
-            Me.Close() : Me.Dispose()
+            Me.Close()
             Exit Sub
         End If
 
+        Try
         FGridZadol = gridZADOL
         FBtnAddZadol = btnAddZadol
         FBtnEditZadol = btnEditZadol
@@ -166,6 +167,7 @@ Partial Public Class FrmPS_Credit_138I
             Me.cmbKodContract.Focus()
         End If
 
+        Finally
         ' This comes after both mode branches, so for auditors it overrides any enabling done
         ' above.
         If [GLOBAL].gUserRole = "AUDIT" Then
@@ -186,6 +188,7 @@ Partial Public Class FrmPS_Credit_138I
             Me.btnDelZadol.Enabled = False
 
         End If
+        End Try
 
     End Sub
 
