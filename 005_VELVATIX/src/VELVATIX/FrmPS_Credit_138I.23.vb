@@ -48,7 +48,7 @@ Partial Public Class FrmPS_Credit_138I
             ts.AllowSorting = True
 
             ts.ReadOnly = True
-            ts.ColumnHeadersVisible = False
+            ts.ColumnHeadersVisible = True
             ts.MappingName = "U_PS_IZMEN_ZADOL"
 
             ' заголовок строки DataGridTableStyle - иначе при ReadOnly=True не будет стрелки текущей записи
