@@ -277,12 +277,14 @@ Partial Public Class FrmPS_Credit
     End Sub
 
     ''' <summary>
-    ''' On leaving, typed text is snapped to the exact list entry. Validated then reports a code
-    ''' that is not in the list.
+    ''' On leaving, typed text is snapped to the exact list entry; unknown text is kept. Validated
+    ''' then reports a code that is not in the list.
     ''' </summary>
     Private Sub cmbVID_USLUG_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbVID_USLUG.LostFocus
         If Len(cmbVID_USLUG.Text.Trim) <> 0 Then
-            cmbVID_USLUG.SelectedIndex = cmbVID_USLUG.FindStringExact(cmbVID_USLUG.Text.Trim)
+            If cmbVID_USLUG.FindStringExact(cmbVID_USLUG.Text.Trim) >= 0 Then
+                cmbVID_USLUG.SelectedIndex = cmbVID_USLUG.FindStringExact(cmbVID_USLUG.Text.Trim)
+            End If
         End If
     End Sub
     Private Sub cmbVID_USLUG_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbVID_USLUG.Validated
