@@ -222,7 +222,11 @@ Partial Public Class FrmPS_Credit
 
                 ' FindStringExact returns -1 when VALK is not in the list, which leaves the
                 ' currency combo with no selection.
-                cmbVALK4.SelectedIndex = cmbVALK4.FindStringExact(gridRAZRESH.Item(gridRAZRESH.CurrentRowIndex, GetColNumberByName(tsgridRAZRESH, tsgridRAZRESHColumnsCount, "VALK")))
+                If IsDBNull(gridRAZRESH.Item(gridRAZRESH.CurrentRowIndex, GetColNumberByName(tsgridRAZRESH, tsgridRAZRESHColumnsCount, "VALK"))) Then
+                    cmbVALK4.SelectedIndex = -1
+                Else
+                    cmbVALK4.SelectedIndex = cmbVALK4.FindStringExact(gridRAZRESH.Item(gridRAZRESH.CurrentRowIndex, GetColNumberByName(tsgridRAZRESH, tsgridRAZRESHColumnsCount, "VALK")))
+                End If
 
             End If
 
