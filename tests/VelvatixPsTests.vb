@@ -547,6 +547,77 @@ Public Class VelvatixPsTests
         Assert.Equal(600D, CDec(lenders("SUMP")))
     End Sub
 
+    ' Issue 44: a repayment row of the credit card (117-И) with only its interest date and sum is added; the empty
+    ' principal date is not compared with the PS signing date.
+    <Fact>
+    Public Sub CreditPsCardAddsAnInterestOnlyRepayment()
+        Dim psId As Integer = NewPs("5", "0", New Date(2011, 3, 15), 910D)
+        Dim texts As List(Of String)
+        Using answer As PsUser = User(
+            Function(f)
+                If Not TypeOf f Is VELVATIX.FrmPS_Credit Then Return False
+                Later(f, Sub()
+                             Dim dProc As TextBox = Find(Of TextBox)(f, "tbD_PROC")
+                             ShowTab(dProc)
+                             dProc.Text = "15.04.2011"
+                             Find(Of TextBox)(f, "tbSUM_PROC").Text = "50"
+                             Dim valk As ComboBox = Find(Of ComboBox)(f, "cmbVALK64")
+                             valk.SelectedIndex = valk.FindStringExact("840")
+                             Press(Find(Of Button)(f, "btnAdd64"))
+                             f.Close()
+                         End Sub)
+                Return True
+            End Function)
+            ShowList(psId)
+            VELVATIX.FrmMain.ButtonEditClick()
+            texts = answer.Texts
+        End Using
+        Assert.DoesNotContain(texts, Function(t) t.StartsWith("Дата (в погашение основного долга)"))
+        Assert.Contains("        Возврат добавлен.", texts)
+        Dim row As DataRow = Exec("EXECUTE U_GRAF_VOZVR_SELECT @RESIDENT_ID = 1, @PS_ID = @p0", psId).Rows.Cast(Of DataRow)().Single()
+        Assert.True(IsDBNull(row("D_VOZV")))
+        Assert.Equal(50D, CDec(row("SUM_PROC")))
+    End Sub
+
+    ' Issue 44: a credit PS with no payments, certificates or bank documents yet moves to another bank in its card.
+    <Fact>
+    Public Sub CreditPsWithoutDocumentsMovesToAnotherBankInItsCard()
+        Dim psId As Integer = NewPs("5", "1", Date.Today, 920D)
+        Dim regn As String
+        Dim t As DataTable
+        Do
+            regn = Rnd.Next(1000, 9999).ToString & "/0000"
+            t = Exec("EXECUTE U_BANKS_INSERT @OGRNB = NULL, @REGNB = @p0, @NAMEB = @p1, @NAMEB_S = @p1, @NAMEB_F = @p1, " &
+                     "@OKPOB = NULL, @BIK = NULL, @OKATO = NULL, @ADRES = NULL, @POST_ADRES = NULL, @BANK_ID = 0, @RC = 0",
+                     regn, "Второй банк ПС " & regn)
+        Loop While CInt(t.Rows(0)("RC")) = 30
+        Dim otherBank As Integer = CInt(t.Rows(0)("BANK_ID"))
+        Dim choosable As Boolean
+        Dim texts As List(Of String)
+        Using answer As PsUser = User(
+            Function(f)
+                If Not TypeOf f Is VELVATIX.FrmPS_Credit_138I Then Return False
+                Later(f, Sub()
+                             Dim banks As ComboBox = Find(Of ComboBox)(f, "cmbBanks")
+                             ShowTab(banks)
+                             choosable = banks.Enabled
+                             If choosable Then
+                                 banks.SelectedIndex = banks.FindStringExact("Второй банк ПС " & regn)
+                                 Press(Find(Of Button)(f, "btnSave"))
+                             End If
+                             f.Close()
+                         End Sub)
+                Return True
+            End Function)
+            ShowList(psId)
+            VELVATIX.FrmMain.ButtonEditClick()
+            texts = answer.Texts
+        End Using
+        Assert.True(choosable)
+        Assert.Contains("Паспорт сделки изменён.", texts)
+        Assert.Equal(otherBank, CInt(PsRow(psId)("BANK_ID")))
+    End Sub
+
     ' ----------------------------------------------------------------------------------------------- card checks
     <Fact>
     Public Sub CardRefusesAPsNumberInTheWrongFormat()
