@@ -15,10 +15,10 @@ Partial Public Class FrmPS_Contract
         If RESIDENT_ID_Saved <= 0 Then
             Common.MsgError("Не выбран Участник ВЭД.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
 
+        Try
         ' These shared fields point at this instance's controls so that other code can reach them
         ' without a form reference. Each Load overwrites them, so they always refer to the most
         ' recently loaded form.
@@ -49,7 +49,7 @@ Partial Public Class FrmPS_Contract
         'Заполним combobox "Вид контракта" из таблицы ВИДЫ КОНТРАКТА
         cmbKodContract.Items.Clear()
         ' A result of 0 means the list was filled. Any other result ends Load here, so the later
-        ' lists, the add or correction setup and the auditor lock all stay undone.
+        ' lists and the add or correction setup stay undone; the auditor lock below still runs.
         Result = VK.Vid_KontrRead(cmbKodContract, 1)
         Select Case Result
             Case 0
@@ -168,16 +168,18 @@ Partial Public Class FrmPS_Contract
 
         End If
 
+        Finally
         'для аудиторов пункты меню добавлено, редактировать и удалять контракты запретим, так как информация нигде не сохранится
         If gUserRole = "AUDIT" Then
             ' This block runs last so that it overrides whatever the add or correction branch
-            ' enabled. It is skipped when Load exits early above.
+            ' enabled. It runs also when Load exits early above.
             btnSave.Enabled = False
             btnAdd.Enabled = False
             btnEdit.Enabled = False
             btnDel.Enabled = False
             BtnClrD_UnLoad.Enabled = False
         End If
+        End Try
 
     End Sub
 
