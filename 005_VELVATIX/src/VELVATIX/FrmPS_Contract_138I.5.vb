@@ -51,10 +51,10 @@ Partial Public Class FrmPS_Contract_138I
         If RESIDENT_ID_Saved <= 0 Then
             MsgError("Не выбран Участник ВЭД.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
 
+        Try
         ' KodContract is Shared and refers to this form's text box until another instance loads.
         KodContract = tbKodContract
 
@@ -63,7 +63,7 @@ Partial Public Class FrmPS_Contract_138I
         'Наполняем combobox-cmbKodContract значениями (только 1ая часть разбиения по "/")
         cmbKodContract.Items.Clear()
         Err = Vid_KontrRead(cmbKodContract, 1)
-        ' An error here ends Load before the mode and role settings below are applied.
+        ' An error here ends Load before the mode settings below are applied.
         If Err <> 0 Then Exit Sub
         ' Setting index 0 needs at least one item in the list, or it throws.
         cmbKodContract.SelectedIndex = 0    'По договорам заключение договоров с контрактами не проводится.
@@ -75,7 +75,7 @@ Partial Public Class FrmPS_Contract_138I
 
         cmbKVALK.Items.Clear()
         Err = VALWRead(cmbKVALK)
-        ' An error here also ends Load before the mode and role settings are applied.
+        ' An error here also ends Load before the mode settings are applied.
         If Err <> 0 Then Exit Sub
         cmbKVALK.SelectedIndex = -1
 
@@ -145,6 +145,7 @@ Partial Public Class FrmPS_Contract_138I
 
         End If
 
+        Finally
         '-20.10.2010 Если пользователь с ролью АУДИТ то запрещаем добавлять/редактировать ПС (и коммерческую информацию).
         If gUserRole = "AUDIT" Then
             btnSave.Enabled = False
@@ -153,6 +154,7 @@ Partial Public Class FrmPS_Contract_138I
             btnDel.Enabled = False
             BtnClrD_UnLoad.Enabled = False
         End If
+        End Try
 
     End Sub
 
