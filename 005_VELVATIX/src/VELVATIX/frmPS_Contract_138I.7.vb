@@ -36,7 +36,6 @@ Partial Public Class FrmPS_Contract_138I
             If ds.Tables(0).Rows.Count <= 0 Then
                 Common.MsgError("Договор не найден.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             End If
 
@@ -164,7 +163,7 @@ Partial Public Class FrmPS_Contract_138I
             tsgridPS_MOD.AllowSorting = True
             tsgridPS_MOD.ReadOnly = True
 
-            tsgridPS_MOD.ColumnHeadersVisible = False
+            tsgridPS_MOD.ColumnHeadersVisible = True
             ' This must equal the DataMember set above, or the grid ignores this style.
             tsgridPS_MOD.MappingName = "U_PS_MOD"
             tsgridPS_MOD.RowHeadersVisible = True
