@@ -4,6 +4,8 @@
 ' subreports opened, a data source) and writes that down as a text listing, which the viewer
 ' shows, ExportToDisk writes to the file asked for and PrintToPrinter writes into the temp folder.
 ' Sections, report objects and fields looked up by index or name are made when first asked for.
+' Close releases what the report keeps (data source, tables, subreports); a closed report can no
+' longer be listed, so viewing, printing or exporting it fails as with the engine's closed job.
 Imports System.IO
 Imports System.Reflection
 Imports System.Text
@@ -24,6 +26,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
         Private mDataSource As Object
         Private ReadOnly mSubreports As New List(Of ReportDocument)
         Private Shared mPrintCount As Integer
+        Private mClosed As Boolean
 
         Public Property RecordSelectionFormula As String = ""
 
@@ -101,6 +104,17 @@ Namespace CrystalDecisions.CrystalReports.Engine
                 Listing(RecordSelectionFormula), Encoding.UTF8)
         End Sub
 
+        ''' <summary>Releases the data source, tables and subreports; the report cannot be used after.</summary>
+        Public Sub Close()
+            mClosed = True
+            mDataSource = Nothing
+            mDatabase = New Database
+            For Each s As ReportDocument In mSubreports
+                s.Close()
+            Next
+            mSubreports.Clear()
+        End Sub
+
         Friend Function OpenSubreport(ByVal name As String) As ReportDocument
             For Each s As ReportDocument In mSubreports
                 If s.mName = name Then Return s
@@ -153,6 +167,7 @@ Namespace CrystalDecisions.CrystalReports.Engine
 
         ''' <summary>The text that stands for the rendered report.</summary>
         Friend Function Listing(ByVal selectionFormula As String) As String
+            If mClosed Then Throw New InvalidOperationException("The report " & ListingName & " is closed.")
             Dim sb As New StringBuilder
             sb.Append("Report: " & ListingName & vbCrLf)
             If mLogon.ServerName.Length > 0 OrElse mLogon.DatabaseName.Length > 0 Then
