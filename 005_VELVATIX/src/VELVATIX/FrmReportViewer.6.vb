@@ -209,6 +209,7 @@ Partial Public Class FrmReportViewer
                 Case 1
                     ' One copy, collated, pages 1 to 9999. Pages beyond 9999 are not printed.
                     myReport.PrintToPrinter(1, True, 1, 9999)
+                    myReport.Close()
 
             End Select
 
@@ -348,6 +349,7 @@ Partial Public Class FrmReportViewer
             ' Runs after preview, print, or an unrecognised print type. It is skipped only when an
             ' exception occurs.
             WaitFiveSeconds()
+            If pTypePrint = 1 Then myReport.Close()
 
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -423,6 +425,7 @@ Partial Public Class FrmReportViewer
                     ' itself.
                     myReport.RecordSelectionFormula = pSelectionFormula
                     myReport.PrintToPrinter(1, True, 1, 9999)
+                    myReport.Close()
 
             End Select
 
