@@ -89,6 +89,7 @@ Partial Public Class FrmReportViewer
                     ' One collated copy, pages 1 to 9999, which in practice means the whole
                     ' report.
                     sr.PrintToPrinter(1, True, 1, 9999)
+                    sr.Close()
             End Select
         Catch exc As Exception
             ' Errors are shown as full exception text and not rethrown, so the caller cannot tell
@@ -185,6 +186,7 @@ Partial Public Class FrmReportViewer
                     Viewer.ReportSource = sr
                 Case 1
                     sr.PrintToPrinter(1, True, 1, 9999)
+                    sr.Close()
             End Select
         Catch exc As Exception
             MsgBox(exc.ToString)
@@ -277,6 +279,7 @@ Partial Public Class FrmReportViewer
                     Viewer.ReportSource = sr
                 Case 1
                     sr.PrintToPrinter(1, True, 1, 9999)
+                    sr.Close()
             End Select
         Catch exc As Exception
             MsgBox(exc.ToString)
@@ -324,6 +327,7 @@ Partial Public Class FrmReportViewer
                     ' applies.
                     cr.RecordSelectionFormula = strSelectionFormula
                     cr.PrintToPrinter(1, True, 1, 9999)
+                    cr.Close()
             End Select
         Catch err As Exception
             ' Errors are shown as full exception text and not rethrown, so the caller cannot tell
@@ -384,6 +388,7 @@ Partial Public Class FrmReportViewer
                 Case 1
                     sr.RecordSelectionFormula = pSelectionFormula
                     sr.PrintToPrinter(1, True, 1, 9999)
+                    sr.Close()
             End Select
         Catch exc As Exception
             MsgBox(exc.ToString)
