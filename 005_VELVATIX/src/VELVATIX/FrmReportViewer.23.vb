@@ -96,6 +96,7 @@ Partial Public Class FrmReportViewer
                     Viewer.ReportSource = CryRpt
                 Case Is = 1
                     CryRpt.PrintToPrinter(1, True, 1, 9999)
+                    CryRpt.Close()
             End Select
         Catch ex As Exception
             MsgBox(ex.ToString())
