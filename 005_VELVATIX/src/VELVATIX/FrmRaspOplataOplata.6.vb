@@ -390,10 +390,11 @@ Partial Public Class FrmRaspOplataOplata
         LbCountHandNotRasp.Text = IIf(GridsNotRaspRowCount = 0, "0", (GridHandNotRasp.CurrentCell.RowNumber + 1).ToString()) _
                      & " / " & GridsNotRaspRowCount.ToString()
 
+        If GridHandNotRasp.CurrentRowIndex < 0 OrElse Not IsNumeric(TxtRasp_SUMK_Ostatok.Text.Trim) Then Exit Sub
+
 
         ' This applies the same rule as the initial load: the amount is the smaller of the row's
-        ' SUM_OST and the remaining balance. There is no Try here, so an empty or non-numeric
-        ' balance text throws out of the event handler.
+        ' SUM_OST and the remaining balance.
         If CDbl(GridHandNotRasp(GridHandNotRasp.CurrentRowIndex, _
                            GetColNumberByName(tsHandNR, tsHandNRColumnsCount, "SUM_OST"))) _
            <= _
@@ -419,8 +420,9 @@ Partial Public Class FrmRaspOplataOplata
             ' is above zero. With a zero or negative balance they keep whatever state they already
             ' had.
             If CDbl(TxtRasp_SUMK_Ostatok.Text.Trim()) > 0.0 Then
-                btnHandRasp.Enabled = True
-                TxtSumRasp.Enabled = True
+                btnHandRasp.Enabled = blnRaspPossible
+                TxtSumRasp.Enabled = blnRaspPossible
+                Call SetEnblBtnsForAudit()
             End If
         End If
 
