@@ -376,6 +376,8 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
                         IIf(GridsNotRaspRowCount = 0, "0", (GridHandNotRasp.CurrentCell.RowNumber + 1).ToString) _
                         & " / " & GridsNotRaspRowCount.ToString
 
+        If GridHandNotRasp.CurrentRowIndex < 0 OrElse Not IsNumeric(TxtRasp_SUMK_Ostatok.Text.Trim) Then Exit Sub
+
         ' set Ostatok
         If CDbl(GridHandNotRasp.Item(GridHandNotRasp.CurrentRowIndex, GetColNumberByName(tsHandNR, tsHandNRColumnsCount, "SUM_OST"))) <= CDbl(TxtRasp_SUMK_Ostatok.Text.Trim) Then
             TxtSumRasp.Text = GridHandNotRasp.Item(GridHandNotRasp.CurrentRowIndex, GetColNumberByName(tsHandNR, tsHandNRColumnsCount, "SUM_OST")).ToString
@@ -389,7 +391,8 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
         If GridHandNotRasp.Item(GridHandNotRasp.CurrentRowIndex, GetColNumberByName(tsHandNR, tsHandNRColumnsCount, "VALK")).ToString.Trim() <> TxtVALK.Text.Trim() Then
             btnHandRasp.Enabled = False : TxtSumRasp.Enabled = False
         ElseIf (CDbl(TxtRasp_SUMK_Ostatok.Text.Trim) > 0) Then
-            btnHandRasp.Enabled = True : TxtSumRasp.Enabled = True
+            btnHandRasp.Enabled = Not blnRaspNotAllowed : TxtSumRasp.Enabled = Not blnRaspNotAllowed
+            Call SetEnblBtnsForAudit()
         End If
 
     End Sub
