@@ -180,6 +180,7 @@ Partial Public Class FrmRaspOplataOplata
             End Select
 
         Catch ex As Exception
+            If pAUTO Then intCountPFinishedBAD = intCountPFinishedBAD + 1
             MsgError("Ошибка при выполнении хранимой процедуры U_OPLATA_OPLATA_RASPRED: " & Chr(13) & Chr(10) & ex.ToString, Me.Text)
         Finally
             ' The shared connection is closed whether the call succeeded or threw.
