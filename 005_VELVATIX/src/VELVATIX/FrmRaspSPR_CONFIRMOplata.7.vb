@@ -215,8 +215,9 @@ Partial Public Class FrmRaspSPR_CONFIRMOplata
             End Select
 
         Catch ех As Exception
-            ' An exception is neither counted nor stops the batch, so in batch mode a message
-            ' appears for each failing payment.
+            ' In batch mode an exception is counted as a failed payment; it does not stop the
+            ' batch, so a message appears for each failing payment.
+            If pAUTO Then intCountPFinishedBAD = intCountPFinishedBAD + 1
             Common.MsgError("Ошибка при выполнении хранимой процедуры U_OPLATA_SPR_CONFIRM_RASPRED: " & ChrW(13) & ChrW(10) & ех.ToString, Me.Text)
         Finally
             ' Runs on every path, including after an exception.
