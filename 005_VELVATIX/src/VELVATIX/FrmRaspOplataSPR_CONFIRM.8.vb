@@ -536,6 +536,7 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
                     MsgError("Необработанный код возврата процедуры U_OPLATA_SPR_CONFIRM_CANCEL_RASPRED: " + intRC.ToString, "Сообщение для программиста")
             End Select
         Catch ex As Exception
+            If pAUTO Then intCountPDFinishedBAD += 1
             MsgError("Ошибка при выполнении хранимой процедуры U_OPLATA_SPR_CONFIRM_CANCEL_RASPRED: " + vbNewLine + ex.ToString, Me.Text)
         Finally
             ' The connection is closed on every path, including errors and unknown codes.
