@@ -66,7 +66,7 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
 
             ' The code is taken from column RC of the first row of the first table. If the
             ' procedure returns no rows, no table or a non-numeric RC, this line throws, and the
-            ' Catch block reports it with the counters unchanged.
+            ' Catch block reports it; in auto mode it counts as a failed document.
             Dim rc As Integer = dsResultPD.Tables(0).Rows(0).Item("RC")
 
             ' In auto mode, payment-level codes (10, 11, 50) set blnStopAction and show a message.
@@ -280,6 +280,7 @@ Partial Public Class FrmRaspOplataSPR_CONFIRM
             End Select
 
         Catch ex As Exception
+            If pAUTO Then intCountPDFinishedBAD += 1
 
             ' ex.ToString includes the exception type and stack trace, not just the message.
             MsgError( _
