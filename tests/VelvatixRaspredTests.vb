@@ -387,6 +387,26 @@ Public Class VelvatixRaspredTests
         Assert.Null(Distributed(OPL2, PD1))
     End Sub
 
+    <Fact>
+    Public Sub AuditorChoosingARowByHandGetsNoDistributeButton()
+        ' The auditor sees the three distribution forms but does not distribute: choosing a row in the currency of the
+        ' payment, the return or the document leaves the hand distribution button off.
+        SetGlobal("gUserRole", "AUDIT")
+        Dim enabled As New List(Of Boolean)
+        Dim look As Func(Of String, Integer, Action(Of Form)) = Function(column, id) Sub(f)
+                                                                                        GoRow(Find(Of DataGrid)(f, "GridHandNotRasp"), column, id)
+                                                                                        enabled.Add(Find(Of Button)(f, "btnHandRasp").Enabled)
+                                                                                    End Sub
+        InDialog(OpenPaymentOntoDocuments(OPL1), look("PD_ID", PD2), 0)
+        InDialog(OpenReturnOntoPayments(), look("OPL_ID", OPL2), 0)
+        InDialog(Sub()
+                     VELVATIX.FrmRaspSPR_CONFIRMOplata.RESIDENT_ID_Saved = 1
+                     VELVATIX.FrmRaspSPR_CONFIRMOplata.PD_ID_Saved = PD1
+                     Call New VELVATIX.FrmRaspSPR_CONFIRMOplata().ShowDialog()
+                 End Sub, look("OPL_ID", OPL2), 0)
+        Assert.Equal({False, False, False}, enabled)
+    End Sub
+
     ' Raises the drop-down's Popup as a click on ToolBar2's arrow does, and tells which items are enabled.
     Private Shared Function DropDown() As Dictionary(Of String, Boolean)
         Dim menu As ContextMenu = CType(main.GetType().GetProperty("CnttMnuRaspred", BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(main), ContextMenu)
