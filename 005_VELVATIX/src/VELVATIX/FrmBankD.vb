@@ -78,7 +78,6 @@ Public Class FrmBankD
             If ds.Tables(0).Rows.Count <= 0 Then
                 MsgError("Уполномоченный Банк не найден. Обновите список Уполномоченных Банков.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             End If
 
