@@ -79,7 +79,6 @@ Public Class FrmIn_PartnerD
             If ds.Tables(0).Rows.Count <= 0 Then        'Если ставим фокус на ячейку, и предварительно удаляют строку
                 MsgError("Иностранный контрагент не найден. Обновите список Иностранных контрагентов.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             Else
                 'Наименование предприятия
