@@ -25,7 +25,6 @@ Public Class FrmUpolnomRD
         If RESIDENT_ID_Saved <= 0 Then
             Common.MsgError("Не выбран Участник ВЭД.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
 
@@ -70,7 +69,6 @@ Public Class FrmUpolnomRD
             If objDS.Tables(0).Rows.Count <= 0 Then
                 Common.MsgError("Уполномоченное лицо Участника ВЭД не найдено. Обновите список Уполномоченных лиц Участника ВЭД.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             End If
 
