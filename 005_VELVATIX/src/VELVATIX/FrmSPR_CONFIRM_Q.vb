@@ -54,6 +54,7 @@ Public Class FrmSPR_CONFIRM_Q
             ' The call parameters must be set before this call, which blocks until the entry
             ' window closes.
             oFrm.ShowDialog()
+            oFrm.Dispose()
             Me.Close()
         Else                            ' Оформление Справки по 258-П
             Dim oFrm As New FrmSPR_CONFIRMD
@@ -66,6 +67,7 @@ Public Class FrmSPR_CONFIRM_Q
             FrmSPR_CONFIRMD.PS_ID_Saved = GetCurPS_ID_From_Cmb()
             FrmSPR_CONFIRMD.SPR_ID_Saved = 0
             oFrm.ShowDialog()
+            oFrm.Dispose()
             Me.Close()
         End If
 
@@ -94,6 +96,7 @@ Public Class FrmSPR_CONFIRM_Q
             FrmSPR_CONFIRMD_138I.PS_ID_Saved = GetCurPS_ID_From_Cmb()
             FrmSPR_CONFIRMD_138I.SPR_ID_Saved = GetCurSPR_CONFIRM_ID_From_Cmb()
             oFrm.ShowDialog()
+            oFrm.Dispose()
             Me.Close()
         ElseIf PRIZ_138_SPR_CONF = "0" Then
             Dim oFrm As New FrmSPR_CONFIRMD
@@ -106,6 +109,7 @@ Public Class FrmSPR_CONFIRM_Q
             FrmSPR_CONFIRMD.PS_ID_Saved = GetCurPS_ID_From_Cmb()
             FrmSPR_CONFIRMD.SPR_ID_Saved = GetCurSPR_CONFIRM_ID_From_Cmb()
             oFrm.ShowDialog()
+            oFrm.Dispose()
             Me.Close()
         ElseIf PRIZ_138_SPR_CONF = "" Then
             ' On an empty or unknown flag the dialog stays open and no entry window is shown.
