@@ -36,7 +36,6 @@ Partial Public Class FrmTRANSH
             Common.MsgError("Не определена форма вызова.", Me.Text)
             PRIZ_138 = ""
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
 
@@ -65,10 +64,13 @@ Partial Public Class FrmTRANSH
         ' Lists only the currencies of this deal, filling code and name lists in the same order so
         ' their indexes line up.
         ret_code = VK.DogovorVALKRead(RESIDENT_ID, PS_ID, 0, cmbVALK, cmbNameVALK)
-        ' Load_Grid below resets this selection and then takes the currency from the current row.
+        ' Load_Grid below resets this selection and then takes the currency from the current row;
+        ' with no tranche yet the first currency is selected again.
         If ret_code = 0 Then cmbVALK.SelectedIndex = 0
 
         Load_Grid(0)
+        If ret_code = 0 AndAlso gridTRANSH.DataSource IsNot Nothing AndAlso _
+           gridTRANSH.BindingContext(gridTRANSH.DataSource, gridTRANSH.DataMember).Count = 0 Then cmbVALK.SelectedIndex = 0
 
     End Sub
 
