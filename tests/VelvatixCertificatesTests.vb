@@ -235,6 +235,24 @@ Public Class VelvatixCertificatesTests
         Assert.Equal({"FrmOplataD", "10010", "4321.00", "840"}, shown.ToArray())
     End Sub
 
+    <Fact>
+    Public Sub CurrencyOperationDeletedMeanwhileOpensNoPayment()
+        UsePs()
+        Dim spr As Integer = NextSpr("SPR_VAL_OPR")
+        Dim vo As Integer = Seed138(spr, 1, Date.Today.AddDays(-1), PsId, DBNull.Value, 1234)
+        Dim list As Form = OpenList("MnuInfoPayment", "FFrmSPR_VAL_OPR")
+        PickCertificate(VELVATIX.FrmSPR_VAL_OPR.FCombobox, spr)
+        Assert.Equal(vo, CInt(Run("VELVATIX.REFRESH", "GetCurSPR_VAL_OPR_VO_ID")))
+        ' Another user deletes the operation after the list was read.
+        Query("DELETE FROM SPR_VAL_OPR WHERE RESIDENT_ID = 1 AND VO_ID = @p0", vo)
+        Using answer As New DialogAnswer(DialogResult.OK)
+            Menu(list, "MnuToOPLATA").PerformClick()
+            Application.DoEvents()
+            Assert.Contains("Валютная операция не найдена. Обновите список Справок о валютных операциях.", answer.Texts)
+        End Using
+        Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is VELVATIX.FrmOplataD)
+    End Sub
+
     ' ---- job 2: certificates and lines added (138-И and 117-И), edited, unload date cleared, deleted ----
 
     <Fact>

@@ -103,6 +103,21 @@ Public Class VelvatixRequisitesTests
         Assert.Equal(0, Query("EXECUTE U_BANKS_SELECT_BY_ID @BANK_ID = @p0", id).Rows.Count)
     End Sub
 
+    <Fact>
+    Public Sub EditOfABankDeletedMeanwhileSaysSoAndCloses()
+        OpenList("MnuBanks", "FFrmBanks")
+        Sql("INSERT INTO BANKS (BANK_ID, REGNB, NAMEB) VALUES (900, '9000/0000', 'Банк, удалённый другим пользователем')")
+        Run("VELVATIX.FrmBanks", "Load_Grid", 1)
+        SelectRow("FrmBanks", "REGNB", "9000/0000")
+        Sql("DELETE FROM BANKS WHERE BANK_ID = 900")
+        Using answer As New DialogAnswer(DialogResult.OK)
+            VELVATIX.FrmMain.ButtonEditClick()
+            Application.DoEvents()
+            Assert.Contains("Уполномоченный Банк не найден. Обновите список Уполномоченных Банков.", answer.Texts)
+        End Using
+        Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is VELVATIX.FrmBankD)
+    End Sub
+
     ' Makes the row whose column holds the value the current one, as a click on it does.
     Private Shared Sub SelectRow(form As String, columnName As String, value As Object)
         Dim g As DataGrid = Grid(form)
