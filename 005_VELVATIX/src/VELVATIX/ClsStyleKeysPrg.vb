@@ -46,9 +46,9 @@ Public Class ClsStyleKeysPrg
             ' default.
             If drv.Item(_valueDAYS_BEFORE_EXP) <= 30 Then
                 If CurrentRow <> rowNum Then
-                    foreBrush = New SolidBrush(Color.Green)
+                    foreBrush = Brushes.Green
                 Else
-                    foreBrush = New SolidBrush(Color.LightGreen)
+                    foreBrush = Brushes.LightGreen
                 End If
 
             End If
@@ -57,9 +57,9 @@ Public Class ClsStyleKeysPrg
             ' checks would leave expired keys green.
             If drv.Item(_valueDAYS_BEFORE_EXP) <= 0 Then
                 If CurrentRow <> rowNum Then
-                    foreBrush = New SolidBrush(Color.Red)
+                    foreBrush = Brushes.Red
                 Else
-                    foreBrush = New SolidBrush(Color.Tomato)
+                    foreBrush = Brushes.Tomato
                 End If
             End If
 
