@@ -251,6 +251,9 @@ Partial Public Class FrmSPR_CONFIRM_VBKD
                         Exit Function
                     End If
                 Catch ex As Exception
+                    Beep()
+                    MsgBox("Некорректное значение суммы подтверждающего документа.", 48, Me.Text)
+                    Me.tbSUMP.Focus()
                     Exit Function
                 End Try
             End If
@@ -324,6 +327,9 @@ Partial Public Class FrmSPR_CONFIRM_VBKD
                     Exit Function
                 End If
             Catch ex As Exception
+                Beep()
+                MsgBox("Некорректное значение суммы подтверждающего документа в валюте цены контракта.", 48, Me.Text)
+                Me.tbSUMK.Focus()
                 Exit Function
             End Try
         End If
@@ -346,6 +352,7 @@ Partial Public Class FrmSPR_CONFIRM_VBKD
 
         Try
             block1 = CInt(Me.tbREGNB1.Text)
+            If Not Me.tbREGNB1.Text Like "####" Then Throw New FormatException()
         Catch ex As Exception
             Beep()
             MsgBox("Регистрационный номер Банка должен состоять из четырех цифр.", 48, Me.Text)
@@ -356,6 +363,7 @@ Partial Public Class FrmSPR_CONFIRM_VBKD
 
         Try
             block2 = CInt(Me.tbREGNB2.Text)
+            If Not Me.tbREGNB2.Text Like "####" Then Throw New FormatException()
         Catch ex As Exception
             Beep()
             MsgBox("Порядковый номер Банка должен состоять из четырех цифр.", 48, Me.Text)
@@ -383,6 +391,7 @@ Partial Public Class FrmSPR_CONFIRM_VBKD
 
             Try
                 block_kor1 = CInt(Me.tbREGNB_KOR1.Text)
+                If Not Me.tbREGNB_KOR1.Text Like "####" Then Throw New FormatException()
             Catch ex As Exception
                 Beep()
                 MsgBox("Регистрационный номер Банка должен состоять из четырех цифр.", 48, Me.Text)
@@ -393,6 +402,7 @@ Partial Public Class FrmSPR_CONFIRM_VBKD
 
             Try
                 block_kor2 = CInt(Me.tbREGNB_KOR2.Text)
+                If Not Me.tbREGNB_KOR2.Text Like "####" Then Throw New FormatException()
             Catch ex As Exception
                 Beep()
                 MsgBox("Порядковый номер Банка должен состоять из четырех цифр.", 48, Me.Text)
