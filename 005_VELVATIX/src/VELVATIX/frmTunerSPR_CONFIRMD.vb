@@ -353,11 +353,11 @@ Public Class FrmTunerSPR_CONFIRMD
         Exit Sub
 ' Reached from any block. The success message is then not shown.
 err_:
-        ' The handler is switched off before reporting, so an error while showing the message
-        ' propagates rather than jumping back here.
-        On Error GoTo 0
+        ' The handler is switched off after reporting: any On Error statement clears Err, and the
+        ' message would lose the cause.
         Beep()
         MsgBox("Ошибка записи информации в файл " & vbNewLine & gCCFEASETFileName & vbNewLine & Err.Description, MsgBoxStyle.Exclamation, "Сообщение об ошибке")
+        On Error GoTo 0
 
     End Sub
 
