@@ -259,11 +259,11 @@ Partial Module VK
         On Error GoTo 0
         End
 Save_err:
-        ' The handler is switched off first, so an error inside the message box cannot jump back
-        ' here.
-        On Error GoTo 0
+        ' The handler is switched off after reporting: any On Error statement clears Err, and the
+        ' message would lose the cause.
         Beep()
         MsgBox("Ошибка записи информации в файл " & Chr(13) & Chr(10) & gCCFEASETFileName & Chr(13) & Chr(10) & Err.Description, MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation, "Сообщение об ошибке")
+        On Error GoTo 0
         End
     End Sub
 
