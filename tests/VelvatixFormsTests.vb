@@ -101,6 +101,25 @@ Public Class VelvatixFormsTests
         End Using
     End Sub
 
+    ' A bank of a foreign partner that another user has just deleted, opened for correction from the list: the card
+    ' says so and closes, and its ShowDialog returns.
+    <Fact>
+    Public Sub DeletedPartnerBankOpenedForCorrectionSaysSoAndCloses()
+        VELVATIX.FrmIn_Part_BanksD.Priz_ADD = False
+        VELVATIX.FrmIn_Part_BanksD.PARTNER_ID_Saved = 1
+        VELVATIX.FrmIn_Part_BanksD.ID_Saved = 987654
+        ' The message box is answered; the card is left to close itself.
+        Dim ok As Action(Of Form) = Sub(f) If Not TypeOf f Is VELVATIX.FrmIn_Part_BanksD Then f.DialogResult = DialogResult.OK
+        Dim card As New VELVATIX.FrmIn_Part_BanksD
+        Using answer As New DialogAnswer(ok, ok)
+            Dim took As Stopwatch = Stopwatch.StartNew()
+            card.ShowDialog()
+            Assert.Contains("Банк Иностранного контрагента не найден. Обновите список Банков Иностранного контрагента.", answer.Texts)
+            Assert.True(took.Elapsed.TotalSeconds < 20)
+        End Using
+        card.Dispose()
+    End Sub
+
     ' Issue 34: Mono scales a window of AutoScaleBaseSize as it loads. Each form with tab pages is shown (with no
     ' participant or record chosen most say so and close, scaled all the same); every control of each page lies inside
     ' its page.

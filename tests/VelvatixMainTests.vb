@@ -199,6 +199,31 @@ Public Class VelvatixMainTests
     End Sub
 
     <Fact>
+    Public Sub AccessTypeThatCannotBeReadLeavesTheWorkDisabled()
+        Dim f As VELVATIX.FrmMain = MainWindowBehindTheCheck()
+        ' A user whose access type withholds nothing keeps the work.
+        VELVATIX.FrmMain.AType = New VELVATIX.AccessType("USER1")
+        VELVATIX.FrmMain.AType.VK_Tuner_MainMenu()
+        Assert.True(Item(Of MenuItem)(f, "MnuDocuments").Enabled)
+        ' The server does not answer while the access type is read (no server listens on the port).
+        Dim own As Object = GetGlobal("gConString")
+        SetGlobal("gConString", New System.Data.SqlClient.SqlConnection("server=127.0.0.1,1; database=VK; uid=USER1; pwd=user1; Connect Timeout=5"))
+        Try
+            Using answer As New DialogAnswer(DialogResult.OK)
+                VELVATIX.FrmMain.AType = New VELVATIX.AccessType("AUDIT1")
+                Assert.StartsWith("Ошибка при выполнении хранимой процедуры ACCESS_TYPES_PARAMS_SELECT_BY_USER_ID", answer.Texts(0))
+            End Using
+        Finally
+            SetGlobal("gConString", own)
+        End Try
+        ' What the user may not do is unknown: the work is closed as when no participant is left.
+        VELVATIX.FrmMain.AType.VK_Tuner_MainMenu()
+        Assert.False(Item(Of MenuItem)(f, "MnuDocuments").Enabled)
+        Assert.False(Item(Of MenuItem)(f, "MnuRep").Enabled)
+        Assert.False(Item(Of ToolBar)(f, "ToolBar1").Enabled)
+    End Sub
+
+    <Fact>
     Public Sub PdButtonOpensThePdListAndTheFilterMenuOffersOnlyItsFilters()
         Dim f As VELVATIX.FrmMain = MainWindowBehindTheCheck()
         Using New DialogAnswer()
