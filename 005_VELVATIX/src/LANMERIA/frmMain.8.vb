@@ -655,7 +655,7 @@ Partial Public Class FrmMain
         FrmReportViewer.print_test(abc)
     End Sub
 
-    Private Sub DisableAll()
+    Friend Sub DisableAll()
         MnuRekvizits.Enabled = False
         MnuDocuments.Enabled = False
         MnuRep.Enabled = False
