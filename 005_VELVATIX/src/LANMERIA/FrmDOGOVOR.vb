@@ -395,6 +395,7 @@ Public Class FrmDOGOVOR
         Dim FrmTSGridsTuning As New FrmTSGridsTuning
 
         FrmTSGridsTuning.ShowDialog()
+        FrmTSGridsTuning.Dispose()
 
         ' The check marks are re-read from the flag after the dialog closes, so they match its
         ' value then.
