@@ -244,6 +244,7 @@ Public Class FrmOBESPECH
 
         Dim FrmTunGrid As New FrmTSGridsTuning
         FrmTunGrid.ShowDialog()
+        FrmTunGrid.Dispose()
 
         ' Sync the check marks with the flag after the dialog closes.
         Me.MnuTunGrid_User.Checked = gGridFrmOBESPECH_Flag_User
