@@ -387,6 +387,7 @@ Public Class FrmSPR_CONFIRM
         End If
         Dim frmDlgTSTuning As New FrmTSGridsTuning
         frmDlgTSTuning.ShowDialog()
+        frmDlgTSTuning.Dispose()
         ' The menu checks are taken from the flag again after the dialog closes.
         MnuTunGrid_User.Checked = gGridFrmSPR_CONFIRM_Flag_User
         MnuTunGrid_Default.Checked = Not gGridFrmSPR_CONFIRM_Flag_User
