@@ -199,6 +199,7 @@ Partial Class FrmBanks
         '
         Dim FrmTSGridsTuning1 As New FrmTSGridsTuning
         FrmTSGridsTuning1.ShowDialog()
+        FrmTSGridsTuning1.Dispose()
         ' The tuning dialog may change the layout flag, so the menu checks are taken from it
         ' afterwards.
         MnuTunGrid_User.Checked = TSGrids.gGridFrmBanks_Flag_User
