@@ -164,6 +164,7 @@ Public Class FrmIn_Part_Banks
         End If
         Dim FrmTSGridsTuning As New FrmTSGridsTuning
         FrmTSGridsTuning.ShowDialog()
+        FrmTSGridsTuning.Dispose()
         ' The dialog may change the flag, so the checks are re-read from it.
         MnuTunGrid_User.Checked = gGridFrmIn_Part_Banks_Flag_User
         MnuTunGrid_Default.Checked = Not gGridFrmIn_Part_Banks_Flag_User
