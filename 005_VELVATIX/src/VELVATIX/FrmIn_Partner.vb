@@ -179,6 +179,7 @@ Partial Public Class FrmIn_Partner
         End If
         Dim TSGridsTuning As New FrmTSGridsTuning
         TSGridsTuning.ShowDialog()
+        TSGridsTuning.Dispose()
         ' The flag is re-read after the dialog so the check marks follow its current value.
         MnuTunGrid_User.Checked = gGridFrmIn_Partner_Flag_User
         MnuTunGrid_Default.Checked = Not gGridFrmIn_Partner_Flag_User
