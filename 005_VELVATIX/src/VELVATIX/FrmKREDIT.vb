@@ -147,6 +147,7 @@ Public Class FrmKREDIT
         End If
         Dim frm As New FrmTSGridsTuning
         frm.ShowDialog()
+        frm.Dispose()
         ' The menu checks are re-read from the flag after the tuning dialog closes.
         MnuTunGrid_User.Checked = gGridFrmKREDIT_Flag_User
         MnuTunGrid_Default.Checked = Not (gGridFrmKREDIT_Flag_User)
