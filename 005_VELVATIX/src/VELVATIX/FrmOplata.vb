@@ -674,6 +674,7 @@ Public Class FrmOplata
 
         Dim frm As New FrmTSGridsTuning
         frm.ShowDialog()
+        frm.Dispose()
 
         MnuTunGrid_User.Checked = gGridFrmOplata_Flag_User
         MnuTunGrid_Default.Checked = Not gGridFrmOplata_Flag_User
