@@ -126,6 +126,7 @@ Public Class FrmOplataItogi
         End If
         Dim myFrmTSGridsTuning As New FrmTSGridsTuning
         myFrmTSGridsTuning.ShowDialog() ' Показываем форму в модальном режиме
+        myFrmTSGridsTuning.Dispose()
 
         ' The check marks are set from the flag after the dialog closes, so they match the flag
         ' whatever state the dialog left.
