@@ -512,6 +512,7 @@ Public Class FrmPD
 
         Dim F As New FrmTSGridsTuning
         F.ShowDialog()
+        F.Dispose()
 
         ' The dialog can change the shared flag, so the check marks are re-read from it
         ' afterwards.
