@@ -328,6 +328,7 @@ Partial Public Class FrmPS_Contract_138I
         ' The Tag carries the grid key, the same one passed to SetTSForGrids for this grid.
         Frm.Tag = "FrmPS_Contract_OPLATA"
         Frm.ShowDialog()
+        Frm.Dispose()
         ' The check marks are reread from the flag after the modal dialog closes, not kept as they
         ' were before it opened.
         MnuTunGrid_UserOplata.Checked = gGridFrmPS_OPLATA_Flag_User
@@ -497,6 +498,7 @@ Partial Public Class FrmPS_Contract_138I
         ' The Tag is the same grid key used by SetTSForGrids for this grid.
         Frm.Tag = "FrmPS_Contract_SPR_CONFIRM"
         Frm.ShowDialog()
+        Frm.Dispose()
         ' The check marks are resynchronised from the flag after the dialog closes.
         MnuTunGrid_UserSpr_Confirm.Checked = gGridFrmPS_SPR_CONFIRM_Flag_User
         MnuTunGrid_DefaultSpr_Confirm.Checked = Not gGridFrmPS_SPR_CONFIRM_Flag_User
