@@ -428,6 +428,7 @@ Public Class FrmSPR_CONFIRM
 
         Dim FrmT As New FrmTSGridsTuning
         FrmT.ShowDialog()
+        FrmT.Dispose()
 
         MnuTunGrid_User.Checked = TSGrids.gGridFrmSPR_CONFIRM_Flag_User
         MnuTunGrid_Default.Checked = Not TSGrids.gGridFrmSPR_CONFIRM_Flag_User
