@@ -380,6 +380,7 @@ Public Class FrmSPR_RUB
         Dim fTSGridsTuning As New FrmTSGridsTuning
 
         fTSGridsTuning.ShowDialog()
+        fTSGridsTuning.Dispose()
 
         ' The tuning dialog may change the flag, so the menu checks are resynced after it closes.
         MnuTunGrid_User.Checked = gGridFrmSPR_RUB_Flag_User
