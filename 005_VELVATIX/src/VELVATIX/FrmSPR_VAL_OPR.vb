@@ -498,6 +498,7 @@ Public Class FrmSPR_VAL_OPR
 
         Dim FrmTSGridsTuning As New FrmTSGridsTuning
         FrmTSGridsTuning.ShowDialog()
+        FrmTSGridsTuning.Dispose()
         ' The tuning dialog can change the flag, so the checkmarks are synced to it afterwards.
         MnuTunGrid_User.Checked = TSGrids.gGridFrmSPR_VAL_OPR_Flag_User
         MnuTunGrid_Default.Checked = Not TSGrids.gGridFrmSPR_VAL_OPR_Flag_User
