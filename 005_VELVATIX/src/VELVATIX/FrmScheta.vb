@@ -193,6 +193,7 @@ Public Class FrmScheta
         If gGridFrmScheta_Flag_User Then SaveUsersWidthColForGrid(FTS, FTSColumnsCount, gGridFrmScheta)
         Dim FrmTSGridsTuning1 As New FrmTSGridsTuning
         FrmTSGridsTuning1.ShowDialog()
+        FrmTSGridsTuning1.Dispose()
 
         ' The checkmarks are set again from gGridFrmScheta_Flag_User, whatever its value after the
         ' dialog closes.
