@@ -339,6 +339,7 @@ Public Class FrmUnload_Jour
         ' The tuning dialog identifies which form's settings to change by this Tag.
         frmTuning.Tag = "FrmUnload_Jour"
         frmTuning.ShowDialog()
+        frmTuning.Dispose()
 
         ' The dialog can change the user/default flag, so the menu checks are resynced from it
         ' afterwards.
