@@ -171,6 +171,7 @@ Public Class FrmUpolnomR
         If gGridFrmUpolnomR_Flag_User Then SaveUsersWidthColForGrid(FTS, FTSColumnsCount, gGridFrmUpolnomR)
         Dim FrmTSGridsTuning As New FrmTSGridsTuning
         FrmTSGridsTuning.ShowDialog()
+        FrmTSGridsTuning.Dispose()
         ' The tuning dialog may change the layout flag, so both check marks are resynced from it.
         MnuTunGrid_User.Checked = gGridFrmUpolnomR_Flag_User
         MnuTunGrid_Default.Checked = Not gGridFrmUpolnomR_Flag_User
