@@ -336,6 +336,7 @@ Public Class FrmListPS
         If gGridFrmListPS_Flag_User Then Call SaveUsersWidthColForGrid(FTS, FTSColumnsCount, gGridFrmListPS)
         Dim frmni As New FrmTSGridsTuning
         frmni.ShowDialog()
+        frmni.Dispose()
         MnuTunGrid_User.Checked = gGridFrmListPS_Flag_User
         MnuTunGrid_Default.Checked = Not gGridFrmListPS_Flag_User
     End Sub
