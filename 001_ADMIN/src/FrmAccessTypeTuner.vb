@@ -40,8 +40,7 @@ Public Class FrmAccessTypeTuner
 
         If (treeMnu.Nodes.Count = 0) And (treeDoc.Nodes.Count = 0) Then
             Common.MsgError("Справочник параметров доступа пуст.", Me.Text)
-            ' Exit Sub keeps the rest of Load from running on the disposed form.
-            Me.Dispose()
+            ' Exit Sub keeps the rest of Load from running on the closed form.
             Me.Close()
             Exit Sub
         End If
