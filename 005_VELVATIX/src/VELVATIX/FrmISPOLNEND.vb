@@ -26,16 +26,14 @@ Public Class FrmISPOLNEND
         '*****************************************************************************************************
         If RESIDENT_ID_Saved <= 0 Then
             Common.MsgError("Не выбран Участник ВЭД.", Me.Text)
-            ' Exit Sub after closing is required so that no later step of Load runs on a disposed
+            ' Exit Sub after closing is required so that no later step of Load runs on a closed
             ' form.
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
         If PS_ID_Saved <= 0 Then
             Common.MsgError("Не выбран Паспорт сделки.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
         ' A True result means the passport is not a credit one. This form only handles credit
@@ -43,7 +41,6 @@ Public Class FrmISPOLNEND
         If VELVATIX.REFRESH.IsCurPS_Contract_From_Cmb = True Then
             Common.MsgError("Выбранный Паспорт сделки не является кредитным.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
 
@@ -103,7 +100,6 @@ Public Class FrmISPOLNEND
             If dsRead.Tables(0).Rows.Count <= 0 Then
                 Common.MsgError("Исполнение обязательств не найдено. Обновите список Сведения об исполнении обязательств иным способом.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             End If
             '*** Заполнение полей ввода значениями ***
