@@ -43,14 +43,12 @@ Public Class FrmKREDITD
         If RESIDENT_ID_Saved <= 0 Then
             MsgError("Не выбран Участник ВЭД.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
 
         If PS_ID_Saved <= 0 Then
             MsgError("Не выбран Паспорт сделки.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
 
@@ -58,7 +56,6 @@ Public Class FrmKREDITD
         If IsCurPS_Contract_From_Cmb() = False Then
             MsgError("Выбранный Паспорт сделки не является контрактным.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
 
@@ -106,7 +103,6 @@ Public Class FrmKREDITD
             If dtsU_KREDIT_SELECT_BY_ID.Tables(0).Rows.Count <= 0 Then
                 MsgError("Кредит не найден. Обновите список Предоставленных кредитов в виде предварительной оплаты или отсрочки платежа.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             End If
 
