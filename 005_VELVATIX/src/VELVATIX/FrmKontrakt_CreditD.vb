@@ -79,7 +79,6 @@ Public Class FrmKontrakt_CreditD
                 Common.MsgError("Информация по изменению условий кредитного договора не найдена." _
                         & " Обновите список изменений условий контракта.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             End If
             ' номер кредитного договора
