@@ -24,18 +24,16 @@ Public Class FrmOBESPECHD
     ' На форме используются объекты класса Common 
     Private Sub FrmOBESPECHD_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        ' Each guard closes and disposes the form during Load and stops the rest of the setup.
+        ' Each guard closes the form during Load and stops the rest of the setup.
         If RESIDENT_ID_Saved <= 0 Then
             MsgError("Не выбран Участник ВЭД.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
 
         If PS_ID_Saved <= 0 Then
             MsgError("Не выбран Паспорт сделки.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
 
@@ -44,7 +42,6 @@ Public Class FrmOBESPECHD
         If VELVATIX.REFRESH.IsCurPS_Contract_From_Cmb() = False Then
             MsgError("Выбранный Паспорт сделки не является контрактным.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
 
@@ -113,7 +110,6 @@ Public Class FrmOBESPECHD
             If gDS.Tables(0).Rows.Count <= 0 Then
                 MsgError("Обеспечение не найдено. Обновите список Обеспечений исполнения обязательств.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
 
             End If
