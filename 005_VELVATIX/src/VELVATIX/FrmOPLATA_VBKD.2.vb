@@ -8,13 +8,11 @@ Partial Public Class FrmOPLATA_VBKD
         If RESIDENT_ID_Saved <= 0 Then
             MsgError("Не выбран Участник ВЭД.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
         If PS_ID_Saved <= 0 Then
             MsgError("Не выбран Паспорт сделки.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
         '---- Отключаем Кнопку Коррекция, если пользователь имеет роль AUDIT --- 17/11/2009
@@ -93,7 +91,6 @@ Partial Public Class FrmOPLATA_VBKD
             If (ds.Tables(0).Rows.Count <= 0) Then
                 MsgError("Платёж другого банка не найден. Обновите список Платежей в других банках.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             End If
 
