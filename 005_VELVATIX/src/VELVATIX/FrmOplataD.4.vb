@@ -5,7 +5,7 @@ Partial Public Class FrmOplataD
 
     ''' <summary>
     ''' Loads the payment for RESIDENT_ID_Saved and REFRESH.GetCurOPL_ID and fills the form from the
-    ''' first returned row only. If no row comes back, the form is closed and disposed.
+    ''' first returned row only. If no row comes back, the form is closed.
     ''' </summary>
     Private Sub FillFromOPLATA()
         Dim CmbIdx As Integer
@@ -22,7 +22,7 @@ Partial Public Class FrmOplataD
                 Common.MsgError("Платёж не найден. Обновите список Платежей.", Me.Text)
                 ' Exit Sub leaves the Try, so the Finally block still closes gConString on this
                 ' path.
-                Me.Close() : Me.Dispose(True) : Exit Sub
+                Me.Close() : Exit Sub
             End If
             'ПРИЗ
             If Not IsDBNull(DS.Tables(0).Rows(0).Item("PRIZ_138")) Then
