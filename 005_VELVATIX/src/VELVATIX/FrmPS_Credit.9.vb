@@ -9,7 +9,7 @@ Partial Public Class FrmPS_Credit
 
     ''' <summary>
     ''' Loads the contract identified by the three saved keys into the form. The partner list in
-    ''' DS_InPartner must already be filled. If no row is found, the form closes and disposes
+    ''' DS_InPartner must already be filled. If no row is found, the form closes
     ''' itself.
     ''' </summary>
     Private Sub Read_DOGOVOR()
@@ -30,7 +30,6 @@ Partial Public Class FrmPS_Credit
             If READ_DATA.Tables(0).Rows.Count <= 0 Then
                 MsgError("Договор не найден.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Return
             End If
             Dim i As Integer
