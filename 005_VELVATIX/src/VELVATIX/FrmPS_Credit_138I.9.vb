@@ -34,10 +34,9 @@ Partial Public Class FrmPS_Credit_138I
             ' --- Не найдена
             If ds.Tables(0).Rows.Count <= 0 Then
                 Common.MsgError("Договор не найден.", Me.Text)
-                ' The form is closed and disposed when no row is found. The Finally block still
+                ' The form is closed when no row is found. The Finally block still
                 ' runs after Exit Sub.
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             End If
 
