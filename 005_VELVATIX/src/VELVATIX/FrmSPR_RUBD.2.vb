@@ -194,7 +194,6 @@ Partial Public Class FrmSPR_RUBD
                 ' closed. The Finally block still runs.
                 MsgError("Поступление валюты РФ не найдено. Обновите список Справок о поступлении валюты РФ.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
             End If
 
         Catch myException As Exception
