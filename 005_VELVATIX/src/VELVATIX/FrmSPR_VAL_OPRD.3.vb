@@ -28,12 +28,11 @@ Partial Public Class FrmSPR_VAL_OPRD
                 ", @VO_ID       = " & FrmSPR_VAL_OPRD.VO_ID_Saved.ToString, _
                 gConString)
             DA.Fill(DS)
-            ' When no row comes back, the form closes and disposes itself and exits. The Finally
-            ' block below still runs, so callers must not touch the form's controls afterwards.
+            ' When no row comes back, the form closes itself and exits. The Finally
+            ' block below still runs.
             If DS.Tables(0).Rows.Count <= 0 Then
                 MsgError("Валютная операция не найдена. Обновите список Справок о валютных операциях.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             End If
 
