@@ -30,7 +30,6 @@ Partial Public Class FrmSPR_VAL_OPRD_138I
             If ds.Tables(0).Rows.Count <= 0 Then
                 MsgError("Платёж не найден. Обновите список Платежей.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             End If
 
