@@ -41,13 +41,11 @@ Partial Public Class FrmSPR_VAL_OPRD_138I
             sqlCmd.Fill(DSFILL)
 
             ' No matching row means the list the user picked from is out of date, so the form is
-            ' closed and disposed instead of showing empty fields. The Finally block still runs
+            ' closed instead of showing empty fields. The Finally block still runs
             ' after this Return.
             If DSFILL.Tables(0).Rows.Count <= 0 Then
                 Common.MsgError("Валютная операция не найдена. Обновите список Справок о валютных операциях.", Me.Text)
                 Me.Close()
-
-                Dispose(True)
                 Return
             End If
 
