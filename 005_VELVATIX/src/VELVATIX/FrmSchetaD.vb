@@ -36,12 +36,11 @@ Public Class FrmSchetaD
     Private Sub FrmSchetaD_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim RC, I, J As Integer
 
-        ' The form is closed and disposed before any list is read, so no database call is made
+        ' The form is closed before any list is read, so no database call is made
         ' without a participant.
         If RESIDENT_ID_Saved <= 0 Then
             Common.MsgError("Не выбран Участник ВЭД.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
 
@@ -134,7 +133,6 @@ Public Class FrmSchetaD
             If DS.Tables(0).Rows.Count <= 0 Then
                 Common.MsgError("Счёт Участника ВЭД не найден. Обновите список Счетов Участника ВЭД.", Me.Text)
                 Me.Close()
-                Me.Dispose(True)
                 Exit Sub
             End If
 
