@@ -14,7 +14,6 @@ Public Class FrmStreamPrint
         If VELVATIX.REFRESH.GetCurPS_ID_From_Cmb() <= 0 Then
             MsgError("Не выбран Паспорт сделки.", Me.Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
         ' Setting Checked in code does not raise the radio buttons' Click handlers, so the full
