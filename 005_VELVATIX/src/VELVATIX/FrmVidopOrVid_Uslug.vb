@@ -32,7 +32,6 @@ Public Class FrmVidopOrVid_Uslug
         If Me.Tag.ToString.Trim.ToUpper = "List_KODOP".ToUpper And FrmVidopOrVid_Uslug.sD_DOC.Trim.Length = 0 Then
             Common.MsgError("Не указана Дата для отбора списка кодов ВО.", "Сообщение для программиста")
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
 
@@ -62,7 +61,6 @@ Public Class FrmVidopOrVid_Uslug
             Case Else
                 Common.MsgError("Не определён тэг формы  FrmVidopOrVid_Uslug.", "Сообщение для программиста")
                 Me.Close()
-                Me.Dispose()
                 Exit Sub
         End Select
         If Me.sKODForFind.Trim.Length > 0 Then
