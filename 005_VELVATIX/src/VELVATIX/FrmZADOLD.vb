@@ -78,12 +78,11 @@ Public Class FrmZADOLD
             DA = New SqlClient.SqlDataAdapter(SQLString, gConString)
             DA.Fill(DS)
 
-            ' An empty result means the record is no longer there. The form is closed and disposed
+            ' An empty result means the record is no longer there. The form is closed
             ' from inside Load, so it is never shown.
             If DS.Tables(0).Rows.Count <= 0 Then
                 MsgError("Информация об изменении задолженности не найдена. Обновите список изменений задолженности.", Me.Text)
                 Me.Close()      'при ошибке ничего не выводим и уходим из формы
-                Me.Dispose()
                 Exit Sub
             End If
 
