@@ -14,7 +14,6 @@ Partial Public Class FrmSPR_VAL_OPRD_138I
         If (RESIDENT_ID_Saved <= 0) Then
             Common.MsgError("Не выбран Участник ВЭД.", Text)
             Me.Close()
-            Me.Dispose()
             Exit Sub
         End If
         'Приверка того, кто вызвал данный модуль
