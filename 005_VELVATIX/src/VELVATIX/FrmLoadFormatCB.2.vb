@@ -243,17 +243,6 @@ Partial Public Class FrmLoadFormatCB
                     ProgressBar1.Refresh()
                 Next
 
-                GbXmlFile.Enabled = True
-                GroupBox3.Enabled = True
-                GroupBox1.Enabled = True
-                GroupBox4.Enabled = True
-                GroupBox2.Enabled = True
-
-                btnProt.Enabled = True
-                btnLoad.Enabled = True
-                btnClose.Enabled = True
-
-
                 'Обновление информации на главной форме
                 If RESIDENT_ID = GetCurRESIDENT_ID() Then
 
@@ -284,7 +273,7 @@ Partial Public Class FrmLoadFormatCB
 
         Finally
             ' Finally runs even after an error, so the log always gets its totals and is closed
-            ' before being opened below.
+            ' before being opened below, and the controls are enabled again.
             ProgressBar1.Value = 0
             CloseProtokol()
 
