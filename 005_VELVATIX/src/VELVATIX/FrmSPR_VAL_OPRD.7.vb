@@ -271,7 +271,7 @@ Partial Public Class FrmSPR_VAL_OPRD
         End If
 
         If cmbPS.Text.Trim.Length <> 0 Then
-            cmbPS.SelectedIndex = cmbPS.FindStringExact(cmbPS.Text)
+            cmbPS.SelectedIndex = cmbPS.FindStringExact(cmbPS.Text.Trim)
             If cmbPS.SelectedIndex < 0 Then
                 ' When the passport is not found, focus returns and the contract currency
                 ' selection is cleared. The operation-code list is left as it was.
@@ -313,7 +313,7 @@ Partial Public Class FrmSPR_VAL_OPRD
         Call FormatInputSum(tbSUMP)
 
         '1. Установить КОЭФ равный 1.00000000 если Коды ВАЛ ПЛ = ВАЛ КПЛ
-        If cmbVALP.Text.Trim = cmbVALK.Text.Trim And tbSUMP.Text.Trim.Length > 0 Then
+        If cmbVALP.Text.Trim = cmbVALK.Text.Trim And cmbVALK.Text.Trim.Length > 0 And tbSUMP.Text.Trim.Length > 0 Then
             tbKKURS.Text = CType("1", Decimal).ToString("N8")
             tbSUMK.Text = tbSUMP.Text
             Exit Sub
@@ -379,7 +379,7 @@ Partial Public Class FrmSPR_VAL_OPRD
 
         '1.!!! Если указана СУММПЛ и КОЭФ, но не указана СУММКЛ - ТО считаем СУММКЛ
         If tbSUMP.Text.Trim.Length > 0 And tbKKURS.Text.Trim.Length > 0 And tbSUMK.Text.Trim.Length = 0 Then
-            If Not cmbVALP.Text.Trim = cmbVALK.Text.Trim Then
+            If Not (cmbVALP.Text.Trim = cmbVALK.Text.Trim And cmbVALK.Text.Trim.Length > 0) Then
                 ' Contract sum = coefficient × payment sum, formatted to two decimals. Example:
                 ' 75.00000000 × 100.00 gives 7,500.00.
                 tbSUMK.Text = (CType(tbKKURS.Text, Decimal) * CType(tbSUMP.Text, Decimal)).ToString("N2")
@@ -392,7 +392,7 @@ Partial Public Class FrmSPR_VAL_OPRD
         'А если все три параметра присутствуют, то проверяем и если код ВАЛ пл = код ВАЛ кпл, то коэф = 1 и ВАЛК=ВАЛП
         '2. Или если указаны обе суммы, то рассчитываем Коэффициент
         If tbSUMP.Text.Trim.Length > 0 And tbSUMK.Text.Trim.Length > 0 Then
-            If cmbVALP.Text.Trim = cmbVALK.Text.Trim Then
+            If cmbVALP.Text.Trim = cmbVALK.Text.Trim And cmbVALK.Text.Trim.Length > 0 Then
                 tbKKURS.Text = CType("1", Decimal).ToString("N8")
                 tbSUMK.Text = tbSUMP.Text
             Else
