@@ -74,7 +74,7 @@ Partial Public Class FrmSPR_VAL_OPRD_138I
 
             ' Direction "2" prefers N_PLAT and falls back to N_REFER; direction "1" does the
             ' reverse. Any other direction leaves tbN_UVED unchanged.
-            If Trim(CStr(ds.Tables(0).Rows(0)("DIRECTION"))) = "2" Then
+            If Trim(ds.Tables(0).Rows(0)("DIRECTION").ToString) = "2" Then
                 If Not Convert.IsDBNull(ds.Tables(0).Rows(0)("N_PLAT")) Then
                     If ds.Tables(0).Rows(0)("N_PLAT").ToString.Trim.Length > 0 Then
                         tbN_UVED.Text = ds.Tables(0).Rows(0)("N_PLAT").ToString.Trim
@@ -88,7 +88,7 @@ Partial Public Class FrmSPR_VAL_OPRD_138I
                         tbN_UVED.Text = ds.Tables(0).Rows(0)("N_REFER").ToString.Trim
                     End If
                 End If
-            ElseIf Trim(CStr(ds.Tables(0).Rows(0)("DIRECTION"))) = "1" Then
+            ElseIf Trim(ds.Tables(0).Rows(0)("DIRECTION").ToString) = "1" Then
                 If Not Convert.IsDBNull(ds.Tables(0).Rows(0)("N_REFER")) Then
                     If ds.Tables(0).Rows(0)("N_REFER").ToString.Trim.Length > 0 Then
                         tbN_UVED.Text = ds.Tables(0).Rows(0)("N_REFER").ToString.Trim
