@@ -605,7 +605,7 @@ Partial Public Class FrmSPR_VAL_OPRD_138I
 
         ' This is the reverse of the rule above: an expected term under any other combination
         ' blocks the save.
-        If (cmbPS.Text.Trim.Length > 0 And Mid(cmbDIRECTION.Text.Trim, 1, 1) <> "1" And (cmbKODOP.Text.Trim = "11100" Or cmbKODOP.Text = "21100" Or cmbKODOP.Text = "23100" Or cmbKODOP.Text = "23110")) = False And tbD_OZHID.Text.Trim.Length > 0 Then
+        If (cmbPS.Text.Trim.Length > 0 And Mid(cmbDIRECTION.Text.Trim, 1, 1) <> "1" And (cmbKODOP.Text.Trim = "11100" Or cmbKODOP.Text.Trim = "21100" Or cmbKODOP.Text.Trim = "23100" Or cmbKODOP.Text.Trim = "23110")) = False And tbD_OZHID.Text.Trim.Length > 0 Then
             Beep()
             MsgBox("Ожидаемый срок указывается только для ВО по ПС с признаком платежа 2, 9 или 0 и кодом вида ВО 11100, 21100, 23100 или 23110.", MsgBoxStyle.Exclamation, Text)
             TabControl1.SelectedTab = TabPageGeneral
