@@ -286,7 +286,7 @@ Partial Public Class FrmSPR_VAL_OPRD_138I
         Dim returnValue As Integer
         If (cmbPS.Text.Trim.Length <> 0) Then ' проверка по номеру 
             '--- ищем по НОМЕРУ
-            cmbPS.SelectedIndex = cmbPS.FindStringExact(cmbPS.Text)
+            cmbPS.SelectedIndex = cmbPS.FindStringExact(cmbPS.Text.Trim())
             If cmbPS.SelectedIndex < 0 Then ' не найдено
                 MsgError("Паспорт сделки не найден.", "Сообщение")
                 cmbPS.Focus()
@@ -347,7 +347,7 @@ Partial Public Class FrmSPR_VAL_OPRD_138I
     Private Sub tbSUMP_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbSUMP.LostFocus
         Common.FormatInputSum(tbSUMP)
         'добавлено 08.06.2009
-        If (cmbVALP.Text.Trim = cmbVALK.Text.Trim) And (tbSUMP.Text.Trim.Length > 0) Then
+        If (cmbVALP.Text.Trim = cmbVALK.Text.Trim) And (cmbVALK.Text.Trim.Length > 0) And (tbSUMP.Text.Trim.Length > 0) Then
             ' The rate and sums are kept as formatted text and read back with CType, so formatting
             ' and parsing must use the same culture.
             tbKKURS.Text = (CType("1", Decimal)).ToString("N8")
@@ -398,7 +398,7 @@ Partial Public Class FrmSPR_VAL_OPRD_138I
         Common.FormatInputKOEF(tbKKURS)
         'условие
         If (tbSUMP.Text.Trim.Length > 0) And (tbKKURS.Text.Trim.Length > 0) And (tbSUMK.Text.Trim.Length = 0) Then
-            If (cmbVALP.Text.Trim = cmbVALK.Text.Trim) Then
+            If (cmbVALP.Text.Trim = cmbVALK.Text.Trim) And (cmbVALK.Text.Trim.Length > 0) Then
                 tbKKURS.Text = CType("1", Decimal).ToString("N8")
                 tbSUMK.Text = tbSUMP.Text
             Else
@@ -413,7 +413,7 @@ Partial Public Class FrmSPR_VAL_OPRD_138I
         ' from them and any typed rate is replaced. With a payment sum of 3 and a typed rate of
         ' 0.3333333, the block above gives 1.00 and this one turns the rate into 0.33333333.
         If (tbSUMP.Text.Trim.Length > 0) And (tbSUMK.Text.Trim.Length > 0) Then
-            If (cmbVALP.Text.Trim = cmbVALK.Text.Trim) Then
+            If (cmbVALP.Text.Trim = cmbVALK.Text.Trim) And (cmbVALK.Text.Trim.Length > 0) Then
                 tbKKURS.Text = CType("1", Decimal).ToString("N8")
                 tbSUMK.Text = tbSUMP.Text
             Else
