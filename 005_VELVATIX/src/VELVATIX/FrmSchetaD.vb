@@ -520,9 +520,11 @@ Public Class FrmSchetaD
         If Priz_Clear_Fields Then
             TxtNumberSchet.Text = ""
             tbD_OPEN.Text = ""
-            TxtNameValw.Text = ""
             TxtPRIM.Text = ""
-            CmbKodValw.SelectedIndex = -1
+            If CmbKodValw.Enabled Then
+                TxtNameValw.Text = ""
+                CmbKodValw.SelectedIndex = -1
+            End If
             cmbTypeSchet.SelectedIndex = -1
         End If
     End Sub
@@ -611,6 +613,7 @@ Public Class FrmSchetaD
         FrmBankD.Priz_ADD = True '  "Добавление информации о Банке"
 
         P_Id.ShowDialog()
+        P_Id.Dispose()
         If gLastAddedID.BANK_ID > 0 Then
             'Обновляем ComboBox банков участника ВЭД
             cmbBanks.Items.Clear()
