@@ -5,6 +5,9 @@ Partial Class FrmStreamPrintPSandVBK
 
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
         End If
         MyBase.Dispose(disposing)
     End Sub
