@@ -428,15 +428,18 @@ Public Class FrmStreamPrintPSandVBK
         btnPrint.Enabled = False
         BtnExit.Enabled = False
         Cursor.Current = Cursors.WaitCursor
-        '================
-        Call MakeStreamPrint()
-        '================
-        BtnFilter.Enabled = True
-        BtnClear.Enabled = True
-        GridPrintDoc.Enabled = True
-        btnPrint.Enabled = True
-        BtnExit.Enabled = True
-        Cursor.Current = Cursors.Default
+        Try
+            '================
+            Call MakeStreamPrint()
+            '================
+        Finally
+            BtnFilter.Enabled = True
+            BtnClear.Enabled = True
+            GridPrintDoc.Enabled = True
+            btnPrint.Enabled = True
+            BtnExit.Enabled = True
+            Cursor.Current = Cursors.Default
+        End Try
 
     End Sub
 
@@ -479,7 +482,7 @@ Public Class FrmStreamPrintPSandVBK
                 Else
                     dirPath = tbPathToFile.Text.Trim
                 End If
-                ' An exception while probing is swallowed and the run continues.
+                ' An exception while probing is treated as a folder that was not found.
                 If Len(Trim(Dir(dirPath, FileAttribute.Directory))) = 0 Then
                     Beep()
                     MsgBox("Указанный каталог не найден.", MsgBoxStyle.Information, Me.Text)
@@ -487,6 +490,10 @@ Public Class FrmStreamPrintPSandVBK
                     Exit Sub
                 End If
             Catch ex As Exception
+                Beep()
+                MsgBox("Указанный каталог не найден.", MsgBoxStyle.Information, Me.Text)
+                tbPathToFile.Focus()
+                Exit Sub
             End Try
         End If
         '==================================================================================
@@ -519,6 +526,7 @@ Public Class FrmStreamPrintPSandVBK
                         ' FileName is refetched for every ticked row before its prints; the VBK
                         ' file calls below pass it on together with Path.
                         FillFileName(GridPrintDoc.Item(i, TSGrids.GetColNumberByName(ts, tsColumnsCount, "RESIDENT_ID")), GridPrintDoc.Item(i, TSGrids.GetColNumberByName(ts, tsColumnsCount, "PS_ID")))
+                        If FileName.Length = 0 Then Exit Sub
                         ' Path always ends with exactly one backslash, e.g. "D:\PS" becomes
                         ' "D:\PS\".
                         If tbPathToFile.Text.Trim.Substring(tbPathToFile.Text.Trim.Length - 1, 1) <> "\" Then
@@ -627,6 +635,7 @@ Public Class FrmStreamPrintPSandVBK
                 FileName = FileName & ds_PS.Tables(0).Rows(0).Item("N_PS").ToString.Substring(21, 1)
             End If
         Catch ex As Exception
+            FileName = ""
             MsgError("Ошибка при выполнении хранимой процедуры U_PS_SELECT_BY_ID: " & vbNewLine & ex.Message.ToString, Me.Text)
             Exit Sub
         Finally
