@@ -10,6 +10,9 @@ Partial Class FrmStreamPrintSPR_CONFIRM
     'Form overrides dispose to clean up the component list.
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
         End If
         MyBase.Dispose(disposing)
     End Sub
