@@ -69,9 +69,7 @@ Public Class FrmStreamPrintSPR_CONFIRM
         If cmbBanks.Items.Count = 1 Then cmbBanks.SelectedIndex = 0
 
 
-        cmbPS.Items.Clear()
-        cmbPS.Items.Add("< все >")
-        cmbPS.SelectedIndex = 0
+        Fill_PS_For_Otchet()
 
 
         cmbFileType.Items.Clear()
@@ -181,6 +179,10 @@ Public Class FrmStreamPrintSPR_CONFIRM
                     End If
 
                 Catch ex As Exception
+                    Beep()
+                    MsgBox("Указанный каталог не найден.", MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, Me.Text)
+                    tbPathToFile.Focus()
+                    Exit Function
                 End Try
             End If
         End If
@@ -193,7 +195,7 @@ Public Class FrmStreamPrintSPR_CONFIRM
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
 
         ' Inputs and buttons stay disabled while MakeStreamPrint runs on the UI thread, and are
-        ' enabled again after it returns.
+        ' enabled again after it returns or fails.
         GB1.Enabled = False
         GB2.Enabled = False
         btnPrint.Enabled = False
@@ -201,14 +203,16 @@ Public Class FrmStreamPrintSPR_CONFIRM
 
         Cursor.Current = Cursors.WaitCursor
 
-        MakeStreamPrint()
+        Try
+            MakeStreamPrint()
+        Finally
+            GB1.Enabled = True
+            GB2.Enabled = True
+            btnPrint.Enabled = True
+            BtnExit.Enabled = True
 
-        GB1.Enabled = True
-        GB2.Enabled = True
-        btnPrint.Enabled = True
-        BtnExit.Enabled = True
-
-        Cursor.Current = Cursors.Default
+            Cursor.Current = Cursors.Default
+        End Try
 
     End Sub
 
