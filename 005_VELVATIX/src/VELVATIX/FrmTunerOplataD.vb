@@ -392,9 +392,8 @@ Err_Proc:
                 Else
                     chkAutoFillVID_USLUG.Checked = False
                 End If
-            ' This mode reads the 1 flag, so the set is "1", "3", "5" and "7". Unlike the other
-            ' two branches, it has no line for KONTR_SROK, so that checkbox keeps whatever state
-            ' it had before the switch.
+            ' This mode reads the 1 flag, so the set is "1", "3", "5" and "7". Like the other
+            ' two branches, it sets the KONTR_SROK checkbox from its digit.
             Case "AUTOR"
                 If blnTunerOplataDAutoFillInPartner = "1" Or blnTunerOplataDAutoFillInPartner = "5" Or blnTunerOplataDAutoFillInPartner = "3" Or blnTunerOplataDAutoFillInPartner = "7" Then
                     chkInPartner.Checked = True
@@ -430,6 +429,11 @@ Err_Proc:
                     chkViewMsgCHECK_D_PS.Checked = True
                 Else
                     chkViewMsgCHECK_D_PS.Checked = False
+                End If
+                If blnTunerOplataDViewMsgKONTR_SROK = "1" Or blnTunerOplataDViewMsgKONTR_SROK = "5" Or blnTunerOplataDViewMsgKONTR_SROK = "3" Or blnTunerOplataDViewMsgKONTR_SROK = "7" Then
+                    chkViewMsgKONTR_SROK.Checked = True
+                Else
+                    chkViewMsgKONTR_SROK.Checked = False
                 End If
                 If blnTunerOplataDDoublePS = "1" Or blnTunerOplataDDoublePS = "5" Or blnTunerOplataDDoublePS = "3" Or blnTunerOplataDDoublePS = "7" Then
                     chkViewMsgDoublePS.Checked = True
