@@ -20,15 +20,9 @@ Partial Public Class FrmUnload
         Dim intRowIndex As Integer
         ' Flags are passed to the procedure as 0 or 1.
         Dim intFlagPS As Integer = 0 : Dim intFlagSPR_CONFIRM As Integer = 0 : Dim intFlagSPR_VAL_OPR As Integer = 0 : Dim intFlagSPR_RUB As Integer = 0
+        Dim blnXmlOk As Boolean = True
 
         If Check() Then
-            LblFiery.Text = "... Ждите. Выполняется формирование XML-файла для передачи в Банк ..."
-            GbXmlFile.Enabled = False
-            GbXmlContent.Enabled = False
-            btnProt.Enabled = False
-            btnJournal.Enabled = False
-            btnUnload.Enabled = False
-
             ' Both ids must be nonzero before anything is sent to the database.
             If intBANK_ID = 0 Then
                 Common.MsgError("Ошибка! Неверный идентификатор Уполномоченного Банка.", "Сообщение об ошибке")
@@ -39,6 +33,13 @@ Partial Public Class FrmUnload
                 Common.MsgError("Ошибка! Неверный идентификатор Участника ВЭД.", "Сообщение об ошибке")
                 Exit Sub
             End If
+
+            LblFiery.Text = "... Ждите. Выполняется формирование XML-файла для передачи в Банк ..."
+            GbXmlFile.Enabled = False
+            GbXmlContent.Enabled = False
+            btnProt.Enabled = False
+            btnJournal.Enabled = False
+            btnUnload.Enabled = False
 
             Try
                 If ChkPS.Checked Then intFlagPS = 1
@@ -136,6 +137,7 @@ Partial Public Class FrmUnload
                 ResetGbXmlContent()
                 MakeDSForShow(False)
             Catch ex As Exception
+                blnXmlOk = False
                 WriteError("Ошибка при формировании XML-файла для передачи в Банк.", ex.Message.ToString)
                 Common.MsgError("Ошибка при формировании XML-файла для передачи в Банк." + vbNewLine + ex.Message.ToString, Me.Text)
             End Try
@@ -284,6 +286,8 @@ Partial Public Class FrmUnload
 
             btnProt.Enabled = True
             btnJournal.Enabled = True
+
+            If Not blnXmlOk Then Exit Sub
 
             MsgBox("Формирование файлов для передачи в Банк завершено." & vbNewLine & vbNewLine & "Сформирован XML-файл: " & vbNewLine & tbPathXmlFile.Text.Trim + "\" + strXmlFileName & vbNewLine & "Сформирован сопроводительный файл: " & vbNewLine & tbPathXmlFile.Text.Trim & "\" & strXmlFileName & ".s", MsgBoxStyle.Information, Me.Text)
 
