@@ -17,6 +17,7 @@ Partial Public Class FrmUnload
             GridDoc.CaptionText = "Справки о валютных операциях"
             LbCount.Text = ""
             GridDocCount = 0
+            BtnPreviewDoc.Enabled = False
             ' The old binding and style are detached first. The shared style then gets its new
             ' MappingName and columns while no grid uses it, and is attached again only after all
             ' columns are added.
@@ -242,6 +243,7 @@ Partial Public Class FrmUnload
             GridDoc.CaptionText = "Справки о поступлении валюты РФ"
             LbCount.Text = ""
             GridDocCount = 0
+            BtnPreviewDoc.Enabled = False
             GridDoc.DataSource = Nothing
             GridDoc.TableStyles.Clear()
             ' Same detach, bind and restyle order as the currency-operations list. If the table is
