@@ -121,6 +121,8 @@ Module REFRESH
             End Select
         End While
 
+        FrmFind.Dispose()
+
 
     End Sub
 
