@@ -384,10 +384,12 @@ Partial Module TSGrids
     Public Sub SaveUsersWidthColForGrid(ByRef pFTS As DataGridTableStyle, ByRef pFTSColumnsCount As Integer, ByRef pGridFrm() As GridFrm)
         Dim N1 As Integer = 0, N2 As Integer = 0
         ' Same range as in SetTSForGrids: the spare last slot is skipped. Only Enabled entries
-        ' take the width now shown in the grid, and the others keep their stored Width_User.
+        ' found in the style take the width now shown in the grid, and the others keep their
+        ' stored Width_User.
         For N1 = 0 To UBound(pGridFrm) - 1
             If pGridFrm(N1).Enabled = True Then
-                pGridFrm(N1).Width_User = pFTS.GridColumnStyles(GetColNumberByName(pFTS, pFTSColumnsCount, pGridFrm(N1).MappingName)).Width
+                N2 = GetColNumberByName(pFTS, pFTSColumnsCount, pGridFrm(N1).MappingName)
+                If N2 >= 0 Then pGridFrm(N1).Width_User = pFTS.GridColumnStyles(N2).Width
             End If
         Next
     End Sub
