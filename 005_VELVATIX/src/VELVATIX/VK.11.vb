@@ -344,8 +344,8 @@ Partial Module VK
             End If
 
         ElseIf Column.ToString.Trim.Length > 0 Then
-            ' The digits-only check runs only when intMaxLength is 0 (no limit). With a limit, the
-            ' value is cut instead of checked. intMaxLength must be 0 or positive, because
+            ' The digits-only check runs with or without a limit. With a limit, the value is
+            ' checked first and then cut. intMaxLength must be 0 or positive, because
             ' Substring rejects a negative length.
             If intMaxLength = 0 Then
                 If blnNeedCheckNumberOnly Then
@@ -358,6 +358,9 @@ Partial Module VK
                     cmd.Parameters.Add(New SqlParameter(strParameterName, Column.ToString.Trim))
                 End If
             Else
+                If blnNeedCheckNumberOnly AndAlso Not CheckNumberOnly(Column.ToString.Trim) Then
+                    Return 2
+                End If
                 If Column.ToString.Trim.Length > intMaxLength Then
                     ' Cut after trimming. For example, "  ABCDEF " with intMaxLength 4 becomes
                     ' "ABCD".
