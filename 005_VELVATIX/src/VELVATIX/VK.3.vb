@@ -506,7 +506,7 @@ Partial Module VK
             'временных файлов
             '-----------------------------------------------------------------------------
 
-            If Len(Trim(Dir(strPath & "\", FileAttribute.Directory))) <> 0 Then
+            If Len(Trim(Dir(strPath & "\*" & ".*"))) <> 0 Then
                 Try
                     ' The *.* pattern removes files only. Subfolders of strPath stay in place.
                     Kill(strPath & "\*" & ".*")
