@@ -373,7 +373,7 @@ Partial Module VK
         Dim sTemp As Char
 
         ' Returns True when no invalid character is found, including for an empty string.
-        For iNumb01 = 1 To sPath.Trim.Length
+        For iNumb01 = 1 To sPath.Length
             sTemp = CChar(Mid(sPath, iNumb01, 1))
             For iNumb02 = 0 To System.IO.Path.InvalidPathChars.Length - 1
                 If sTemp = System.IO.Path.InvalidPathChars(iNumb02) Then
@@ -558,10 +558,10 @@ Partial Module VK
             MyDA.Fill(MyDS)
 
             If MyDS.Tables(0).Rows.Count > 0 Then
-                ' Errors, including a NULL REGNB, are swallowed without a message and give "".
                 DefREGNB_For_PS = CStr(MyDS.Tables(0).Rows(0)("REGNB"))
             End If
         Catch ex As Exception
+            MsgError("Ошибка при выполнении хранимой процедуры U_PS_SELECT_BY_ID: " & vbCrLf & ex.ToString, "Сообщение об ошибке")
         Finally
             gConString.Close()
         End Try
@@ -583,6 +583,7 @@ Partial Module VK
                 DefREGNB_For_SPR_VAL_OPR = CStr(MyDS.Tables(0).Rows(0)("REGNB"))
             End If
         Catch ex As Exception
+            MsgError("Ошибка при выполнении хранимой процедуры U_SPR_VAL_OPR_SELECT_BY_ID: " & vbCrLf & ex.ToString, "Сообщение об ошибке")
         Finally
             gConString.Close()
         End Try
