@@ -180,8 +180,10 @@ Partial Module VK
         ExcelPath = ""
         ExcelVersion = ""
 
-        If Not Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\12.0\\Excel\\InstallRoot") Is Nothing Then
-            ExcelPath = Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\12.0\\Excel\\InstallRoot").GetValue("Path")
+        Dim key12 As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\12.0\\Excel\\InstallRoot")
+        If Not key12 Is Nothing Then
+            ExcelPath = key12.GetValue("Path")
+            key12.Close()
             ' Makes sure the path ends in a backslash so that appending "EXCEL.EXE" gives a file
             ' path. An empty path gets no backslash, and the file test then fails.
             If ExcelPath.Trim.Length > 0 Then
@@ -197,8 +199,10 @@ Partial Module VK
         End If
 
         If ExcelVersion.Trim.Length = 0 Then
-            If Not Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\11.0\\Excel\\InstallRoot") Is Nothing Then
-                ExcelPath = Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\11.0\\Excel\\InstallRoot").GetValue("Path")
+            Dim key11 As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\11.0\\Excel\\InstallRoot")
+            If Not key11 Is Nothing Then
+                ExcelPath = key11.GetValue("Path")
+                key11.Close()
                 If ExcelPath.Trim.Length > 0 Then
                     If ExcelPath.Trim.Substring(ExcelPath.Trim.Length - 1, 1) <> "\" Then
                         ExcelPath = ExcelPath & "\"
@@ -211,8 +215,10 @@ Partial Module VK
         End If
 
         If ExcelVersion.Trim.Length = 0 Then
-            If Not Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\10.0\\Excel\\InstallRoot") Is Nothing Then
-                ExcelPath = Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\10.0\\Excel\\InstallRoot").GetValue("Path")
+            Dim key10 As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\10.0\\Excel\\InstallRoot")
+            If Not key10 Is Nothing Then
+                ExcelPath = key10.GetValue("Path")
+                key10.Close()
                 If ExcelPath.Trim.Length > 0 Then
                     If ExcelPath.Trim.Substring(ExcelPath.Trim.Length - 1, 1) <> "\" Then
                         ExcelPath = ExcelPath & "\"
@@ -225,8 +231,10 @@ Partial Module VK
         End If
 
         If ExcelVersion.Trim.Length = 0 Then
-            If Not Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\9.0\\Excel\\InstallRoot") Is Nothing Then
-                ExcelPath = Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\9.0\\Excel\\InstallRoot").GetValue("Path")
+            Dim key9 As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\9.0\\Excel\\InstallRoot")
+            If Not key9 Is Nothing Then
+                ExcelPath = key9.GetValue("Path")
+                key9.Close()
                 If ExcelPath.Trim.Length > 0 Then
                     If ExcelPath.Trim.Substring(ExcelPath.Trim.Length - 1, 1) <> "\" Then
                         ExcelPath = ExcelPath & "\"
@@ -239,8 +247,10 @@ Partial Module VK
         End If
 
         If ExcelVersion.Trim.Length = 0 Then
-            If Not Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\8.0\\Excel\\InstallRoot") Is Nothing Then
-                ExcelPath = Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\8.0\\Excel\\InstallRoot").GetValue("Path")
+            Dim key8 As RegistryKey = Registry.LocalMachine.OpenSubKey("Software\\Microsoft\\Office\\8.0\\Excel\\InstallRoot")
+            If Not key8 Is Nothing Then
+                ExcelPath = key8.GetValue("Path")
+                key8.Close()
                 If ExcelPath.Trim.Length > 0 Then
                     If ExcelPath.Trim.Substring(ExcelPath.Trim.Length - 1, 1) <> "\" Then
                         ExcelPath = ExcelPath & "\"
