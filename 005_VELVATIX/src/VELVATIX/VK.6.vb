@@ -68,6 +68,7 @@ Partial Module VK
         ' user's own date and number formats. Date text, decimal separators and the date pattern
         ' used for formatting therefore still follow the user's settings. The original culture is
         ' restored in the Finally block.
+        Try
         Thread.CurrentThread.CurrentCulture = myCultureInfo
         Thread.CurrentThread.CurrentCulture.DateTimeFormat = dtfi
         Thread.CurrentThread.CurrentCulture.NumberFormat = nfi
@@ -115,10 +116,10 @@ Partial Module VK
                         Case "Int32"
                             objs_To_Excel(i + rowStartValue, IntPosit) = CType(DS.Tables(0).Rows(i).Item(IntPosit), Int32)
                         Case "DateTime"
-                            ' Dates are written as text in the short date pattern of the user's
-                            ' format kept above. The column's NumberFormat below uses the same
-                            ' pattern.
-                            objs_To_Excel(i + rowStartValue, IntPosit) = FormatDateTime(CType(DS.Tables(0).Rows(i).Item(IntPosit), DateTime), DateFormat.ShortDate)
+                            ' Dates are written as date values. The column's NumberFormat below
+                            ' shows them in the short date pattern of the user's format kept
+                            ' above.
+                            objs_To_Excel(i + rowStartValue, IntPosit) = CType(DS.Tables(0).Rows(i).Item(IntPosit), DateTime)
                         Case Else
                             objs_To_Excel(i + rowStartValue, IntPosit) = DS.Tables(0).Rows(i).Item(IntPosit)
                     End Select
@@ -178,8 +179,7 @@ Partial Module VK
                         .NumberFormat = "0"
                     Case "DateTime"
                         .HorizontalAlignment = 3
-                        ' This is the same pattern as the text written for dates, so cell text and
-                        ' format agree.
+                        ' The date values are shown in the user's short date pattern.
                         .NumberFormat = System.Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat.ShortDatePattern
                     Case Else
 
@@ -213,11 +213,11 @@ Partial Module VK
 
         ' With alerts off, SaveAs replaces an existing file of the same name without asking.
         appMSExcel.DisplayAlerts = False
-        Try
             wbMSE.SaveAs(PathToFile.Trim)
             ' The automation instance is closed after saving. When opening is requested, the saved
             ' file is started in a separate Excel process.
             appMSExcel.Quit()
+            appMSExcel = Nothing
             If OpenExcel Then
                 ' ExcelPath is joined straight to "EXCEL.EXE", so it must end with a path
                 ' separator. Both paths are quoted so spaces survive.
@@ -227,8 +227,8 @@ Partial Module VK
             End If
 
         Catch Exc As Exception
-            ' Every failure in saving, quitting or opening lands here and is reported as a locked
-            ' or busy file.
+            ' Every failure from the culture switch through saving, quitting or opening lands here
+            ' and is reported as a locked or busy file.
             MsgBox("Ошибка записи в файл: " + PathToFile.Trim + vbCrLf + _
                                           "Возможно файл открыт или используется другим пользователем." _
                       , MsgBoxStyle.Exclamation, "Сообщение")
@@ -238,6 +238,10 @@ Partial Module VK
             ' The caller's DataSet is emptied after each export attempt, so it must not be reused.
             DS.Reset()
             DS.Clear()
+            If appMSExcel IsNot Nothing Then
+                appMSExcel.DisplayAlerts = False
+                appMSExcel.Quit()
+            End If
 
         End Try
     End Sub
