@@ -27,8 +27,9 @@ Partial Module VK
                                                               " ,  @BANK_ID       = " & pBANK_ID.ToString & _
                                                               " ,  @FLAG_TYPE_PS  = " & pFLAG_TYPE_PS.ToString _
                                                               , gConString)
-            ' DS is not cleared before Fill here, unlike the other readers, so rows already in DS
-            ' remain in Tables(0).
+            ' DS is cleared before Fill here, like the other readers, so Tables(0) holds only
+            ' this call's rows.
+            DS.Clear()
             da.Fill(DS)
 
             ' If empty - return
@@ -246,15 +247,15 @@ Partial Module VK
         Dim res_check As Integer = 0
 
         ' Ordinally, "01_3" and "01_4" lie between "01" and "02", so the direction-based range
-        ' lines also match them. Because later lines overwrite earlier ones, "01_3" with direction
-        ' "1" ends as 2, and "01_4" with direction "2" ends as 2. "02_3" and "02_4" sort after
+        ' lines also match them, except that the КЗ range line leaves out "01_3". Because later
+        ' lines overwrite earlier ones, "01_4" with direction "2" ends as 2. "02_3" and "02_4" sort after
         ' "02" and match only their own lines.
         If pPR_NOT_CALC.Trim.Length <= 0 Then
             ' Аванс
             If (pKODD >= "01" And pKODD <= "02" And pDIRECTION = "2" Or pKODD = "03") Then res_check = 1
             If (pKODD = "01_3" Or pKODD = "02_3") Then res_check = 1
             ' КЗ
-            If (pKODD >= "01" And pKODD <= "02" And pDIRECTION = "1") Then res_check = 2
+            If (pKODD >= "01" And pKODD <= "02" And pDIRECTION = "1" And pKODD <> "01_3") Then res_check = 2
             If (pKODD = "01_4" Or pKODD = "02_4") Then res_check = 2
             ' Кредит
             If (pKODD = "04" And pDIRECTION = "2" Or pKODD = "05") Then res_check = 3
