@@ -139,6 +139,7 @@ Partial Public Class FrmPS_Contract_138I
         tbN_DOC_PEREOF.Text = ""
         tbD_SIGN_PEREOF.Text = ""
         tbD_PRED_PEREOF.Text = ""
+        tbPRIM_PS_MOD.Text = ""
 
         Try
             da = New SqlClient.SqlDataAdapter("EXECUTE U_PS_MOD_SELECT_FOR_GRID " & _
