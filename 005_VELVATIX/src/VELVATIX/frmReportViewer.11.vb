@@ -191,6 +191,8 @@ Partial Public Class FrmReportViewer
                     Report1.RecordSelectionFormula = pSelectionFormula
                     ' Prints one collated copy of pages 1 to 9999.
                     Report1.PrintToPrinter(1, True, 1, 9999)
+                    Report1.Close()
+                    Report1.Dispose()
             End Select
 
         Catch ex As Exception
@@ -279,6 +281,8 @@ Partial Public Class FrmReportViewer
                 Case 1 'печать
                     Report1.RecordSelectionFormula = pSelectionFormula
                     Report1.PrintToPrinter(1, True, 1, 9999)
+                    Report1.Close()
+                    Report1.Dispose()
             End Select
 
         Catch ex As Exception
@@ -360,6 +364,8 @@ Partial Public Class FrmReportViewer
                 Case 1 'печать
                     Report1.RecordSelectionFormula = pSelectionFormula
                     Report1.PrintToPrinter(1, True, 1, 9999)
+                    Report1.Close()
+                    Report1.Dispose()
             End Select
 
         Catch ex As Exception
@@ -570,6 +576,8 @@ Partial Public Class FrmReportViewer
                     ' No RecordSelectionFormula is set in print mode. The printed rows depend only
                     ' on the parameters, as in preview.
                     Report1.PrintToPrinter(1, True, 1, 9999)
+                    Report1.Close()
+                    Report1.Dispose()
             End Select
 
         Catch ex As Exception
