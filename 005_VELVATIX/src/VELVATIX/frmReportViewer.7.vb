@@ -93,6 +93,8 @@ Partial Public Class FrmReportViewer
 					' One copy, collated, pages 1 to 9999; a longer report prints only its first
 					' 9999 pages.
 					OBJ_PS_REPORT.PrintToPrinter(1, True, 1, 9999)
+					OBJ_PS_REPORT.Close()
+					OBJ_PS_REPORT.Dispose()
 			End Select
 
 		Catch ex As Exception
@@ -183,6 +185,8 @@ Partial Public Class FrmReportViewer
 				' unused.
 				Case 1
 					OBJ_PS_REPORT.PrintToPrinter(1, True, 1, 9999)
+					OBJ_PS_REPORT.Close()
+					OBJ_PS_REPORT.Dispose()
 			End Select
 
 		Catch ex As Exception
@@ -264,6 +268,8 @@ Partial Public Class FrmReportViewer
 					Viewer.ReportSource = OBJ_PS_REPORT
 				Case 1
 					OBJ_PS_REPORT.PrintToPrinter(1, True, 1, 9999)
+					OBJ_PS_REPORT.Close()
+					OBJ_PS_REPORT.Dispose()
 			End Select
 
 		Catch ex As Exception
@@ -343,6 +349,8 @@ Partial Public Class FrmReportViewer
 					Viewer.ReportSource = OBJ_PS_REPORT
 				Case 1
 					OBJ_PS_REPORT.PrintToPrinter(1, True, 1, 9999)
+					OBJ_PS_REPORT.Close()
+					OBJ_PS_REPORT.Dispose()
 			End Select
 
 		Catch ex As Exception
