@@ -143,30 +143,32 @@ Public Class FrmStreamPrint
         Me.btnPrint.Enabled = False
         Me.btnClose.Enabled = False
         Cursor.Current = Cursors.WaitCursor
+        Try
 
-        ' Contract and credit passports use different report sets for the passport and the control
-        ' statement.
-        If VELVATIX.REFRESH.IsCurPS_Contract_From_Cmb() Then
-            If Me.rbPrintPS.Checked Then
-                FrmReportViewer.Print_Contract(1, VELVATIX.REFRESH.GetCurRESIDENT_ID.ToString, VELVATIX.REFRESH.GetCurPS_ID_From_Cmb.ToString, FrmMain.FCmbPS.Text)
+            ' Contract and credit passports use different report sets for the passport and the control
+            ' statement.
+            If VELVATIX.REFRESH.IsCurPS_Contract_From_Cmb() Then
+                If Me.rbPrintPS.Checked Then
+                    FrmReportViewer.Print_Contract(1, VELVATIX.REFRESH.GetCurRESIDENT_ID.ToString, VELVATIX.REFRESH.GetCurPS_ID_From_Cmb.ToString, FrmMain.FCmbPS.Text)
+                End If
+                If Me.rbPrintVBK.Checked Then
+                    FrmReportViewer.Print_VBK1_KONTRAKT(1, VELVATIX.REFRESH.GetCurRESIDENT_ID.ToString, VELVATIX.REFRESH.GetCurPS_ID_From_Cmb.ToString, "", "")
+                End If
+            Else
+                If Me.rbPrintPS.Checked Then
+                    FrmReportViewer.Print_Credit(1, VELVATIX.REFRESH.GetCurRESIDENT_ID.ToString, VELVATIX.REFRESH.GetCurPS_ID_From_Cmb.ToString, FrmMain.FCmbPS.Text)
+                End If
+                If Me.rbPrintVBK.Checked Then
+                    FrmReportViewer.Print_VBK_KREDIT(1, VELVATIX.REFRESH.GetCurRESIDENT_ID.ToString, VELVATIX.REFRESH.GetCurPS_ID_From_Cmb.ToString, "", "")
+                End If
             End If
-            If Me.rbPrintVBK.Checked Then
-                FrmReportViewer.Print_VBK1_KONTRAKT(1, VELVATIX.REFRESH.GetCurRESIDENT_ID.ToString, VELVATIX.REFRESH.GetCurPS_ID_From_Cmb.ToString, "", "")
-            End If
-        Else
-            If Me.rbPrintPS.Checked Then
-                FrmReportViewer.Print_Credit(1, VELVATIX.REFRESH.GetCurRESIDENT_ID.ToString, VELVATIX.REFRESH.GetCurPS_ID_From_Cmb.ToString, FrmMain.FCmbPS.Text)
-            End If
-            If Me.rbPrintVBK.Checked Then
-                FrmReportViewer.Print_VBK_KREDIT(1, VELVATIX.REFRESH.GetCurRESIDENT_ID.ToString, VELVATIX.REFRESH.GetCurPS_ID_From_Cmb.ToString, "", "")
-            End If
-        End If
 
-        PrintSPR()
-
-        Me.btnPrint.Enabled = True
-        Me.btnClose.Enabled = True
-        Cursor.Current = Cursors.Default
+            PrintSPR()
+        Finally
+            Me.btnPrint.Enabled = True
+            Me.btnClose.Enabled = True
+            Cursor.Current = Cursors.Default
+        End Try
     End Sub
 
 
