@@ -17,6 +17,7 @@ Partial Public Class FrmUnload
 
             LbCount.Text = ""
             GridDocCount = 0
+            BtnPreviewDoc.Enabled = False
 
             GridDoc.DataSource = Nothing
             GridDoc.TableStyles.Clear()
@@ -202,7 +203,7 @@ Partial Public Class FrmUnload
             ' CurrentRowIndex is zero-based. An empty table shows "0 / 0".
             LbCount.Text = IIf(GridDocCount = 0, "0", (GridDoc.CurrentRowIndex + 1).ToString) & " / " & GridDocCount.ToString
 
-            ' With zero rows the button's state is left as it was.
+            ' Enabled only when the list has rows.
             If GridDocCount > 0 Then
                 BtnPreviewDoc.Enabled = True
             End If
