@@ -92,6 +92,7 @@ Partial Public Class FrmUnload
             GridDoc.CaptionText = "Проекты Паспортов сделок"
             LbCount.Text = ""
             GridDocCount = 0
+            BtnPreviewDoc.Enabled = False
             GridDoc.DataSource = Nothing
             GridDoc.TableStyles.Clear()
             GridDoc.DataSource = DSXml.Tables("U_PS")
