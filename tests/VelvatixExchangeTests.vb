@@ -168,6 +168,26 @@ Public Class VelvatixExchangeTests
     End Sub
 
     <Fact>
+    Public Sub PreviewIsOffForAnEmptyListShownAfterAFilledOne()
+        Dim regnb As String = Nothing, nPs As String = Nothing
+        Dim bank As Integer = NewBankWithDocuments(regnb, nPs)
+        Dim enabled As New List(Of Boolean)
+        Using answer As New DialogAnswer(Steps(Sub(f)
+                                                   Pick(f, "cmbResidents", "Общество с ограниченной ответственностью ""Первый экспортёр""")
+                                                   Pick(f, "cmbBanks", BankName(bank))
+                                                   Click(f, "BtnMakeDS")
+                                                   ' One PS project, no certificate of currency operations; two PD, no RUB certificate.
+                                                   For Each list As String In {"btnShowPS", "btnShowSPR_VAL_OPR", "btnShowSPR_CONFIRM", "btnShowSPR_RUB"}
+                                                       Click(f, list)
+                                                       enabled.Add(Find(Of Button)(f, "BtnPreviewDoc").Enabled)
+                                                   Next
+                                               End Sub))
+            Menu(main, "MnuOb_Unload").PerformClick()
+        End Using
+        Assert.Equal({True, False, True, False}, enabled.ToArray())
+    End Sub
+
+    <Fact>
     Public Sub JournalIsFilteredItsEntryPreparedForResendingAndDeleted()
         Dim regnb As String = Nothing, nPs As String = Nothing
         Dim bank As Integer = NewBankWithDocuments(regnb, nPs)
