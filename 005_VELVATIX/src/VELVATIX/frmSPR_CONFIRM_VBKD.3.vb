@@ -212,7 +212,7 @@ Partial Public Class FrmSPR_CONFIRM_VBKD
 
         '-- сделал, после совещания от 28.03.2013 (перенес после отладки)
         If Not (Me.RadioBtn_138I.Checked = False And _
-                (Me.tbN_PS.Text.Substring(19, 1) = "5" Or Me.tbN_PS.Text.Substring(19, 1) = "6")) Then
+                (Mid(Me.tbN_PS.Text, 20, 1) = "5" Or Mid(Me.tbN_PS.Text, 20, 1) = "6")) Then
 
             If Me.cmbKODD.Text.Trim = "01" Or Me.cmbKODD.Text.Trim = "02" Or Me.cmbKODD.Text.Trim = "04" Or Me.cmbKODD.Text.Trim = "14" Then
                 If Me.cmbDIRECTION.Text.Trim.Length = 0 And Me.cmbDIRECTION.Enabled = True Then
