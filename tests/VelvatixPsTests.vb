@@ -618,6 +618,34 @@ Public Class VelvatixPsTests
         Assert.Equal(otherBank, CInt(PsRow(psId)("BANK_ID")))
     End Sub
 
+    ' The card's re-registration grid: deleting the only re-registration blanks its fields, its note too, so the
+    ' note of a re-registration no longer shown is not saved with the next one added.
+    <Fact>
+    Public Sub DeletingTheOnlyReRegistrationBlanksItsNote()
+        Dim psId As Integer = NewPs("1", "1", Date.Today, 930D)
+        Exec("EXECUTE U_PS_MOD_INSERT @RESIDENT_ID = 1, @PS_ID = @p0, @N_PS_MOD = '01', @D_PS_MOD = @p1, @N_DOC_PEREOF = 'ДС-1', " &
+             "@D_SIGN_PEREOF = @p1, @D_PRED_PEREOF = @p1, @PRIM = 'Старое примечание', @USER_ID = 'USER1', @MOD_ID = 0, @RC = 0",
+             psId, Date.Today)
+        Dim note As String = Nothing
+        Dim texts As List(Of String)
+        Using answer As PsUser = User(
+            Function(f)
+                If Not TypeOf f Is VELVATIX.FrmPS_Contract_138I Then Return False
+                Later(f, Sub()
+                             Press(Find(Of Button)(f, "btnDelPS_MOD"))
+                             note = Find(Of TextBox)(f, "tbPRIM_PS_MOD").Text
+                             f.Close()
+                         End Sub)
+                Return True
+            End Function)
+            ShowList(psId)
+            VELVATIX.FrmMain.ButtonEditClick()
+            texts = answer.Texts
+        End Using
+        Assert.Contains("Информация удалена.", texts)
+        Assert.Equal("", note)
+    End Sub
+
     ' ----------------------------------------------------------------------------------------------- card checks
     <Fact>
     Public Sub CardRefusesAPsNumberInTheWrongFormat()
