@@ -78,7 +78,7 @@ BEGIN
   SET k = IFNULL(TRIM(k), ''), d = IFNULL(TRIM(d), '');
   IF (k >= '01' AND k <= '02' AND d = '2') OR k = '03' THEN SET r = 1; END IF;
   IF k IN ('01_3', '02_3') THEN SET r = 1; END IF;
-  IF k >= '01' AND k <= '02' AND d = '1' THEN SET r = 2; END IF;
+  IF k >= '01' AND k <= '02' AND d = '1' AND k <> '01_3' THEN SET r = 2; END IF;
   IF k IN ('01_4', '02_4') THEN SET r = 2; END IF;
   IF (k = '04' AND d = '2') OR k = '05' THEN SET r = 3; END IF;
   IF k = '04_3' THEN SET r = 3; END IF;
