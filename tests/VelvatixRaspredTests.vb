@@ -387,6 +387,38 @@ Public Class VelvatixRaspredTests
         Assert.Null(Distributed(OPL2, PD1))
     End Sub
 
+    ' A customs declaration on exported goods (01_3) entered with direction 1 is still export of goods: the export
+    ' payments are offered and take it.
+    <Fact>
+    Public Sub ExportDeclarationWithDirectionOneIsDistributedOntoTheExportPayments()
+        Const PD_GTD As Integer = 91905
+        Query("INSERT INTO SPR_CONFIRM (PD_ID, RESIDENT_ID, PS_ID, SPR_ID, NPP, PRIZ_138, BANK_ID, KODD, DIRECTION, D_DOC, N_GTD, " &
+              "VALP, SUMP, VALK, SUMK, KKURS) VALUES (@p0, 1, @p1, NULL, 2, '1', 1, '01_3', '1', '2024-03-09', 'GTD-19-4', " &
+              "'840', 120, '840', 120, 1)", PD_GTD, PS_ID)
+        Try
+            Dim caption As String = "", offered As New List(Of Integer)
+            Dim texts As List(Of String) = InDialog(Sub()
+                                                        VELVATIX.FrmRaspSPR_CONFIRMOplata.RESIDENT_ID_Saved = 1
+                                                        VELVATIX.FrmRaspSPR_CONFIRMOplata.PD_ID_Saved = PD_GTD
+                                                        Call New VELVATIX.FrmRaspSPR_CONFIRMOplata().ShowDialog()
+                                                    End Sub, Sub(f)
+                caption = f.Text
+                Dim notRasp As DataGrid = Find(Of DataGrid)(f, "GridHandNotRasp")
+                offered = Ids(notRasp, "OPL_ID")
+                GoRow(notRasp, "OPL_ID", OPL2)
+                Find(Of TextBox)(f, "TxtSumRasp").Text = "120"
+                Press(f, "btnHandRasp")
+            End Sub, 1)
+            Assert.Equal("Распределение ПД на Платежи (Экспорт товаров)", caption)
+            Assert.Contains(OPL1, offered)
+            Assert.Equal("Распределение выполнено успешно.", texts(1))
+            Assert.Equal(120D, CDec(Distributed(OPL2, PD_GTD)))
+        Finally
+            Query("DELETE FROM OPLATA_SPR_CONFIRM WHERE RESIDENT_ID = 1 AND PD_ID = @p0", PD_GTD)
+            Query("DELETE FROM SPR_CONFIRM WHERE RESIDENT_ID = 1 AND PD_ID = @p0", PD_GTD)
+        End Try
+    End Sub
+
     <Fact>
     Public Sub AuditorChoosingARowByHandGetsNoDistributeButton()
         ' The auditor sees the three distribution forms but does not distribute: choosing a row in the currency of the
