@@ -367,7 +367,7 @@ Partial Public Class FrmSPR_VAL_OPRD_138I
     ''' the four listed codes. In every other case it is cleared and locked.
     ''' </summary>
     Private Sub SetEnabled_D_OZHID()
-        If cmbPS.Text.Trim.Length > 0 And Mid(cmbDIRECTION.Text.Trim, 1, 1) <> "1" And (cmbKODOP.Text.Trim = "11100" Or cmbKODOP.Text = "21100" Or cmbKODOP.Text = "23100" Or cmbKODOP.Text = "23110") Then
+        If cmbPS.Text.Trim.Length > 0 And Mid(cmbDIRECTION.Text.Trim, 1, 1) <> "1" And (cmbKODOP.Text.Trim = "11100" Or cmbKODOP.Text.Trim = "21100" Or cmbKODOP.Text.Trim = "23100" Or cmbKODOP.Text.Trim = "23110") Then
             tbD_OZHID.Enabled = True
         Else
             tbD_OZHID.Text = ""
