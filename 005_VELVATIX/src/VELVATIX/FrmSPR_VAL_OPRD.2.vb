@@ -434,7 +434,7 @@ Partial Public Class FrmSPR_VAL_OPRD
             '=====================================================================
 
             '1 - если ВХОДЯЩАЯ
-            If CInt(MYDATASET.Tables(0).Rows(0).Item("DIRECTION")) = 2 Then
+            If MYDATASET.Tables(0).Rows(0).Item("DIRECTION").ToString.Trim = "2" Then
                 '..............
                 'Присваиваем номер УВЕДОМЛЕНИЯ
                 '..............
