@@ -422,6 +422,35 @@ Public Class VelvatixCertificatesTests
         Assert.Equal({"Отсутствует Сумма операции."}, texts.ToArray())
     End Sub
 
+    ' Issue 46: the sums typed in a card (138-И and 117-И) before any currency is chosen are kept, and the cross-rate
+    ' is their ratio: two empty currency codes are no equal currencies.
+    <Fact>
+    Public Sub SumsTypedBeforeTheCurrenciesAreKept()
+        For Each radio As String In {"RadioBtn_138I", "RadioBtn_117I"}
+            OpenList("MnuInfoPayment", "FFrmSPR_VAL_OPR")
+            Dim shown As New List(Of Decimal)
+            Using answer As New DialogAnswer(Pick("cmdSPR", radio),
+                                             Later(Sub(f)
+                                                       For Each c As String In {"cmbVALP", "cmbVALK"}
+                                                           Find(Of ComboBox)(f, c).SelectedIndex = -1
+                                                           Find(Of ComboBox)(f, c).Text = ""
+                                                       Next
+                                                       Find(Of TextBox)(f, "tbSUMK").Text = "7500"
+                                                       Find(Of TextBox)(f, "tbSUMP").Text = "100"
+                                                       ' Leaving the payment sum, then the rate.
+                                                       For Each handler As String In {"tbSUMP_LostFocus", "tbKKURS_LostFocus"}
+                                                           f.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
+                                                           shown.Add(CDec(Find(Of TextBox)(f, "tbSUMK").Text))
+                                                           shown.Add(CDec(Find(Of TextBox)(f, "tbKKURS").Text))
+                                                       Next
+                                                       f.Close()
+                                                   End Sub))
+                VELVATIX.FrmMain.ButtonAddClick()
+            End Using
+            Assert.Equal({7500D, 75D, 7500D, 75D}, shown.ToArray())
+        Next
+    End Sub
+
     <Fact>
     Public Sub UnloadedCertificateIsNotDeleted()
         Dim spr As Integer = NextSpr("SPR_VAL_OPR")
