@@ -442,6 +442,33 @@ Public Class VelvatixPaymentsTests
         Assert.Equal(n + 2, Count("SPR_RUB"))
     End Sub
 
+    ' Issue 46: a payment without a direction (as a load from the bank may leave it) carried into a new certificate of
+    ' either form: the card is filled from it all the same.
+    <Fact>
+    Public Sub PaymentWithoutDirectionFillsTheNewCertificate()
+        For Each p In {(Prizl38:="1", Ps:=CObj(PS_ID), D:="20240201"), (Prizl38:="0", Ps:=CObj(Nothing), D:="20110201")}
+            Dim id As Integer = AddPayment(1, p.Ps, "1", "840", 100, p.D, p.Prizl38)
+            Query("UPDATE OPLATA SET DIRECTION = NULL WHERE OPL_ID = @P0", id)
+            ShowList()
+            GoRow(id)
+            Dim sump As String = Nothing
+            Dim card As Action(Of Form) = Later(Sub(f)
+                                                    If TypeOf f Is VELVATIX.FrmSPR_VAL_OPRD_138I OrElse TypeOf f Is VELVATIX.FrmSPR_VAL_OPRD Then
+                                                        sump = Find(Of TextBox)(f, "tbSUMP").Text
+                                                        f.Close()
+                                                    Else
+                                                        f.DialogResult = DialogResult.OK
+                                                    End If
+                                                End Sub)
+            Using answer As New DialogAnswer(card, card, card)
+                VELVATIX.FrmOplata.RunPerenosToNewSPR_VAL_OPR()
+                Assert.DoesNotContain(answer.Texts, Function(t) t.StartsWith("Ошибка"))
+            End Using
+            Assert.Equal(100D, CDec(sump))
+            Query("DELETE FROM OPLATA WHERE OPL_ID = @P0", id)
+        Next
+    End Sub
+
     ' A payment added from the currency-operation certificate list (its menu В Платёж): the card is filled from the
     ' certificate's current line.
     <Fact>
