@@ -176,6 +176,41 @@ Public Class VelvatixRequisitesTests
         Assert.DoesNotContain("Кузнецов Олег Викторович", Column(Grid("FrmUpolnomR"), "FIO"))
     End Sub
 
+    ' Issue 46: rouble accounts added in turn in the account card of a RUB certificate (bank and currency 643 locked, as
+    ' FrmSPR_RUBD opens it) with "clear the fields after adding" on: the locked currency stays, each is added.
+    <Fact>
+    Public Sub RoubleAccountsAreAddedInTurnWithTheFieldsCleared()
+        OpenList("MnuAccounts", "FFrmScheta")
+        ' As ValueType, so that the boxed structure itself is set, not a copy of it.
+        Dim last As ValueType = CType(GetGlobal("gLastAddedID"), ValueType)
+        last.GetType().GetField("BANK_ID").SetValue(last, 1)
+        SetGlobal("gLastAddedID", last)
+        VELVATIX.FrmSchetaD.Priz_ADD = True
+        VELVATIX.FrmSchetaD.RESIDENT_ID_Saved = 1
+        VELVATIX.FrmSchetaD.Priz_ADD_from_Forms = 643
+        VELVATIX.FrmSchetaD.Priz_Clear_Fields = True
+        Dim numbers As String() = {"40702810900000000031", "40702810900000000032"}
+        Try
+            Using card As New VELVATIX.FrmSchetaD, answer As New DialogAnswer(Later(Sub(f)
+                                                                                         For Each n As String In numbers
+                                                                                             Find(Of TextBox)(f, "TxtNumberSchet").Text = n
+                                                                                             Find(Of Button)(f, "BtnAdd").PerformClick()
+                                                                                         Next
+                                                                                         f.Close()
+                                                                                     End Sub), DialogResult.OK, DialogResult.OK)
+                card.ShowDialog()
+                Assert.Equal({"Счёт добавлен в базу данных.", "Счёт добавлен в базу данных."}, answer.Texts.Skip(1).ToArray())
+            End Using
+            For Each n As String In numbers
+                Assert.Equal("643", Query("SELECT KODV FROM SCHET WHERE RESIDENT_ID = 1 AND N_SCHET = @p0", n).Rows(0)("KODV"))
+            Next
+        Finally
+            VELVATIX.FrmSchetaD.Priz_Clear_Fields = False
+            VELVATIX.FrmSchetaD.Priz_ADD_from_Forms = 0
+            Query("DELETE FROM SCHET WHERE RESIDENT_ID = 1 AND N_SCHET IN (@p0, @p1)", numbers(0), numbers(1))
+        End Try
+    End Sub
+
     <Fact>
     Public Sub AccountIsAddedEditedAndDeletedFromItsList()
         OpenList("MnuAccounts", "FFrmScheta")
