@@ -548,12 +548,8 @@ Partial Public Class FrmReportViewer
             ' Viewer must already be assigned. Apart from the error box and releasing the report
             ' previously shown, this is the only outcome of the method.
             Viewer.SelectionFormula = ""
-            Dim oldReport As CrystalDecisions.CrystalReports.Engine.ReportDocument = TryCast(Viewer.ReportSource, CrystalDecisions.CrystalReports.Engine.ReportDocument)
+            CloseReportSource(Viewer)
             Viewer.ReportSource = myReport
-            If oldReport IsNot Nothing AndAlso oldReport IsNot myReport Then
-                oldReport.Close()
-                oldReport.Dispose()
-            End If
         Catch ex As Exception
             MsgBox(ex.ToString, MsgBoxStyle.OkOnly)
         End Try
