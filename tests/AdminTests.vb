@@ -256,7 +256,7 @@ Public Class AdminTests
         Assert.Equal("pw", Query("EXECUTE U_USERS_SELECT_BY_ID @USER_ID = @P0", id).Rows(0)("USER_PW"))
     End Sub
 
-    ' Issue 40: the user list, dropped down, shows the users' IDs (Mono drew its rows blank at the designer's ItemHeight 13):
+    ' The user list, dropped down, shows the users' IDs (Mono drew its rows blank at the designer's ItemHeight 13):
     ' dark text pixels in its first rows as the X server shows them.
     <Fact>
     Public Sub UserListDropsDownWithItsIdsDrawn()
@@ -456,7 +456,7 @@ Public Class AdminTests
         Assert.True(main.MdiChildren(0).Enabled)
     End Sub
 
-    ' Under Mono each tab shows the designer's layout: every visible control lies inside its page (issue 34).
+    ' Under Mono each tab shows the designer's layout: every visible control lies inside its page.
     <Fact>
     Public Sub AccessTypesTabsHoldTheirControls()
         LogInAdmin()

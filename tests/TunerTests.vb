@@ -67,7 +67,7 @@ Public Class TunerTests
         Return f
     End Function
 
-    ' ---- settings files (issue 4) ----
+    ' ---- settings files ----
 
     <Fact>
     Public Sub ReadCCFEAINI_ReadsTheFourConnectionKeys()
@@ -196,7 +196,7 @@ Public Class TunerTests
                 Assert.Equal("Информация удалена из базы данных.", answer.Texts(1))
             End Using
             Assert.Equal(0, Query("SELECT 1 FROM RESIDENTS WHERE RESIDENT_ID = @P0", id).Rows.Count)
-            ' The grid keeps its columns through the reloads (issue 27).
+            ' The grid keeps its columns through the reloads.
             Assert.Equal("Идентификационный номер налогоплательщика (ИНН)", FrmTuner.FTS.GridColumnStyles("INN").HeaderText)
         End Using
     End Sub
@@ -229,7 +229,7 @@ Public Class TunerTests
         End Using
     End Sub
 
-    ' Under Mono each tab shows the designer's layout: every control lies inside its page (issue 34).
+    ' Under Mono each tab shows the designer's layout: every control lies inside its page.
     <Fact>
     Public Sub TabsHoldTheirControls()
         LogIn()

@@ -4,7 +4,7 @@ Imports System.IO
 Imports System.Reflection
 
 ''' <summary>
-''' VELVATIX's certificates (issue 17): of currency operations (СВО, FrmSPR_VAL_OPR and its cards for 117-И and
+''' VELVATIX's certificates: of currency operations (СВО, FrmSPR_VAL_OPR and its cards for 117-И and
 ''' 138-И) and of receipts of RF currency (СПВРФ, FrmSPR_RUB and FrmSPR_RUBD), opened from FrmMain's Документы menu
 ''' as MDI children and worked through FrmMain's Add/Edit/Delete buttons and the lists' menus, their lists from
 ''' Отчёты (FrmOTCHET_SPR) and their print settings, against db/55_certificates.sql. The user is USER1 of
@@ -22,7 +22,7 @@ Public Class VelvatixCertificatesTests
             Dim setFile As String = Environment.GetEnvironmentVariable("CERT_TESTS_SET")
             If setFile Is Nothing Then setFile = Path.Combine(Path.GetTempPath(), "velvatix_spr_" & Guid.NewGuid().ToString("N") & ".SET")
             Logon("USER1", "user1", setFile, numbers:=True)
-            ' The deadline warnings (Сервис -> Контроль сроков, issue 20) are the user's choice: off here.
+            ' The deadline warnings (Сервис -> Контроль сроков) are the user's choice: off here.
             VELVATIX.FrmReportViewer.blnWarnAuto = False
             main = ShowMain()
         End If
@@ -422,7 +422,7 @@ Public Class VelvatixCertificatesTests
         Assert.Equal({"Отсутствует Сумма операции."}, texts.ToArray())
     End Sub
 
-    ' Issue 46: the sums typed in a card (138-И and 117-И) before any currency is chosen are kept, and the cross-rate
+    ' The sums typed in a card (138-И and 117-И) before any currency is chosen are kept, and the cross-rate
     ' is their ratio: two empty currency codes are no equal currencies.
     <Fact>
     Public Sub SumsTypedBeforeTheCurrenciesAreKept()

@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Reflection
 
 ''' <summary>
-''' VELVATIX's contracts (issue 14): the contract list FrmDOGOVOR with its filters, the contract and credit
+''' VELVATIX's contracts: the contract list FrmDOGOVOR with its filters, the contract and credit
 ''' cards, and the bank control sheet sections tied to a PS (tranches, principal-debt changes, credit as
 ''' prepayment or deferral, obligations met otherwise, security), the contract reports and the global contract
 ''' search, against db/52_contracts.sql. The user is USER1 of db/00_base.sql. The tests start behind the licence
@@ -282,7 +282,7 @@ Public Class VelvatixContractsTests
         Assert.Equal("5", Query("SELECT VID_KONTR FROM DOGOVOR WHERE RESIDENT_ID = 1 AND N_KONTR = @p0", credit).Rows(0)(0))
     End Sub
 
-    ' Issue 28: the document images opened from the contract list are headed with the contract chosen there.
+    ' The document images opened from the contract list are headed with the contract chosen there.
     <Fact>
     Public Sub DocumentImagesOfAContractAreHeadedWithIt()
         Dim number As String = Unique("Об-")
@@ -440,7 +440,7 @@ Public Class VelvatixContractsTests
         End Using
     End Sub
 
-    ' Issue 27: the sections of the bank control sheet open on a PS without records in the shown main window (the
+    ' The sections of the bank control sheet open on a PS without records in the shown main window (the
     ' empty grid takes the focus as each one becomes the active list), and the program goes on.
     <Fact>
     Public Sub EmptyControlSheetListsOpenAndTheProgramGoesOn()
@@ -453,7 +453,7 @@ Public Class VelvatixContractsTests
         Assert.Equal(0, VELVATIX.FrmOBESPECH.intFGridRowCount)
     End Sub
 
-    ' Issue 33: Tab in an empty list, handed to the focused grid as the message loop hands it, leaves the program
+    ' Tab in an empty list, handed to the focused grid as the message loop hands it, leaves the program
     ' running.
     <Fact>
     Public Sub TabInAnEmptyListLeavesTheProgramRunning()

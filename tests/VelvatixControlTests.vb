@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' VELVATIX's to-do lists and control (issue 20): Список дел's PS lists, warnings (FrmWarn), violations (FrmViol),
+''' VELVATIX's to-do lists and control: Список дел's PS lists, warnings (FrmWarn), violations (FrmViol),
 ''' control of contract terms (FrmContrSrok, FrmContrSrokDogovor) and of expected dates (FrmContrD_OZHID), each
 ''' opened from FrmMain's menu, and the main window's status-bar warnings with their Сервис / Настройка switches,
 ''' against db/58_control.sql. Reports show as the Crystal stand-in's listings. The user is USER9, added here with

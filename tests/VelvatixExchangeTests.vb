@@ -1,7 +1,7 @@
 Imports System.IO
 
 ''' <summary>
-''' VELVATIX's exchange with the bank (issue 21): the unload of PS projects and certificates into the .oub file
+''' VELVATIX's exchange with the bank: the unload of PS projects and certificates into the .oub file
 ''' (FrmUnload), its journal (FrmUnload_Jour), the statistics (FrmStat), and the loads of bank files in the CB
 ''' format before 138-I (FrmLoadFormatCB, "Приём информации из Банка") and after it (FrmLoadFormatCB_138I), each
 ''' opened from FrmMain's menu against db/59_exchange.sql. The user is USER1; the tests begin behind the licence

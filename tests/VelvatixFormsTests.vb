@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Reflection
 
 ''' <summary>
-''' VELVATIX dialogs the first commit used but lacked (issue 11), opened as their callers open them:
+''' VELVATIX dialogs the first commit used but lacked, opened as their callers open them:
 ''' the signer of a VBK before it is printed, and the contract card as a PS card's "new contract"
 ''' button opens it. The user is USER1 of db/00_base.sql, logged on as FrmPassword does.
 ''' </summary>
@@ -120,7 +120,7 @@ Public Class VelvatixFormsTests
         card.Dispose()
     End Sub
 
-    ' Issue 34: Mono scales a window of AutoScaleBaseSize as it loads. Each form with tab pages is shown (with no
+    ' Mono scales a window of AutoScaleBaseSize as it loads. Each form with tab pages is shown (with no
     ' participant or record chosen most say so and close, scaled all the same); every control of each page lies inside
     ' its page.
     <Fact>

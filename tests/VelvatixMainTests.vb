@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Reflection
 
 ''' <summary>
-''' The main program's start and main window (issue 12): login, change of one's own password, the licence check
+''' The main program's start and main window: login, change of one's own password, the licence check
 ''' when the window loads, and behind it (the participant combos filled as Load_CmbResidents fills them after a
 ''' passed check) the participant and PS, the access type, the companion programs, About, exit and restart.
 ''' </summary>

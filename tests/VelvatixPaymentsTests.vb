@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Reflection
 
 ''' <summary>
-''' VELVATIX's payments (issue 16): the list FrmOplata with its filters, legend, grid settings and totals, the card
+''' VELVATIX's payments: the list FrmOplata with its filters, legend, grid settings and totals, the card
 ''' FrmOplataD (add, edit, copy, delete) with its checks, the transfer into certificates, the payment-form and
 ''' operation-code settings and the payment reports, against db/54_payments.sql. The user is USER1. The tests start
 ''' behind the licence check: FrmMain's participant combos get participant 1 the way Load_CmbResidents fills them
@@ -442,7 +442,7 @@ Public Class VelvatixPaymentsTests
         Assert.Equal(n + 2, Count("SPR_RUB"))
     End Sub
 
-    ' Issue 46: a payment without a direction (as a load from the bank may leave it) carried into a new certificate of
+    ' A payment without a direction (as a load from the bank may leave it) carried into a new certificate of
     ' either form: the card is filled from it all the same.
     <Fact>
     Public Sub PaymentWithoutDirectionFillsTheNewCertificate()

@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Reflection
 
 ''' <summary>
-''' VELVATIX's supporting documents (ПД) and their certificates (СПД, issue 18): the PD list FrmPD with its filters,
+''' VELVATIX's supporting documents (ПД) and their certificates (СПД): the PD list FrmPD with its filters,
 ''' card, certificate membership, legend and extended filter; the certificate list FrmSPR_CONFIRM with its filters,
 ''' view and print; the cards FrmSPR_CONFIRMD (258-П) and FrmSPR_CONFIRMD_138I with their checks; delete and exclude
 ''' (FrmSPR_CONFIRM_Q2); the card's settings; the reports and the global search, against db/56_pd.sql. The user is
@@ -23,7 +23,7 @@ Public Class VelvatixPdTests
             main = ShowMain()
         End If
         SetGlobal("gUserRole", "USER")
-        ' The warnings after each reload (U_WARNING_*) are issue 20's: not asked for here.
+        ' The warnings after each reload (U_WARNING_*) belong to the control tests: not asked for here.
         VELVATIX.FrmReportViewer.blnWarnAuto = False
         For Each name As String In {"PS", "D_DOC", "KODD", "DIRECTION", "N_GTD", "VALP", "SUMP", "VALK", "SUMK"}
             SetGlobal("blnTunerSPR_CONFIRMDDouble" & name, "0")

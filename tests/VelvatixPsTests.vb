@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports System.Reflection
 
 ''' <summary>
-''' VELVATIX's deal passports (issue 15): the PS list and its filters, new PS through the kind question and the
+''' VELVATIX's deal passports: the PS list and its filters, new PS through the kind question and the
 ''' card, 117-И brought to 138-И, delete and close, view and print, the PS reports and the global search.
 ''' The user is USER1 of db/00_base.sql, logged on as FrmPassword does. The tests begin behind the licence check:
 ''' FrmMain's participant combos hold participant 1 as Load_CmbResidents lists a participant whose key passed.
@@ -278,7 +278,7 @@ Public Class VelvatixPsTests
         End Using
     End Sub
 
-    ' Issue 27: a reload (Обновить, a filter, after add, edit or delete) keeps the list's table style: its key
+    ' A reload (Обновить, a filter, after add, edit or delete) keeps the list's table style: its key
     ' columns hidden, its own headers.
     <Fact>
     Public Sub PsListKeepsItsColumnsAfterAReload()
@@ -547,7 +547,7 @@ Public Class VelvatixPsTests
         Assert.Equal(600D, CDec(lenders("SUMP")))
     End Sub
 
-    ' Issue 44: a repayment row of the credit card (117-И) with only its interest date and sum is added; the empty
+    ' A repayment row of the credit card (117-И) with only its interest date and sum is added; the empty
     ' principal date is not compared with the PS signing date.
     <Fact>
     Public Sub CreditPsCardAddsAnInterestOnlyRepayment()
@@ -579,7 +579,7 @@ Public Class VelvatixPsTests
         Assert.Equal(50D, CDec(row("SUM_PROC")))
     End Sub
 
-    ' Issue 44: a credit PS with no payments, certificates or bank documents yet moves to another bank in its card.
+    ' A credit PS with no payments, certificates or bank documents yet moves to another bank in its card.
     <Fact>
     Public Sub CreditPsWithoutDocumentsMovesToAnotherBankInItsCard()
         Dim psId As Integer = NewPs("5", "1", Date.Today, 920D)

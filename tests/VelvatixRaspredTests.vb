@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.Reflection
 
 ''' <summary>
-''' VELVATIX's distribution (Распределение, issue 19): a payment onto supporting documents (FrmRaspOplataSPR_CONFIRM), a
+''' VELVATIX's distribution (Распределение): a payment onto supporting documents (FrmRaspOplataSPR_CONFIRM), a
 ''' return onto payments (FrmRaspOplataOplata), a document onto payments (FrmRaspSPR_CONFIRMOplata from the PD list and
 ''' the СПД list), ToolBar2's Распределение drop-down, the mass distribution and its mass cancel (FrmAllRASPRED,
 ''' FrmAllRASPREDCancel) and the control report (FrmOTCHET_RASPRED), against db/57_raspred.sql. The user is USER1. The

@@ -3,7 +3,7 @@ Imports System.IO
 Imports System.Reflection
 
 ''' <summary>
-''' VELVATIX's participant requisites (issue 13): the lists of authorised banks, authorised persons, accounts,
+''' VELVATIX's participant requisites: the lists of authorised banks, authorised persons, accounts,
 ''' foreign partners and their banks, each opened from FrmMain's Реквизиты menu as an MDI child, and their
 ''' editors opened by FrmMain's Add/Edit/Delete buttons on the active list, against db/51_requisites.sql.
 ''' The user is USER1 of db/00_base.sql, started as VK.AppMain starts the program. The tests begin behind the
@@ -176,7 +176,7 @@ Public Class VelvatixRequisitesTests
         Assert.DoesNotContain("Кузнецов Олег Викторович", Column(Grid("FrmUpolnomR"), "FIO"))
     End Sub
 
-    ' Issue 46: rouble accounts added in turn in the account card of a RUB certificate (bank and currency 643 locked, as
+    ' Rouble accounts added in turn in the account card of a RUB certificate (bank and currency 643 locked, as
     ' FrmSPR_RUBD opens it) with "clear the fields after adding" on: the locked currency stays, each is added.
     <Fact>
     Public Sub RoubleAccountsAreAddedInTurnWithTheFieldsCleared()
@@ -353,7 +353,7 @@ Public Class VelvatixRequisitesTests
         Assert.Equal("00032537", g(g.CurrentRowIndex, col).ToString())
     End Sub
 
-    ' Issue 33: a list closed and opened again comes up in front of the other lists.
+    ' A list closed and opened again comes up in front of the other lists.
     <Fact>
     Public Sub ListOpenedAgainIsInFront()
         Dim accounts As Form = OpenList("MnuAccounts", "FFrmScheta")
@@ -367,7 +367,7 @@ Public Class VelvatixRequisitesTests
         Assert.True(Array.IndexOf(stacked, banksFrame) > Array.IndexOf(stacked, accountsFrame))
     End Sub
 
-    ' Issue 33: with nothing on the clipboard the context menu of a cell opens in both lists (its Popup raised as a
+    ' With nothing on the clipboard the context menu of a cell opens in both lists (its Popup raised as a
     ' right-click raises it), Copy offered and Paste not.
     <Fact>
     Public Sub CellMenuOpensWithAnEmptyClipboard()
@@ -439,10 +439,10 @@ Public Class VelvatixRequisitesTests
         End Using
         Dim ts As DataGridTableStyle = CType(ListField("FrmBanks", "FTS"), DataGridTableStyle)
         Assert.Equal(0, ts.GridColumnStyles("OKATO").Width)
-        ' The list shows the new layout at once: its columns are bound to the data (issue 27).
+        ' The list shows the new layout at once: its columns are bound to the data.
         Assert.NotNull(ts.GridColumnStyles("NAMEB").PropertyDescriptor)
 
-        ' A reload (Обновить) keeps it (issue 27). On leaving the program (SaveAndExit) the layout goes to the SET
+        ' A reload (Обновить) keeps it. On leaving the program (SaveAndExit) the layout goes to the SET
         ' file, section [GRID], and comes back from it.
         App.GetType("VELVATIX.FrmBanks", True).GetMethod("Load_Grid").Invoke(Nothing, {0})
         Dim setFile As String = CStr(GetGlobal("gCCFEASETFileName"))

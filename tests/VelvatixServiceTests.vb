@@ -2,7 +2,7 @@ Imports System.Diagnostics
 Imports System.IO
 
 ''' <summary>
-''' VELVATIX's service functions (issue 22): the system calendar, the global searches stepping through their hits,
+''' VELVATIX's service functions: the system calendar, the global searches stepping through their hits,
 ''' stream printing through the Crystal stand-in, the print and form settings of Сервис → Настройка kept across a
 ''' restart, document images, export of a list to Excel and the search in a combo, against db/60_service.sql.
 ''' The user is USER1 of db/00_base.sql. The tests start behind the licence check: FrmMain loads and its check
@@ -369,7 +369,7 @@ Public Class VelvatixServiceTests
         VELVATIX.FrmMain.FFrmFiles.Close()
     End Sub
 
-    ' Issue 39: the document images opened from the menu with no document chosen (no PS yet) show their empty list
+    ' The document images opened from the menu with no document chosen (no PS yet) show their empty list
     ' (Mono's DataGrid, left unbound, failed as soon as the list was shown and its grid lost the focus).
     <Fact>
     Public Sub DocumentImagesWithNoDocumentChosenShowAnEmptyList()
