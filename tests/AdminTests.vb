@@ -175,7 +175,7 @@ Public Class AdminTests
         Return Query("EXECUTE U_ACCESS_TYPES_USERS_SELECT").Select("USER_ID = '" & userId & "'")(0)("TYPE_NOTES")
     End Function
 
-    ' ---- 1. log in ----
+    ' ---- log in ----
 
     <Fact>
     Public Sub LoginRefusesWrongPassword()
@@ -192,7 +192,7 @@ Public Class AdminTests
         LogInAdmin()
     End Sub
 
-    ' ---- 2. users: add, edit, block; the checks of FrmChange ----
+    ' ---- users: add, edit, block; the checks of FrmChange ----
 
     <Fact>
     Public Sub UserIsAddedEditedAndBlocked()
@@ -275,7 +275,7 @@ Public Class AdminTests
         End Using
     End Sub
 
-    ' ---- 3. the participants a USER may see ----
+    ' ---- the participants a USER may see ----
 
     <Fact>
     Public Sub ParticipantsOfUserAreSelectedAllAndNone()
@@ -312,7 +312,7 @@ Public Class AdminTests
         Assert.Equal(1, seen)
     End Sub
 
-    ' ---- 4. SQL login of a user ----
+    ' ---- SQL login of a user ----
 
     <Fact>
     Public Sub UserIsMappedToSqlLogin()
@@ -350,7 +350,7 @@ Public Class AdminTests
         LogInAdmin()
     End Sub
 
-    ' ---- 5. access types: add, based on, rename, delete ----
+    ' ---- access types: add, based on, rename, delete ----
 
     <Fact>
     Public Sub AccessTypeIsAddedCopiedRenamedAndDeleted()
@@ -469,7 +469,7 @@ Public Class AdminTests
         Next
     End Sub
 
-    ' ---- 6. menu permissions, with the check that no two types withhold the same ----
+    ' ---- menu permissions, with the check that no two types withhold the same ----
 
     <Fact>
     Public Sub MenuPermissionsAreSavedAndNotDuplicated()
@@ -516,7 +516,7 @@ Public Class AdminTests
         Next
     End Sub
 
-    ' ---- 7. access types of users ----
+    ' ---- access types of users ----
 
     <Fact>
     Public Sub AccessTypeIsAssignedWithdrawnAndGuardedOnDelete()
@@ -567,7 +567,7 @@ Public Class AdminTests
         Assert.Equal(DBNull.Value, UserType("AUDIT1"))
     End Sub
 
-    ' ---- 8. about ----
+    ' ---- about ----
 
     <Fact>
     Public Sub AboutShowsProgramAndDatabase()

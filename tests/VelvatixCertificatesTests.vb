@@ -155,7 +155,7 @@ Public Class VelvatixCertificatesTests
         Return Rows(VELVATIX.FrmSPR_VAL_OPR.FGrid).Cast(Of DataRowView)().Select(Function(r) CInt(r("VO_ID"))).ToList()
     End Function
 
-    ' ---- job 1: the list of certificates of currency operations, its filters, view and print, to payment ----
+    ' ---- the list of certificates of currency operations, its filters, view and print, to payment ----
 
     <Fact>
     Public Sub CurrencyOperationListFiltersViewsAndPrints()
@@ -253,7 +253,7 @@ Public Class VelvatixCertificatesTests
         Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(f) TypeOf f Is VELVATIX.FrmOplataD)
     End Sub
 
-    ' ---- job 2: certificates and lines added (138-И and 117-И), edited, unload date cleared, deleted ----
+    ' ---- certificates and lines added (138-И and 117-И), edited, unload date cleared, deleted ----
 
     <Fact>
     Public Sub CertificateOf138IIsAddedGivenALineAndCorrected()
@@ -465,7 +465,7 @@ Public Class VelvatixCertificatesTests
         Assert.Equal(1, Query("EXECUTE U_SPR_VAL_OPR_SELECT_BY_ID @RESIDENT_ID = 1, @SPR_ID = @p0", spr).Rows.Count)
     End Sub
 
-    ' ---- jobs 3 and 4: certificates of receipts of RF currency ----
+    ' ---- certificates of receipts of RF currency ----
 
     Private Shared Sub SeedRub(spr As Integer, npp As Integer, dZach As Date, dPredBank As Object, sum As Integer)
         Dim t As DataTable = Query("EXECUTE U_SPR_RUB_INSERT @RESIDENT_ID = 1, @SPR_ID = @p0, @NPP = @p1, @BANK_ID = 1, @SCHET_ID = 3, " &
@@ -563,7 +563,7 @@ Public Class VelvatixCertificatesTests
         Assert.Equal(0, Query("EXECUTE U_SPR_RUB_SELECT_BY_ID @RESIDENT_ID = 1, @SPR_ID = @p0", spr).Rows.Count)
     End Sub
 
-    ' ---- job 5: the lists of certificates from Отчёты ----
+    ' ---- the lists of certificates from Отчёты ----
 
     <Fact>
     Public Sub ReportsListCertificatesByTheirConditions()
@@ -588,7 +588,7 @@ Public Class VelvatixCertificatesTests
         Assert.Contains("{U_CRP_SPR_RUB_SELECT_ALL;1.VALK} = '840'", formula(1))
     End Sub
 
-    ' ---- job 6: print settings of the certificates (Сервис -> Настройка), kept across restarts ----
+    ' ---- print settings of the certificates (Сервис -> Настройка), kept across restarts ----
 
     ''' <summary>
     ''' Leaving the program ends the process (VB End), so the settings are changed and the program left in a second

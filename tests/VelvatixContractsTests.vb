@@ -146,7 +146,7 @@ Public Class VelvatixContractsTests
         Return Column(VELVATIX.FrmDOGOVOR.FGrid, "N_KONTR")
     End Function
 
-    ' Job 1: the contract list of the current participant, its filters (FrmMain's Фильтр drop-down), legend and
+    ' The contract list of the current participant, its filters (FrmMain's Фильтр drop-down), legend and
     ' grid settings.
     <Fact>
     Public Sub ContractListFiltersItsContractsAndShowsLegendAndGridSettings()
@@ -224,7 +224,7 @@ Public Class VelvatixContractsTests
                               End Sub, close:=False)
     End Function
 
-    ' Job 2: a new contract and a supplement to it through the kind question and the contract card; a credit
+    ' A new contract and a supplement to it through the kind question and the contract card; a credit
     ' agreement through the credit card; edit and delete from the list.
     <Fact>
     Public Sub NewContractAndSupplementAreAddedEditedAndDeleted()
@@ -368,7 +368,7 @@ Public Class VelvatixContractsTests
         Return NewPS(dogId, "5")
     End Function
 
-    ' Job 3: credit tranches of a credit PS, in the currencies of its contract.
+    ' Credit tranches of a credit PS, in the currencies of its contract.
     <Fact>
     Public Sub TranchesAreAddedEditedAndDeleted()
         Dim ps As Integer = CreditPS()
@@ -401,7 +401,7 @@ Public Class VelvatixContractsTests
         Assert.Equal(0, Query("EXECUTE U_TRANSH_SELECT @RESIDENT_ID = 1, @PS_ID = @p0", ps).Rows.Count)
     End Sub
 
-    ' Job 4: principal-debt changes of a credit PS: an opening debt in a new currency, then the write-off of the
+    ' Principal-debt changes of a credit PS: an opening debt in a new currency, then the write-off of the
     ' current debt in that currency as U_PS_CALC_SUM_ZADOL computes it; a date after 138-И came in is refused.
     <Fact>
     Public Sub PrincipalDebtChangesAreRecordedAndTheCurrentDebtIsCalculated()
@@ -466,7 +466,7 @@ Public Class VelvatixContractsTests
         Assert.Equal(0, VELVATIX.FrmKREDIT.intFGridRowCount)
     End Sub
 
-    ' Job 5: credit given as prepayment or deferral, under a contract PS, filled from the pickers over
+    ' Credit given as prepayment or deferral, under a contract PS, filled from the pickers over
     ' sections II and III of the bank control sheet (operation 21030 reserves 10 % for 180 days).
     <Fact>
     Public Sub CreditAsPrepaymentIsFilledFromTheControlSheetAndSaved()
@@ -507,7 +507,7 @@ Public Class VelvatixContractsTests
         Assert.Equal({"1"}, Column(VELVATIX.FrmKREDIT.FGrid, "KR_ID").ToArray())
     End Sub
 
-    ' Job 6: obligations of a credit PS met by other means; a date after 138-И came in is refused.
+    ' Obligations of a credit PS met by other means; a date after 138-И came in is refused.
     <Fact>
     Public Sub ObligationsMetOtherwiseAreAddedAndDeleted()
         Dim ps As Integer = CreditPS()
@@ -537,7 +537,7 @@ Public Class VelvatixContractsTests
         Assert.Equal({"1"}, Column(VELVATIX.FrmISPOLNEN.FGrid, "IS_ID").ToArray())
     End Sub
 
-    ' Job 7: security for the obligations of a contract PS; a cross rate of 1 between different currencies is refused.
+    ' Security for the obligations of a contract PS; a cross rate of 1 between different currencies is refused.
     <Fact>
     Public Sub SecurityIsAddedEditedAndDeleted()
         Dim ps As Integer = NewPS(NewContract("1", Unique("Об-")), "1")
@@ -578,7 +578,7 @@ Public Class VelvatixContractsTests
         Assert.Equal({"1"}, Column(VELVATIX.FrmOBESPECH.FGrid, "OB_ID").ToArray())
     End Sub
 
-    ' Job 8: each contract report opens from Отчёты and shows in the report window with the filters its form
+    ' Each contract report opens from Отчёты and shows in the report window with the filters its form
     ' computed; "main information" lists the participant's contracts from U_DOGOVOR_SELECT_FOR_REPORTS.
     <Fact>
     Public Sub ContractReportsOpenFromTheReportsMenu()
@@ -620,7 +620,7 @@ Public Class VelvatixContractsTests
         Next
     End Sub
 
-    ' Job 9: the global contract search positions the main window on the participant and opens the list on the
+    ' The global contract search positions the main window on the participant and opens the list on the
     ' contract found.
     <Fact>
     Public Sub GlobalSearchOpensTheListOnTheContractFound()

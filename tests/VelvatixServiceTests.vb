@@ -83,7 +83,7 @@ Public Class VelvatixServiceTests
         Return New HashSet(Of String)(Directory.GetFiles(Path.GetTempPath(), "*.prn.txt"))
     End Function
 
-    ' Job 1: a working day is made non-working and shown bold; setting it non-working again is refused, and an
+    ' A working day is made non-working and shown bold; setting it non-working again is refused, and an
     ' auditor may look but not save.
     <Fact>
     Public Sub CalendarDayIsSetNonWorkingOnceAndAuditOnlyReads()
@@ -117,7 +117,7 @@ Public Class VelvatixServiceTests
         End Try
     End Sub
 
-    ' Job 2: each global search steps down and up through its hits, placing the main window (and the list opened)
+    ' Each global search steps down and up through its hits, placing the main window (and the list opened)
     ' on each; a search without hits says so.
     <Fact>
     Public Sub GlobalSearchesStepThroughTheirHits()
@@ -174,7 +174,7 @@ Public Class VelvatixServiceTests
         Return seen
     End Function
 
-    ' Job 3: stream printing for the current PS prints its PS, VBK (its section II given the PS) and the certificates
+    ' Stream printing for the current PS prints its PS, VBK (its section II given the PS) and the certificates
     ' ticked.
     <Fact>
     Public Sub StreamPrintOfTheCurrentPsPrintsItsDocuments()
@@ -224,7 +224,7 @@ Public Class VelvatixServiceTests
                      End Sub)
     End Function
 
-    ' Jobs 3 and 7: stream printing of PS and VBK over a list prints the PS ticked; the participant is found in its
+    ' Stream printing of PS and VBK over a list prints the PS ticked; the participant is found in its
     ' combo by FrmFindInCmb, which says so when a text is not there.
     <Fact>
     Public Sub StreamPrintOfPsAndVbkPrintsTheListTicked()
@@ -259,7 +259,7 @@ Public Class VelvatixServiceTests
         Assert.Contains(files, Function(n) n.StartsWith("VBK_1_"))
     End Sub
 
-    ' Job 3: stream printing of certificates of supporting documents counts the documents chosen and prints them.
+    ' Stream printing of certificates of supporting documents counts the documents chosen and prints them.
     <Fact>
     Public Sub StreamPrintOfCertificatesPrintsTheDocumentsChosen()
         Dim ps As Integer = NewPs("SVC-SPD-" & Tag)
@@ -291,7 +291,7 @@ Public Class VelvatixServiceTests
         Assert.Contains("@FLAG_PROJECT = 1", listing)
     End Sub
 
-    ' Job 5: the links to images of the current PS: one is added with its preview, edited (a file that is not there
+    ' The links to images of the current PS: one is added with its preview, edited (a file that is not there
     ' is refused), marked when its file is gone (viewing it says so), the legend shown, and the link deleted. The PS
     ' has a link already (Mono's DataGrid fails when an empty list gets the focus).
     <Fact>
@@ -381,7 +381,7 @@ Public Class VelvatixServiceTests
         VELVATIX.FrmMain.FFrmFiles.Close()
     End Sub
 
-    ' Job 6: a list goes to Excel (the stand-in saves its cells as tab-separated text). Nothing in the program calls
+    ' A list goes to Excel (the stand-in saves its cells as tab-separated text). Nothing in the program calls
     ' VK.ExportToExcel, so it is called directly.
     <Fact>
     Public Sub ListIsExportedToExcel()
@@ -398,7 +398,7 @@ Public Class VelvatixServiceTests
         IO.File.Delete(file)
     End Sub
 
-    ' Job 4: the print settings of Сервис → Настройка (signatures, column 3.1, the PS form, the VBK footer and
+    ' The print settings of Сервис → Настройка (signatures, column 3.1, the PS form, the VBK footer and
     ' signers), colour support and clearing of input fields are changed in a second test process, which leaves the
     ' program (SaveAndExit ends the process); this process then reads them back as the next start does. The
     ' database and user are shown at the bottom while that setting is on.
