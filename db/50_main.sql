@@ -1,4 +1,4 @@
--- VELVATIX main window (issue 12): the participants granted to the user, as FrmMain.Load_CmbResidents (with the
+-- VELVATIX main window: the participants granted to the user, as FrmMain.Load_CmbResidents (with the
 -- licence check on KEY_PRG and INN), frmAboutProgramm (the key list) and VK's residents combo read them.
 -- U_ACCESS_TYPES_PARAMS_SELECT_BY_USER_ID stands in db/20_admin.sql, U_PS_SELECT in db/53_ps.sql.
 -- MariaDB SQL, loaded into database VK by scripts/services.sh; can be re-run.

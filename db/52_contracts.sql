@@ -1,4 +1,4 @@
--- Contracts and the bank control sheet sections tied to them (issue 14): credit tranches (TRANSH), principal-debt
+-- Contracts and the bank control sheet sections tied to them: credit tranches (TRANSH), principal-debt
 -- changes (PS_IZMEN_ZADOL), credit given as prepayment or deferral (KREDIT), obligations met by other means
 -- (ISPOLNEN), security for obligations (OBESPECH); the contract lookups of these forms and of the contract reports
 -- (currencies of a contract, the contract of a PS, the report lists, the global contract search).

@@ -1,4 +1,4 @@
--- Exchange with the bank (issue 21): the journal of files handed to the bank (FrmUnload, FrmUnload_Jour), the export
+-- Exchange with the bank: the journal of files handed to the bank (FrmUnload, FrmUnload_Jour), the export
 -- U_EXPORT_TO_ASVKB that FrmUnload writes into the .oub file, and the loaders of bank files in the CB format
 -- (FrmLoadFormatCB: PS and bank control sheet files before 138-I; FrmLoadFormatCB_138I: bank control sheets after it).
 -- Written from the callers in 005_VELVATIX/src. PS, RAZRESH, PS_PEREVOD, PS_MOD, OPLATA_VBK, SPR_CONFIRM_VBK, GRAF_PLAT,

@@ -1,4 +1,4 @@
--- Service functions of the main program (issue 22, menu Сервис and the lists' shared tools): the system calendar
+-- Service functions of the main program (menu Сервис and the lists' shared tools): the system calendar
 -- of working and non-working days (FrmSystemCalendar; FrmMain's "Расчёт дат" reads it too), the links to document
 -- images (FrmFiles, FrmFilesD, VK.Read_GraficFilesNameDoc) and the stream printing lists (FrmStreamPrint,
 -- FrmStreamPrintSPR_CONFIRM). Written from their callers in 005_VELVATIX/src. The global searches U_DOGOVOR_FIND,
