@@ -119,11 +119,11 @@ Public Class VelvatixPaymentsTests
 
     ' A payment as the card writes it (U_OPLATA_INSERT), for the lists and checks to work on.
     Private Shared Function AddPayment(npp As Integer, psId As Object, direction As String, valk As String, sumk As Decimal,
-                                       dRefer As String, Optional prizl38 As String = "1", Optional schet As Integer = 1) As Integer
+                                       dRefer As String, Optional priz138 As String = "1", Optional schet As Integer = 1) As Integer
         Dim t As DataTable = Query("EXECUTE U_OPLATA_INSERT @RESIDENT_ID = 1, @NPP = @P0, @DIRECTION = @P1, @BANK_ID = 1, @SCHET_ID = @P8, " &
                                    "@KODOP = '10100', @KODS = '276', @VALP = @P2, @SUMP = @P3, @VALK = @P4, @SUMK = @P3, @KKURS = 1, @PS_ID = @P5, " &
                                    "@D_REFER = @P6, @D_PLAT = @P6, @N_PLAT = @P0, @N_REFER = @P0, @PRIZ_138 = @P7, @USER_ID = 'USER1', @OPL_ID = 0, @RC = 0",
-                                   npp, direction, valk, sumk, valk, If(psId, DBNull.Value), dRefer, prizl38, schet)
+                                   npp, direction, valk, sumk, valk, If(psId, DBNull.Value), dRefer, priz138, schet)
         Assert.Equal(0, CInt(t.Rows(0)("RC")))
         Return CInt(t.Rows(0)("OPL_ID"))
     End Function
@@ -180,10 +180,10 @@ Public Class VelvatixPaymentsTests
     End Sub
 
     ' Another PS of participant 1 at bank 1, under the same contract.
-    Private Shared Sub AddPs(id As Integer, nps As String, dps As String, prizl38 As String, Optional valk As String = "840")
+    Private Shared Sub AddPs(id As Integer, nps As String, dps As String, priz138 As String, Optional valk As String = "840")
         Query("DELETE FROM PS WHERE RESIDENT_ID = 1 AND PS_ID = @P0", id)
         Query("INSERT INTO PS (RESIDENT_ID, PS_ID, DOG_ID, DOG_NPP, N_PS, D_PS, PRIZ_138, KVALK, SUMK, BANK_ID, PARTNER_ID) " &
-              "VALUES (1, @P0, @P1, 1, @P2, @P3, @P4, @P5, 5000, 1, 1)", id, PS_ID, nps, dps, prizl38, valk)
+              "VALUES (1, @P0, @P1, 1, @P2, @P3, @P4, @P5, 5000, 1, 1)", id, PS_ID, nps, dps, priz138, valk)
     End Sub
 
     Private Shared Sub AddCreditPs(id As Integer)
@@ -446,8 +446,8 @@ Public Class VelvatixPaymentsTests
     ' either form: the card is filled from it all the same.
     <Fact>
     Public Sub PaymentWithoutDirectionFillsTheNewCertificate()
-        For Each p In {(Prizl38:="1", Ps:=CObj(PS_ID), D:="20240201"), (Prizl38:="0", Ps:=CObj(Nothing), D:="20110201")}
-            Dim id As Integer = AddPayment(1, p.Ps, "1", "840", 100, p.D, p.Prizl38)
+        For Each p In {(Priz138:="1", Ps:=CObj(PS_ID), D:="20240201"), (Priz138:="0", Ps:=CObj(Nothing), D:="20110201")}
+            Dim id As Integer = AddPayment(1, p.Ps, "1", "840", 100, p.D, p.Priz138)
             Query("UPDATE OPLATA SET DIRECTION = NULL WHERE OPL_ID = @P0", id)
             ShowList()
             GoRow(id)
