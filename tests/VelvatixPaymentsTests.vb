@@ -393,8 +393,8 @@ Public Class VelvatixPaymentsTests
         Return CInt(Query("SELECT COUNT(*) FROM " & table & " WHERE RESIDENT_ID = 1").Rows(0)(0))
     End Function
 
-    ' Presses a card's save button and closes the card; the boxes it opens are answered OK.
-    Private Shared Function SaveAs(Optional fill As Action(Of Form) = Nothing) As Action(Of Form)
+    ' Presses a certificate card's save button and closes the card; the boxes it opens are answered OK.
+    Private Shared Function SaveCertificate(Optional fill As Action(Of Form) = Nothing) As Action(Of Form)
         Return Later(Sub(f)
                          If fill IsNot Nothing Then fill(f)
                          Press(Find(Of Button)(f, "btnAdd"))
@@ -411,12 +411,12 @@ Public Class VelvatixPaymentsTests
         GoRow(id)
         Dim vo As Integer = Count("SPR_VAL_OPR")
         Dim sump As String = Nothing
-        Using answer As New DialogAnswer(SaveAs(Sub(f) sump = Find(Of TextBox)(f, "tbSUMP").Text), DialogResult.OK)
+        Using answer As New DialogAnswer(SaveCertificate(Sub(f) sump = Find(Of TextBox)(f, "tbSUMP").Text), DialogResult.OK)
             VELVATIX.FrmOplata.RunPerenosToNewSPR_VAL_OPR()
             Assert.Equal({"Добавление СВО по форме 138-И", "Справка добавлена."}, answer.Texts)
         End Using
         Assert.Equal(100D, CDec(sump))
-        Using answer As New DialogAnswer(SaveAs(), DialogResult.OK)
+        Using answer As New DialogAnswer(SaveCertificate(), DialogResult.OK)
             VELVATIX.FrmOplata.RunPerenosToExistSPR_VAL_OPR()
             Assert.Equal({"Добавление валютной операции в СВО по форме 138-И", "Валютная операция добавлена."}, answer.Texts)
         End Using
@@ -431,11 +431,11 @@ Public Class VelvatixPaymentsTests
         ShowList()
         GoRow(rub)
         Dim n As Integer = Count("SPR_RUB")
-        Using answer As New DialogAnswer(SaveAs(Sub(f) Find(Of TextBox)(f, "tbD_PRED").Text = "20.01.2012"), DialogResult.OK)
+        Using answer As New DialogAnswer(SaveCertificate(Sub(f) Find(Of TextBox)(f, "tbD_PRED").Text = "20.01.2012"), DialogResult.OK)
             VELVATIX.FrmOplata.RunPerenosToNewSPR_RUB()
             Assert.Equal("Справка добавлена.", answer.Texts.Last())
         End Using
-        Using answer As New DialogAnswer(SaveAs(), DialogResult.OK)
+        Using answer As New DialogAnswer(SaveCertificate(), DialogResult.OK)
             VELVATIX.FrmOplata.RunPerenosToExistSPR_RUB()
             Assert.Equal("Поступление валюты РФ добавлено.", answer.Texts.Last())
         End Using
@@ -476,7 +476,7 @@ Public Class VelvatixPaymentsTests
         Dim id As Integer = AddPayment(1, PS_ID, "1", "840", 100, "20240201")
         ShowList()
         GoRow(id)
-        Using answer As New DialogAnswer(SaveAs(), DialogResult.OK)
+        Using answer As New DialogAnswer(SaveCertificate(), DialogResult.OK)
             VELVATIX.FrmOplata.RunPerenosToNewSPR_VAL_OPR()
         End Using
         Query("DELETE FROM OPLATA WHERE RESIDENT_ID = 1")
