@@ -15,7 +15,7 @@ Public Class VelvatixContractsTests
     Implements IDisposable
     ' The program reads dates and sums the Russian way (dd.MM.yyyy, decimal comma), as on its users' machines.
     Private ReadOnly culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
-    Private ReadOnly separators As Object() = {CommonField("strDecimalSymbol"), CommonField("strDigitGroupingSymbol")}
+    Private ReadOnly separators As Object() = {GetGlobal("strDecimalSymbol"), GetGlobal("strDigitGroupingSymbol")}
     Private Shared main As VELVATIX.FrmMain
     ' Numbers of this run's contracts and PS stay apart from earlier runs' rows.
     Private Shared ReadOnly Tag As String = (Date.Now.Ticks \ 10000000 Mod 100000000).ToString("00000000")
@@ -39,10 +39,6 @@ Public Class VelvatixContractsTests
         SetGlobal("strDecimalSymbol", separators(0))
         SetGlobal("strDigitGroupingSymbol", separators(1))
     End Sub
-
-    Private Shared Function CommonField(name As String) As Object
-        Return GetGlobal(name)
-    End Function
 
     Private Shared Function Member(owner As Object, name As String) As Object
         Const all As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.FlattenHierarchy
