@@ -100,13 +100,11 @@ Public Class VelvatixContractsTests
     End Function
 
     Private Shared Function Column(grid As DataGrid, name As String) As List(Of String)
-        Dim t As DataTable
         Dim rows As IEnumerable(Of DataRow)
         If TypeOf grid.DataSource Is DataView Then
             rows = CType(grid.DataSource, DataView).Cast(Of DataRowView)().Select(Function(v) v.Row)
         Else
-            t = CType(grid.DataSource, DataSet).Tables(grid.DataMember)
-            rows = t.Rows.Cast(Of DataRow)()
+            rows = CType(grid.DataSource, DataSet).Tables(grid.DataMember).Rows.Cast(Of DataRow)()
         End If
         Return rows.Select(Function(r) r(name).ToString()).ToList()
     End Function
