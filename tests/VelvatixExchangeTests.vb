@@ -96,7 +96,7 @@ Public Class VelvatixExchangeTests
 
     ' Loads the files of a folder for participant 2 through a loader's form: the folder is chosen in the folder
     ' dialog, every file ticked, the two warnings confirmed. Returns the texts of the dialogs.
-    Private Shared Function Load(menuName As String, dir As String, Optional pickFolder As Boolean = True) As List(Of String)
+    Private Shared Function Load(menuName As String, dir As String) As List(Of String)
         Using answer As New DialogAnswer(Steps(Sub(f)
                                                    Pick(f, "cmbResidents", Ivanov)
                                                    Find(Of TextBox)(f, "tbPath").Text = dir
