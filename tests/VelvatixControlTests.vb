@@ -244,7 +244,7 @@ Public Class VelvatixControlTests
         Dim term As Date = New Date(Date.Today.Year, Date.Today.Month, 15)
         If term < Date.Today Then term = term.AddMonths(1)
         VELVATIX.FrmReportViewer.intWarnDays = (term - Date.Today).Days
-        Dim before As String = (term.AddDays(-15)).ToString("yyyy-MM-dd")
+        Dim before As String = term.AddDays(-15).ToString("yyyy-MM-dd")
         For Each k As String() In {New String() {"258_2_4", "INSERT INTO SPR_CONFIRM (RESIDENT_ID, PS_ID, KODD, D_DOC) VALUES (9901, 1, '01_01', '" & term.AddMonths(-1).AddDays(-14).ToString("yyyy-MM-dd") & "')"},
                                    New String() {"258_2_7", "INSERT INTO SPR_RUB (RESIDENT_ID, SPR_ID, NPP, PS_ID, D_ZACH) VALUES (9901, 1, 1, 1, '" & before & "')"},
                                    New String() {"117_4_10", "INSERT INTO PS_MOD (RESIDENT_ID, PS_ID, MOD_ID, D_SIGN_PEREOF) VALUES (9901, 1, 1, '" & before & "')"}}
