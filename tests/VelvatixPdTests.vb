@@ -195,7 +195,6 @@ Public Class VelvatixPdTests
         GoRow(VELVATIX.FrmPD.FGrid, pd)
         Using answer As New DialogAnswer(Save(Sub(f) Find(Of TextBox)(f, "tbPrim").Text = "исправлен"), DialogResult.OK)
             VELVATIX.FrmMain.ButtonEditClick()
-            Console.WriteLine("TEXTS: " & String.Join(" | ", answer.Texts))
         End Using
         Assert.Equal("исправлен", CStr(Query("SELECT PRIM FROM SPR_CONFIRM WHERE PD_ID = @p0", pd).Rows(0)(0)))
     End Sub
@@ -225,7 +224,6 @@ Public Class VelvatixPdTests
                                                   Find(Of TextBox)(f, "tbSUMK").Text = "60"
                                               End Sub), DialogResult.OK)
             VELVATIX.FrmMain.ButtonEditClick()
-            Console.WriteLine("TEXTS: " & String.Join(" | ", answer.Texts))
         End Using
         Dim t As DataTable = Query("SELECT SUMK, SPR_ID, D_PRED FROM SPR_CONFIRM WHERE PD_ID = @p0", pd)
         Assert.Equal(60D, CDec(t.Rows(0)("SUMK")))
@@ -245,7 +243,6 @@ Public Class VelvatixPdTests
                                                    Press(f, "cmdAddSPR")
                                                End Sub), DialogResult.OK, DialogResult.OK)
             Menu(list, "MnuSPRAdd").PerformClick()
-            Console.WriteLine("TEXTS: " & String.Join(" | ", answer.Texts))
         End Using
         Dim t As DataTable = Query("SELECT SPR_ID, NPP FROM SPR_CONFIRM WHERE PD_ID = @p0", pd)
         Assert.Equal(2, CInt(t.Rows(0)("SPR_ID")))
@@ -272,7 +269,6 @@ Public Class VelvatixPdTests
                                                    Press(f, "cmdAddSPR")
                                                End Sub), DialogResult.OK, DialogResult.OK)
             Menu(list, "MnuSPRAdd").PerformClick()
-            Console.WriteLine("TEXTS: " & String.Join(" | ", answer.Texts))
         End Using
         Dim t As DataTable = Query("SELECT SPR_ID, NPP, D_PRED FROM SPR_CONFIRM WHERE PD_ID = @p0", pd)
         Assert.Equal(1, CInt(t.Rows(0)("SPR_ID")))
@@ -355,7 +351,6 @@ Public Class VelvatixPdTests
                                                   Find(Of TextBox)(f, "tbDOLUpolnomR1").Text = "Директор"
                                               End Sub), DialogResult.OK, DialogResult.OK, DialogResult.OK)
             VELVATIX.FrmMain.ButtonAddClick()
-            Console.WriteLine("TEXTS: " & String.Join(" | ", answer.Texts))
         End Using
         Assert.Equal("2", number)
         Dim t As DataTable = Query("SELECT PRIZ_138, SUMK, BANK_ID FROM SPR_CONFIRM WHERE RESIDENT_ID = 1 AND PS_ID = @p0 AND SPR_ID = 2", PS_ID)
@@ -372,7 +367,6 @@ Public Class VelvatixPdTests
         Using answer As New DialogAnswer(Pick("cmdDOC"), Save(Sub(f) FillDoc(f, "20", "05.04.2024")),
                                          DialogResult.OK, DialogResult.OK, DialogResult.OK)
             VELVATIX.FrmMain.ButtonAddClick()
-            Console.WriteLine("TEXTS: " & String.Join(" | ", answer.Texts))
         End Using
         Dim t As DataTable = Query("SELECT PRIZ_138, NPP FROM SPR_CONFIRM WHERE RESIDENT_ID = 1 AND PS_ID = @p0 AND SPR_ID = 1 ORDER BY NPP", PS_138)
         Assert.Equal(2, t.Rows.Count)
@@ -390,7 +384,6 @@ Public Class VelvatixPdTests
                                                   Find(Of TextBox)(f, "tbSUMK").Text = "250"
                                               End Sub), DialogResult.OK)
             VELVATIX.FrmMain.ButtonEditClick()
-            Console.WriteLine("TEXTS: " & String.Join(" | ", answer.Texts))
         End Using
         Assert.Equal(250D, CDec(Query("SELECT SUMK FROM SPR_CONFIRM WHERE PD_ID = @p0", pd).Rows(0)(0)))
         GoRow(VELVATIX.FrmSPR_CONFIRM.FGrid, pd)
@@ -399,7 +392,6 @@ Public Class VelvatixPdTests
                                                    f.Close()
                                                End Sub), DialogResult.OK, DialogResult.OK)
             VELVATIX.FrmMain.ButtonEditClick()
-            Console.WriteLine("TEXTS: " & String.Join(" | ", answer.Texts))
         End Using
         Assert.Equal(0, Query("SELECT PD_ID FROM SPR_CONFIRM WHERE RESIDENT_ID = 1 AND D_UNLOAD IS NOT NULL").Rows.Count)
     End Sub
@@ -411,7 +403,6 @@ Public Class VelvatixPdTests
         GoRow(VELVATIX.FrmSPR_CONFIRM.FGrid, pd)
         Using answer As New DialogAnswer(Save(Sub(f) Find(Of TextBox)(f, "tbPrim").Text = "по 138-И"), DialogResult.OK)
             VELVATIX.FrmMain.ButtonEditClick()
-            Console.WriteLine("TEXTS: " & String.Join(" | ", answer.Texts))
         End Using
         Assert.Equal("по 138-И", CStr(Query("SELECT PRIM FROM SPR_CONFIRM WHERE PD_ID = @p0", pd).Rows(0)(0)))
     End Sub
@@ -424,7 +415,6 @@ Public Class VelvatixPdTests
         GoRow(VELVATIX.FrmSPR_CONFIRM.FGrid, pd)
         Using answer As New DialogAnswer(Pick("cmdDOC"), DialogResult.OK, DialogResult.OK)
             VELVATIX.FrmMain.ButtonDeleteClick()
-            Console.WriteLine("TEXTS: " & String.Join(" | ", answer.Texts))
         End Using
         Assert.Equal(0, Query("SELECT 1 FROM SPR_CONFIRM WHERE PD_ID = @p0", pd).Rows.Count)
         Assert.Equal(1, Query("SELECT 1 FROM SPR_CONFIRM WHERE PD_ID = @p0", other).Rows.Count)
@@ -454,7 +444,6 @@ Public Class VelvatixPdTests
         given.AddRange(more)
         Using answer As New DialogAnswer(given.ToArray())
             VELVATIX.FrmMain.ButtonAddClick()
-            Console.WriteLine("TEXTS: " & String.Join(" | ", answer.Texts))
             Return answer.Texts
         End Using
     End Function
