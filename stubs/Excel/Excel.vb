@@ -1,6 +1,6 @@
 ' Stands in for Microsoft Excel's automation server: CreateObject("Excel.Application") finds this class by its
 ' ProgId (Mono has no COM; its Microsoft.VisualBasic looks for a class with that ProgId beside the program).
-' Only the members that Query's export (frmQuery.4.vb) and VELVATIX's VK.ExportToExcel call. A sheet keeps its
+' Only the members that Query's export (frmQuery.SortingAndExcel.vb) and VELVATIX's VK.ExportToExcel call. A sheet keeps its
 ' cells (value, number format); Workbook.SaveAs writes them as tab-separated text, each value shown in its
 ' cell's number format, one line per row.
 Imports System.Runtime.InteropServices

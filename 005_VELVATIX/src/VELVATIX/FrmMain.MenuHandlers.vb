@@ -5,7 +5,8 @@ Imports System.IO
 
 Namespace VELVATIX
 ' The 3.4.0 menu items of the main window that no code handled: each opens the form or calls the method that
-' stands for it, as the older items beside it do (FrmMain.6/.7/.9, frmMain.8).
+' stands for it, as the older items beside it do (LANMERIA's FrmMain.FormEvents, .LoadingAndAddEdit, .DogovorMenu
+' and .ToolbarCommands).
 Partial Public Class FrmMain
 
 #Region "Документы"

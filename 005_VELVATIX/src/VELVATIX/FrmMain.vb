@@ -402,7 +402,7 @@ Partial Public Class FrmMain
 
 #Region "--- Global ---"
 
-    ' Priz_Refresh and the child forms FFrmBanks ... FFrmISPOLNEN: declared with their instances in frmMain.2.vb.
+    ' Priz_Refresh and the child forms FFrmBanks ... FFrmISPOLNEN: declared with their instances in FrmMain.ConstructorAndFields.vb.
     ''' <summary>
     ''' Being Shared, this is a single value for the whole application, not one per window. It can
     ''' be read before any FrmMain exists, and because it is Public, code outside this form can
