@@ -1,6 +1,0 @@
-Partial Public Class FrmTuner
-    Inherits System.Windows.Forms.Form
-
-
-
-End Class

@@ -1,6 +1,0 @@
-Namespace LANMERIA
-Partial Class FrmOplataD
-    Inherits System.Windows.Forms.Form
-
-End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace VELVATIX
-Partial Public Class FrmPS_Contract
-    Inherits System.Windows.Forms.Form
-
-
-End Class
-End Namespace
