@@ -52,11 +52,11 @@ Module Win32
     End Function
 
     Public Function GetWindowsDirectory(ByRef lpBuffer As String, ByVal nSize As Long) As Integer
-        Return CopyFolder(WindowsFolder(), lpBuffer, nSize)
+        Return CopyFolderName(WindowsFolder(), lpBuffer, nSize)
     End Function
 
     Public Function GetSystemDirectory(ByRef lpBuffer As String, ByVal nSize As Long) As Integer
-        Return CopyFolder(WindowsFolder(), lpBuffer, nSize)
+        Return CopyFolderName(WindowsFolder(), lpBuffer, nSize)
     End Function
 
     ''' <summary>
@@ -83,7 +83,7 @@ Module Win32
     End Function
 
     ' Copies a folder name into the caller's buffer: its length, or the size needed (with the null) if it does not fit.
-    Private Function CopyFolder(ByVal folder As String, ByRef lpBuffer As String, ByVal nSize As Long) As Integer
+    Private Function CopyFolderName(ByVal folder As String, ByRef lpBuffer As String, ByVal nSize As Long) As Integer
         If folder.Length + 1 > nSize Then Return folder.Length + 1
         lpBuffer = folder & Mid(lpBuffer, folder.Length + 1)
         Return folder.Length
