@@ -119,9 +119,9 @@ Namespace CrystalDecisions.CrystalReports.Engine
             For Each s As ReportDocument In mSubreports
                 If s.mName = name Then Return s
             Next
-            Dim sub1 As New ReportDocument(name)
-            mSubreports.Add(sub1)
-            Return sub1
+            Dim subreport As New ReportDocument(name)
+            mSubreports.Add(subreport)
+            Return subreport
         End Function
 
         ' A report's parameters are defined in its .rpt layout; the typed report class mirrors them
