@@ -19,7 +19,7 @@ Module DailyInfoStandIn
 
     ' One rate of the file: the date it is set on and the columns of ValuteCursOnDate.
     Private Class Rate
-        Public D As Date
+        Public RateDate As Date
         Public Vcode As Integer
         Public VchCode As String
         Public Vnom As Decimal
@@ -154,7 +154,7 @@ Module DailyInfoStandIn
         For Each l As String In File.ReadAllLines(RatesFile, Encoding.UTF8)
             If l.Trim.Length = 0 OrElse l.TrimStart.StartsWith("#") Then Continue For
             Dim f() As String = l.Split(";"c)
-            rates.Add(New Rate With {.D = Date.ParseExact(f(0).Trim, "dd.MM.yyyy", Nothing), .Vcode = CInt(f(1)), .VchCode = f(2).Trim,
+            rates.Add(New Rate With {.RateDate = Date.ParseExact(f(0).Trim, "dd.MM.yyyy", Nothing), .Vcode = CInt(f(1)), .VchCode = f(2).Trim,
                                      .Vnom = Decimal.Parse(f(3), Globalization.CultureInfo.InvariantCulture),
                                      .Vcurs = Decimal.Parse(f(4), Globalization.CultureInfo.InvariantCulture), .Vname = f(5).Trim})
         Next
@@ -164,7 +164,7 @@ Module DailyInfoStandIn
     Private Function LatestDate() As Date
         Dim latest As Date = Date.MinValue
         For Each r As Rate In ReadRates()
-            If r.D > latest Then latest = r.D
+            If r.RateDate > latest Then latest = r.RateDate
         Next
         Return latest
     End Function
@@ -174,7 +174,7 @@ Module DailyInfoStandIn
         Dim rates As List(Of Rate) = ReadRates()
         Dim setOn As Date = Date.MinValue
         For Each r As Rate In rates
-            If r.D <= onDate AndAlso r.D > setOn Then setOn = r.D
+            If r.RateDate <= onDate AndAlso r.RateDate > setOn Then setOn = r.RateDate
         Next
 
         Dim ds As New DataSet("ValuteData")
@@ -185,7 +185,7 @@ Module DailyInfoStandIn
         t.Columns.Add("Vcode", GetType(Integer))
         t.Columns.Add("VchCode", GetType(String))
         For Each r As Rate In rates
-            If r.D = setOn Then t.Rows.Add(r.Vname, r.Vnom, r.Vcurs, r.Vcode, r.VchCode)
+            If r.RateDate = setOn Then t.Rows.Add(r.Vname, r.Vnom, r.Vcurs, r.Vcode, r.VchCode)
         Next
         ds.AcceptChanges()
         Return ds
