@@ -11,7 +11,7 @@ Partial Module Common
     ''' <summary>
     ''' Reads back from gCCFEASETFileName what SaveAndExit (VK_Module.vb), FrmTunerOplataD and
     ''' FrmTunerSPR_CONFIRMD write, and the working folders FrmTuner (TUNING.exe) sets. A key that is
-    ''' absent leaves the setting at its declared default. Returns 0, or 16 when the file can't be read.
+    ''' absent leaves the setting at its declared default. Returns OK, or 16 when the file can't be read.
     ''' </summary>
     Public Function ReadCCFEASET() As Integer
         Dim st As String
@@ -153,7 +153,7 @@ Partial Module Common
         blnTunerSPR_CONFIRMDDoubleSUMK = ReadTunerSET("TUNER_SPR_CONFIRMD_DOUBLE_CHECK_SUMK", blnTunerSPR_CONFIRMDDoubleSUMK)
         On Error GoTo 0
 
-        ReadCCFEASET = 0
+        ReadCCFEASET = OK
         Exit Function
 
 ReadCCFEASETError:
