@@ -113,7 +113,7 @@ Public Class FrmDOGOVOR_Contract
 
     Private Function VidKontrText(ByVal pVID As String) As String
         Dim cmb As New ComboBox
-        If Vid_KontrRead(cmb, 0) = 0 Then
+        If Vid_KontrRead(cmb, 0) = OK Then
             For Each it As Object In cmb.Items
                 If it.ToString.StartsWith(pVID.Trim & "-") Then Return it.ToString
             Next
@@ -242,7 +242,7 @@ Public Class FrmDOGOVOR_Contract
         Dim DS As New DataSet
         Try
             Dim DA As New SqlDataAdapter(pSQL, gConString)
-            DA.SelectCommand.CommandTimeout = 300
+            DA.SelectCommand.CommandTimeout = gDefaultCommandTimeout
             DA.Fill(DS, pTable)
             Dim DV As DataView = DS.Tables(0).DefaultView
             If pPS_IDs IsNot Nothing Then
@@ -497,7 +497,7 @@ Public Class FrmDOGOVOR_Contract
 
     Private Sub ShowValwName()
         Dim ValwName As String = ""
-        If VALW_GetName(Trim(cmbKVALK.Text), ValwName) = 0 Then tbNameValw.Text = ValwName Else tbNameValw.Text = ""
+        If VALW_GetName(Trim(cmbKVALK.Text), ValwName) = OK Then tbNameValw.Text = ValwName Else tbNameValw.Text = ""
     End Sub
 
     Private Sub cmbKVALK_Changed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbKVALK.SelectedIndexChanged, cmbKVALK.Validated
