@@ -4,9 +4,8 @@ Option Explicit On
 Imports System.IO
 
 Namespace VELVATIX
-' The 3.4.0 menu items of the main window that no code handled: each opens the form or calls the method that
-' stands for it, as the older items beside it do (LANMERIA's FrmMain.FormEvents, .LoadingAndAddEdit, .DogovorMenu
-' and .ToolbarCommands).
+' The 3.4.0 menu items of the main window: each opens the form or calls the method that stands for it, as the
+' older items beside it do (LANMERIA's FrmMain.FormEvents, .LoadingAndAddEdit, .DogovorMenu and .ToolbarCommands).
 Partial Public Class FrmMain
 
 #Region "Документы"

@@ -1,6 +1,6 @@
 Namespace VELVATIX
-' The Отчёты menu items of the PS reports whose forms nothing opened: balance of settlements (main and
-' extra form) and principal debt by PS, opened as MnuPS_REPORT_Click opens FrmPS_REPORT.
+' The Отчёты menu items of the PS reports: balance of settlements (main and extra form) and principal debt
+' by PS, opened as MnuPS_REPORT_Click opens FrmPS_REPORT.
 Partial Public Class FrmMain
 
     Private Sub MnuRep_PS_SALDO_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MnuRep_PS_SALDO.Click
