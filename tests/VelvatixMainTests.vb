@@ -254,13 +254,15 @@ Public Class VelvatixMainTests
     <Fact>
     Public Sub CompanionProgramsStartFromTheProgramFolderWithUserAndPassword()
         Dim f As VELVATIX.FrmMain = MainWindowBehindTheCheck()
-        ' A program folder holding Query.exe and NSI.exe only; each stands-in program writes down how it was started.
-        Dim folder As String = Path.Combine(Path.GetTempPath(), "velvatix_apps_" & Guid.NewGuid().ToString("N"))
+        ' A program folder whose name holds a space, holding Query.exe and NSI.exe only, beside a program named as the
+        ' part before the space; each stand-in program writes down how it was started.
+        Dim root As String = Path.Combine(Path.GetTempPath(), "velvatix_apps_" & Guid.NewGuid().ToString("N"))
+        Dim folder As String = Path.Combine(root, "my apps")
         Directory.CreateDirectory(folder)
-        Dim started As String = Path.Combine(folder, "started.txt")
-        For Each exe As String In {"Query.exe", "NSI.exe"}
+        Dim started As String = Path.Combine(root, "started.txt")
+        For Each exe As String In {"Query.exe", "NSI.exe", "../my"}
             File.WriteAllText(Path.Combine(folder, exe), "#!/bin/sh" & vbLf & "echo """ & exe & " $*"" >> " & started & vbLf)
-            Process.Start("chmod", "+x " & Path.Combine(folder, exe)).WaitForExit()
+            Process.Start("chmod", "+x """ & Path.Combine(folder, exe) & """").WaitForExit()
         Next
         Dim savedPath As Object = GetGlobal("gAppSELNEZOPath")
         Try
@@ -278,7 +280,7 @@ Public Class VelvatixMainTests
             Assert.Equal("Query.exe USER1 user1", File.ReadAllText(started).Trim)
         Finally
             SetGlobal("gAppSELNEZOPath", savedPath)
-            Directory.Delete(folder, True)
+            Directory.Delete(root, True)
         End Try
     End Sub
 

@@ -495,7 +495,7 @@ Partial Public Class FrmMain
         Try
             Cursor.Current = Cursors.WaitCursor
 
-            v_Command = gAppSELNEZOPath + "Query.exe " + gAppUserName.Trim + " " + gAppUserPassword.Trim
+            v_Command = """" & gAppSELNEZOPath + "Query.exe" & """" & " " + gAppUserName.Trim + " " + gAppUserPassword.Trim
 
             pid = Shell(v_Command, AppWinStyle.NormalFocus, False, -1)
 
@@ -520,7 +520,7 @@ Partial Public Class FrmMain
         Try
             Cursor.Current = Cursors.WaitCursor
 
-            v_Command = gAppSELNEZOPath + "NSI.exe " + gAppUserName.Trim + " " + gAppUserPassword.Trim
+            v_Command = """" & gAppSELNEZOPath + "NSI.exe" & """" & " " + gAppUserName.Trim + " " + gAppUserPassword.Trim
 
             pid = Shell(v_Command, AppWinStyle.NormalFocus, False, -1)
 
@@ -549,7 +549,7 @@ Partial Public Class FrmMain
         Try
             Cursor.Current = Cursors.WaitCursor
 
-            v_Command = gAppSELNEZOPath + "TUNING.exe " + gAppUserName.Trim + " " + gAppUserPassword.Trim
+            v_Command = """" & gAppSELNEZOPath + "TUNING.exe" & """" & " " + gAppUserName.Trim + " " + gAppUserPassword.Trim
 
             pid = Shell(v_Command, AppWinStyle.NormalFocus, False, -1)
 
@@ -574,7 +574,7 @@ Partial Public Class FrmMain
         Try
             Cursor.Current = Cursors.WaitCursor
 
-            v_Command = gAppSELNEZOPath + "ADMIN.exe"
+            v_Command = """" & gAppSELNEZOPath + "ADMIN.exe" & """"
             pid = Shell(v_Command, AppWinStyle.NormalFocus, False, -1)
 
         Catch ex As System.Exception
