@@ -235,6 +235,35 @@ Public Class VelvatixExchangeTests
         Assert.Equal(0, Query("EXECUTE U_JOURNAL_UNLOAD_SELECT @USER_ID = 'USER1', @BANK_ID = @p0", bank).Rows.Count)
     End Sub
 
+    ' A user linked to no participant: the journal opens with its lists empty, its grid is its own and paints. .NET's
+    ' DataGrid raises Paint after each painting of itself, Mono's never: the form's Paint handler is called as it would be.
+    <Fact>
+    Public Sub JournalOfAUserWithoutParticipantsPaintsItsGrid()
+        Dim user As Object = GetGlobal("gAppUserName")
+        Dim own As Boolean, painted As Exception = Nothing
+        Try
+            SetGlobal("gAppUserName", "NOBODY")
+            Using answer As New DialogAnswer(Steps(Sub(f)
+                                                       Dim grid As DataGrid = Find(Of DataGrid)(f, "GridUnload_Jour")
+                                                       own = VELVATIX.FrmUnload_Jour.FGrid Is grid
+                                                       Using g As Drawing.Graphics = grid.CreateGraphics()
+                                                           Try
+                                                               f.GetType().GetMethod("GridUnload_Jour_Paint", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                                                                   Invoke(f, {grid, New PaintEventArgs(g, grid.ClientRectangle)})
+                                                           Catch ex As Reflection.TargetInvocationException
+                                                               painted = ex.InnerException
+                                                           End Try
+                                                       End Using
+                                                   End Sub))
+                Menu(main, "MnuOb_JournalUnload").PerformClick()
+            End Using
+        Finally
+            SetGlobal("gAppUserName", user)
+        End Try
+        Assert.Null(painted)
+        Assert.True(own)
+    End Sub
+
     ' ----------------------------------------------------------------------------------------------- statistics
     <Fact>
     Public Sub StatisticsNeedABankThenShowBothReports()

@@ -41,6 +41,8 @@ Public Class FrmUnload_Jour
     Private Sub FrmUnload_Jour_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim ret As Integer
 
+        FGrid = GridUnload_Jour
+
         cmbResidents.Items.Clear()
         ' This entry must be added before Read_Residents fills the list, because DefParam relies
         ' on that one-item offset.
@@ -48,8 +50,7 @@ Public Class FrmUnload_Jour
         DS_Residents.Clear()
 
         ret = VK.Read_Residents(cmbResidents, DS_Residents)
-        ' If the read fails, the method returns before the banks are loaded, FGrid is assigned and
-        ' the grid is filled.
+        ' If the read fails, the method returns before the banks are loaded and the grid is filled.
         If ret <> 0 Then
             cmbResidents.Items.Clear()
             btnFindResident.Enabled = False
@@ -67,8 +68,6 @@ Public Class FrmUnload_Jour
         Else
             cmbBanks.SelectedIndex = 0
         End If
-
-        FGrid = GridUnload_Jour
 
         ' начальная конфигурация грида
         tsGrid = Nothing
