@@ -179,6 +179,26 @@ Public Class VelvatixPaymentsTests
         Assert.Equal({CInt(t.Rows(0)("OPL_ID"))}, Ids())
     End Sub
 
+    ' Tabbing through the card's PS field unchanged keeps the operation code and the advance term chosen under that PS.
+    <Fact>
+    Public Sub CodeAndTermStayWhenThePsIsLeftUnchanged()
+        ShowList()
+        Dim shown As String() = Nothing
+        Using answer As New DialogAnswer(Later(Sub(f)
+                                                   Dim kodop As ComboBox = Find(Of ComboBox)(f, "cmbKODOP")
+                                                   kodop.SelectedIndex = kodop.FindStringExact("11100")
+                                                   Find(Of ComboBox)(f, "cmbKONTR_SROK").Text = "0030"
+                                                   Dim ps As ComboBox = Find(Of ComboBox)(f, "cmbPS")
+                                                   ps.Focus()
+                                                   f.SelectNextControl(ps, True, True, True, True)
+                                                   shown = {kodop.Text, Find(Of ComboBox)(f, "cmbKONTR_SROK").Text}
+                                                   f.Close()
+                                               End Sub))
+            VELVATIX.FrmMain.ButtonAddClick()
+        End Using
+        Assert.Equal({"11100", "0030"}, shown)
+    End Sub
+
     ' Another PS of participant 1 at bank 1, under the same contract.
     Private Shared Sub AddPs(id As Integer, nps As String, dps As String, priz138 As String, Optional valk As String = "840")
         Query("DELETE FROM PS WHERE RESIDENT_ID = 1 AND PS_ID = @P0", id)

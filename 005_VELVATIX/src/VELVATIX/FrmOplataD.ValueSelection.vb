@@ -22,13 +22,16 @@ Partial Public Class FrmOplataD
     ''' </summary>
     Private Sub PS_Validation()
         If cmbPS.Text.Trim.Length > 0 Then
+            Dim PrevPS As Integer = cmbPS.SelectedIndex
             cmbPS.SelectedIndex = cmbPS.FindStringExact(cmbPS.Text)
             If cmbPS.SelectedIndex < 0 Then
                 MsgError("Паспорт сделки не найден.", "Сообщение")
                 tabOPLATA_D.SelectedTab = tabOPLATA
                 cmbPS.Focus()
             Else
-                FillCmbKODOP()
+                ' Leaving the same passport keeps the operation code list, and with it the type and term chosen for
+                ' the code. A typed passport leaves SelectedIndex at -1, so it is reloaded.
+                If cmbPS.SelectedIndex <> PrevPS Then FillCmbKODOP()
 
                 ' This is the same 35010/35020 rule as in cmbKODOP_SelectedIndexChanged. Keep the
                 ' two in step.
